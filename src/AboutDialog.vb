@@ -102,27 +102,27 @@ Public Class AboutDialog
             For i1 = 1 To .RowCount
                 Select Case i1
                     Case 1
-                        q1 = AppState.q_NumFmt(True, True, k1, 0, AppHelpers.o1Max.nGrpS)
+                        q1 = AppState.q_NumFmt(True, True, k1, 0, AppHelpers.o1Max.GroupLimit)
                     Case 2
                         q1 = AppState.q_NumFmt(True, True, k1, 0, AppHelpers.o1Max.nAasRowS)
                     Case 3
                         ' The total is groups times records per group, as the row's description
                         ' says, e.g. 20 groups × 500 records shows 10,000.
-                        q1 = AppState.q_NumFmt(True, True, k1, 0, AppHelpers.o1Max.nGrpS * AppHelpers.o1Max.nAasRowS)
+                        q1 = AppState.q_NumFmt(True, True, k1, 0, AppHelpers.o1Max.GroupLimit * AppHelpers.o1Max.nAasRowS)
                     Case 4
                         q1 = AppState.q_NumFmt(True, True, k1, 0, AppHelpers.o1Max.nAahRowS)
                     Case 5
-                        q1 = AppState.q_NumFmt(True, True, k1, 0, AppHelpers.o1Max.nXpdS)
+                        q1 = AppState.q_NumFmt(True, True, k1, 0, AppHelpers.o1Max.XpdLimit)
                     Case 6
                         q1 = AppState.q_NumFmt(True, True, k1, 0, AppHelpers.o1Max.nImgS)
                     Case 7
                         q1 = AppState.q_NumFmt(True, True, k1, 0, AppHelpers.o1Max.nPdfS)
                     Case 8
-                        q1 = AppState.q_NumFmt(True, True, k1, 0, AppHelpers.o1Max.nMasS)
+                        q1 = AppState.q_NumFmt(True, True, k1, 0, AppHelpers.o1Max.MasterLimit)
                     Case 9
-                        q1 = AppState.q_NumFmt(True, True, k1, 0, AppHelpers.o1Max.nPrfS)
+                        q1 = AppState.q_NumFmt(True, True, k1, 0, AppHelpers.o1Max.ProfileLimit)
                     Case 10
-                        q1 = AppState.q_NumFmt(True, True, k1, 0, AppHelpers.o1Max.nSchPtnS)
+                        q1 = AppState.q_NumFmt(True, True, k1, 0, AppHelpers.o1Max.SearchPatternLimit)
                 End Select
                 ' Rows are zero-based while i1 starts at 1. Column 0 takes the number; column 1
                 ' keeps the designer's description text.

@@ -139,7 +139,7 @@ Partial Module AppHelpers
             qBcdVal = DialogRouter.CachedAas1Dialog.BarcodeTextBox.Text.TrimEnd
 
             ' 項目設定から、(選択フラグ,iD,件名,単位,ほか）項目数に1を加算した値をチェックする
-            nBcdItm = SqlRowBuilder.CurrentHeader.nHedBcd
+            nBcdItm = SqlRowBuilder.CurrentHeader.HeaderBarcode
             ' Zero means no barcode column is set in the item settings, and nothing is searched.
             If nBcdItm = 0 Then
                 ' バーコード項目が(0:設定されていない)場合
@@ -159,7 +159,7 @@ Partial Module AppHelpers
             End If
 
             ' バーコード先頭文字数処理の設定を取得する
-            Select Case SqlRowBuilder.IniData.nCboBcfEdt
+            Select Case SqlRowBuilder.IniData.ComboBcfEdit
                 ' Each cut runs only when the value is longer than the count, so the code never
                 ' shrinks to empty. Shorter input is matched unchanged.
                 Case 1
@@ -226,7 +226,7 @@ Partial Module AppHelpers
             ' バーコードが見つかった場合、下記を処理する
             If bFnd = True Then
                 '   カレントデータをチェックする関数を呼び出す
-                If SqlRowBuilder.IniData.bChkBcfAab = True Then
+                If SqlRowBuilder.IniData.CheckBcfAab = True Then
                     '   [aaa]フォーカス設定処理;
                     DialogRouter.CachedAaa1Dialog.SwitchMode("aab")
 
@@ -432,7 +432,7 @@ Partial Module AppHelpers
 
         ' The completion notice appears only when bDiaFin is set. Failed steps already left
         ' through ExitProc.
-        If SqlRowBuilder.LocalSettings.bDiaFin = True Then
+        If SqlRowBuilder.LocalSettings.DialogFinished = True Then
             q0Msg = qActionNam & "しました。"
             q0Ttl = "■ " & qActionNam & " ■"
             n0Dmy = MessageBoxHelper.n_MsgBox(1, q0Msg, q0Ttl, 10, True)
@@ -612,7 +612,7 @@ ExitProc:
                 End If
             End If
             aZzc_NavDsp()
-            If SqlRowBuilder.LocalSettings.bDiaFin = True Then
+            If SqlRowBuilder.LocalSettings.DialogFinished = True Then
                 q0Msg = "データファイルを コピーしました。"
                 q0Ttl = "■ データファイルコピー ■"
                 n0Dmy = MessageBoxHelper.n_MsgBox(1, q0Msg, q0Ttl, 10, True)
@@ -826,7 +826,7 @@ ExitProc:
             '   (当月リスト表示を呼び出す―
             '   (明細入力画面データをクリアするを呼び出す―
             aZzc_NavDsp()
-            If SqlRowBuilder.LocalSettings.bDiaFin = True Then
+            If SqlRowBuilder.LocalSettings.DialogFinished = True Then
                 q0Msg = "データファイルを 移動しました。"
                 q0Ttl = "■ データファイル移動 ■"
                 n0Dmy = MessageBoxHelper.n_MsgBox(1, q0Msg, q0Ttl, 10, True)
@@ -877,7 +877,7 @@ ExitProc:
                 .Text = "未実行"
                 .BackColor = Color.Transparent
             End With
-            .BtnFlt1.Enabled = False
+            .FilterClearButton.Enabled = False
         End With
         If bLod = True Then
             '   フォームの設定をする---              :フォームの設定で明細選択グリッドを設定する)

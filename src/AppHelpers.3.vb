@@ -125,7 +125,7 @@ Partial Module AppHelpers
 
                         aZzc_NavDsp()
                         ' The completion message appears only when bDiaFin is set.
-                        If LocalSettings.bDiaFin Then
+                        If LocalSettings.DialogFinished Then
                             q0Msg = "データファイルを コピーしました。"
                             q0Ttl = "■ データファイルコピー ■"
                             n0Dmy = MessageBoxHelper.n_MsgBox(1, q0Msg, q0Ttl, 10, True)
@@ -172,7 +172,7 @@ L_EXT:
                         ' row count, so no capacity check or server sync happens here.
                         If RunFileOperation("del", o0App.nGrpNow, o0App.nGrpNow, .SourceCount, qIdzA, .SelectedIndexes) Then
                             aZzc_NavDsp()
-                            If LocalSettings.bDiaFin Then
+                            If LocalSettings.DialogFinished Then
                                 q0Msg = "データファイルを 削除しました。"
                                 q0Ttl = "■ データファイル削除 ■"
                                 n0Dmy = MessageBoxHelper.n_MsgBox(1, q0Msg, q0Ttl, 10, True)
@@ -280,7 +280,7 @@ L_EXT:
                         End If
 
                         aZzc_NavDsp()
-                        If LocalSettings.bDiaFin Then
+                        If LocalSettings.DialogFinished Then
                             q0Msg = "データファイルを 移動しました。"
                             q0Ttl = "■ データファイル移動 ■"
                             n0Dmy = MessageBoxHelper.n_MsgBox(1, q0Msg, q0Ttl, 10, True)
@@ -325,7 +325,7 @@ L_EXT:
 
             rFnd = FindState.FindTerm1
 
-            bNoFzy = IniData.bChkFndFzy
+            bNoFzy = IniData.CheckFindFuzzy
             ' For any AaaKind other than "aas" or "aah", nothing is searched, bOne stays False and
             ' the "not found" message is shown.
             Select Case AaaKind
@@ -588,7 +588,7 @@ L_EXT:
 
                     ' Reached only after the server step for the product kind succeeded.
                     o0App.nGrpNow = nGrpNew
-                    CachedAaa1Dialog.LblGrp1.Text = qGrpNew
+                    CachedAaa1Dialog.GroupLabel.Text = qGrpNew
 
                     ' LoadAasSheet receives both the old and the new group number.
                     If Not LoadAasSheet(-1, nGrpOld, o0App.nGrpNow, False) Then GoTo L_EXT
@@ -682,7 +682,7 @@ L_EXT:
                         ' Name arrays are always sized 37, even though only 12 entries are filled
                         ' here.
                         ReDim qRetNmeA(37)
-                        Call a_ClpAryRow(CurrentHeader.qClpDteNme, nClp, qClpAry)
+                        Call a_ClpAryRow(CurrentHeader.ClipboardDateName, nClp, qClpAry)
                         For i = 1 To nClp
                             If i > 12 Then Exit For
                             qRetNmeA(i) = qClpAry(i)
@@ -703,7 +703,7 @@ L_EXT:
                 Select Case nKndGet
                     Case 2, 12, 1245
                         ReDim qRetNmeA(37)
-                        Call a_ClpAryRow(CurrentHeader.qClpNumNme, nClp, qClpAry)
+                        Call a_ClpAryRow(CurrentHeader.ClipboardAmountName, nClp, qClpAry)
                         For i = 1 To nClp
                             If i > 12 Then Exit For
                             qRetNmeA(i) = qClpAry(i)
@@ -713,13 +713,13 @@ L_EXT:
                 Select Case nKndGet
                     Case 45, 1245
                         ReDim nRetKtaA(37)
-                        Call a_ClpAryRow(CurrentHeader.qClpNumKta, nClp, qClpAry)
+                        Call a_ClpAryRow(CurrentHeader.ClipboardAmountKeta, nClp, qClpAry)
                         For i = 1 To nClp
                             If i > 12 Then Exit For
                             nRetKtaA(i) = n_Cchg(qClpAry(i))
                         Next i
                         ReDim bRetCmaA(13)
-                        Call a_ClpAryRow(CurrentHeader.qClpNumCma, nClp, qClpAry)
+                        Call a_ClpAryRow(CurrentHeader.ClipboardAmountComma, nClp, qClpAry)
                         For i = 1 To nClp
                             If i > 12 Then Exit For
                             bRetCmaA(i) = b_Cchg(qClpAry(i))
@@ -739,7 +739,7 @@ L_EXT:
                 Select Case nKndGet
                     Case 2, 12
                         ReDim qRetNmeA(37)
-                        Call a_ClpAryRow(CurrentHeader.qClpChkNme, nClp, qClpAry)
+                        Call a_ClpAryRow(CurrentHeader.ClipboardCheckName, nClp, qClpAry)
                         For i = 1 To nClp
                             If i > 12 Then Exit For
                             qRetNmeA(i) = qClpAry(i)

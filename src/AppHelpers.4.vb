@@ -552,16 +552,16 @@ ExitSub:
 		Dim nValCol As Integer = 0
 		' The fuzzy flag is read once here. ShowQuickSearchItem overwrites it from the chosen
 		' heading.
-		Dim bChkIpf As Boolean = SqlRowBuilder.IniData.bChkIpfFzy
-		Dim nVal As Integer = SqlRowBuilder.LocalSettings.nIpfHed
+		Dim bChkIpf As Boolean = SqlRowBuilder.IniData.CheckInputFuzzy
+		Dim nVal As Integer = SqlRowBuilder.LocalSettings.InputHeader
 		' Only trailing spaces are cut, so input of spaces alone counts as empty.
-		Dim qVal As String = DialogRouter.CachedAas1Dialog.TxtIpf1.Text.TrimEnd
+		Dim qVal As String = DialogRouter.CachedAas1Dialog.QuickSearchTextBox.Text.TrimEnd
 
 		If qVal = "" Then
 			AppState.q0Msg = "一発検索文字がありません。"
 			AppState.q0Ttl = "■ 一発検索 ■"
 			AppState.n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(3, AppState.q0Msg, AppState.q0Ttl, 10, True)
-			DialogRouter.CachedAas1Dialog.TxtIpf1.Focus()
+			DialogRouter.CachedAas1Dialog.QuickSearchTextBox.Focus()
 			Exit Sub
 		End If
 
@@ -596,8 +596,8 @@ ExitSub:
 		End With
 		'MSG
 		If bRetResl = bRESL_TOP Then
-			If SqlRowBuilder.IniData.bChkIpfAab Then
-				Call DialogRouter.CachedAaa1Dialog.aAaa_Aaa("aab")
+			If SqlRowBuilder.IniData.CheckInputAab Then
+				Call DialogRouter.CachedAaa1Dialog.SwitchMode("aab")
 			End If
 		Else
 			AppState.q0Msg = "一発検索文字が見つかりませんでした。" & vbCrLf & vbCrLf _
@@ -618,7 +618,7 @@ ExitSub:
 			With SelectionState
 				.ItemKind = "ipf"
 				.DisplayText = "一発検索項目"
-				.SelectedCount = SqlRowBuilder.LocalSettings.nIpfHed
+				.SelectedCount = SqlRowBuilder.LocalSettings.InputHeader
 				.SourceCount = 60
 				' Only the text, date and amount name lists are offered, joined by CRLF.
 				.ClipText = SqlRowBuilder.CurrentHeader.qClpStrNme & vbCrLf _
@@ -630,7 +630,7 @@ ExitSub:
 				Call DialogRouter.DispatchByCode("sel1")
 
 				If .Entered = True Then
-					SqlRowBuilder.LocalSettings.nIpfHed = .SelectedCount
+					SqlRowBuilder.LocalSettings.InputHeader = .SelectedCount
 				Else
 					' Cancelling leaves nIpfHed, the label, the IME mode and the fuzzy flag
 					' unchanged.
@@ -640,18 +640,18 @@ ExitSub:
 		End If
 		' When bSel is False the dialog is skipped, and only the label, IME mode and fuzzy flag
 		' are refreshed from the stored column.
-		AppState.q0Dmy = GetHeaderInfo(SqlRowBuilder.LocalSettings.nIpfHed, qRetHed, bFzy, 0, False)
+		AppState.q0Dmy = GetHeaderInfo(SqlRowBuilder.LocalSettings.InputHeader, qRetHed, bFzy, 0, False)
 		With DialogRouter.CachedAas1Dialog
 			.QuickSearchLabel.Text = qRetHed
 			If bFzy = True Then
-				.TxtIpf1.ImeMode = System.Windows.Forms.ImeMode.On
+				.QuickSearchTextBox.ImeMode = System.Windows.Forms.ImeMode.On
 			Else
-				.TxtIpf1.ImeMode = System.Windows.Forms.ImeMode.Off
+				.QuickSearchTextBox.ImeMode = System.Windows.Forms.ImeMode.Off
 			End If
 		End With
 		With SqlRowBuilder.IniData
 			' This overwrites the saved fuzzy setting, which FindQuickSearch reads.
-			.bChkIpfFzy = bFzy
+			.CheckInputFuzzy = bFzy
 		End With
 ExitSub:
 	End Sub

@@ -17,7 +17,7 @@ Partial Module AppHelpers
 			Call AppState.a_FolDelMak(o0App.qFolTmp)
 			' The completion notice is shown only when bDiaFin is set. The clearing itself does
 			' not depend on it.
-			If LocalSettings.bDiaFin Then
+			If LocalSettings.DialogFinished Then
 				q0Msg = "ローカルPCの暫定データを クリアしました。"
 				q0Ttl = "■ ローカルクリア ■"
 				n0Dmy = MessageBoxHelper.n_MsgBox(1, q0Msg, q0Ttl, 10, True)
@@ -63,7 +63,7 @@ Partial Module AppHelpers
                         Case 14 : CurrentHeader.HeaderTel = 0
                         ' Link 15 is kept on o1Add rather than CurrentHeader, but it is cleared,
                         ' set and drawn the same way.
-                        Case 15 : o1Add.nHedEle = 0
+                        Case 15 : o1Add.HeaderElement1 = 0
                     End Select
                 Case 2
                     Select Case nLnk
@@ -113,7 +113,7 @@ Partial Module AppHelpers
                             Case 12 : CurrentHeader.HeaderBarcode = nRow
                             Case 13 : CurrentHeader.nHedNot = nRow
                             Case 14 : CurrentHeader.HeaderTel = nRow
-                            Case 15 : o1Add.nHedEle = nRow
+                            Case 15 : o1Add.HeaderElement1 = nRow
                         End Select
                     Case 2
                         Select Case .LinkId
@@ -213,9 +213,9 @@ Partial Module AppHelpers
                     .SetValue(CurrentHeader.HeaderTel - 1, 2, 14)
                     Call GridUtilities.aXss_SetBtn(DialogRouter.CachedAab1Dialog.MainSpread, 4, CurrentHeader.HeaderTel, "電話番号")
                 End If
-                If o1Add.nHedEle <> 0 Then
-                    .SetValue(o1Add.nHedEle - 1, 2, 15)
-                    Call GridUtilities.aXss_SetBtn(DialogRouter.CachedAab1Dialog.MainSpread, 4, o1Add.nHedEle, "電子帳簿保存検索名")
+                If o1Add.HeaderElement1 <> 0 Then
+                    .SetValue(o1Add.HeaderElement1 - 1, 2, 15)
+                    Call GridUtilities.aXss_SetBtn(DialogRouter.CachedAab1Dialog.MainSpread, 4, o1Add.HeaderElement1, "電子帳簿保存検索名")
                 End If
 
                 ' The second group writes into column index 10 and the column 12 buttons. Only
@@ -566,7 +566,7 @@ Partial Module AppHelpers
 			
 			' The stored setting means monochrome, so colour is its inverse.
 			.ShowColor = (Not LocalSettings.bPrvMono)
-			.UseSmartPrint = LocalSettings.bPrvSmt
+			.UseSmartPrint = LocalSettings.PreviewSmooth
             .PrintType = FarPoint.Win.Spread.PrintType.All
         End With
 		
@@ -592,11 +592,11 @@ Partial Module AppHelpers
             .Margin.Bottom = 10
 
             .ShowColor = (Not LocalSettings.bPrvMono)
-            .UseSmartPrint = LocalSettings.bPrvSmt
+            .UseSmartPrint = LocalSettings.PreviewSmooth
             .PrintType = FarPoint.Win.Spread.PrintType.All
         End With
 
-        With DialogRouter.CachedAah1Dialog.XssAah1
+        With DialogRouter.CachedAah1Dialog.MainSpread
             .ActiveSheet.PrintInfo = oPIn
             .PrintSheet(.ActiveSheet) 'OK.
         End With
@@ -619,12 +619,12 @@ Partial Module AppHelpers
             .Margin.Bottom = 10
 
             .ShowColor = (Not LocalSettings.bPrvMono)
-            .UseSmartPrint = LocalSettings.bPrvSmt
+            .UseSmartPrint = LocalSettings.PreviewSmooth
             .PrintType = FarPoint.Win.Spread.PrintType.CellRange
 
             ' The print range is kept 1-based and is converted to zero-based rows here. For
             ' example, range 1 to 500 on 120 rows prints rows 0 to 119.
-            .RowStart = PostcardPrinter.CurrentRange.nStt - 1
+            .RowStart = PostcardPrinter.CurrentRange.StartIndex - 1
             If .RowStart < 0 Then .RowStart = 0
             .RowEnd = PostcardPrinter.CurrentRange.nEnd - 1
             If .RowEnd > nRow - 1 Then .RowEnd = nRow - 1 'OK.

@@ -182,7 +182,7 @@ Partial Module AppHelpers
                 .Text = "条件検索実行中"
                 .BackColor = Color.LightGreen
             End With
-            .BtnFlt1.Enabled = True
+            .FilterClearButton.Enabled = True
 
             ' -1 is passed as the row argument for a fresh search. If the load fails, FlowState
             ' "abt" is set before the main dialog is closed.
@@ -230,7 +230,7 @@ Partial Module AppHelpers
                         End If
 
                         ' The completion message is shown only when bDiaFin is set.
-                        If SqlRowBuilder.LocalSettings.bDiaFin = True Then
+                        If SqlRowBuilder.LocalSettings.DialogFinished = True Then
                             AppState.q0Msg = "電話番号数値化が完了しました。"
                             AppState.q0Ttl = "■ 電話番号数値化 ■"
                             AppState.n0Dmy = MessageBoxHelper.n_MsgBox(1, AppState.q0Msg, AppState.q0Ttl, 10, True)
@@ -412,7 +412,7 @@ Partial Module AppHelpers
                     ' When bPrnChg is set, the printer is switched before printing. It is switched
                     ' back with SelectPrinter(2) only if the first switch succeeded; if the user
                     ' cancels the switch, nothing is printed.
-                    If SqlRowBuilder.LocalSettings.bPrnChg = True Then
+                    If SqlRowBuilder.LocalSettings.PrintChange = True Then
                         b1Dmy = SelectPrinter(1)
                         If b1Dmy = False Then Exit Sub
                     End If
@@ -438,11 +438,11 @@ Partial Module AppHelpers
                         .DefaultPageSettings.Color = Not (SqlRowBuilder.LocalSettings.bPrnMono)
                     End With
 
-                    p1Prn.Copies = PostcardPrinter.CurrentRange.nCpyS
+                    p1Prn.Copies = PostcardPrinter.CurrentRange.CopyCount
 
                     oXpd.Print(p1Prn, True)
 
-                    If SqlRowBuilder.LocalSettings.bPrnChg = True Then
+                    If SqlRowBuilder.LocalSettings.PrintChange = True Then
                         If b1Dmy = True Then b1Dmy = SelectPrinter(2)
                     End If
 
@@ -583,7 +583,7 @@ Finish:
         ' Setting 1 makes a backup due on every check (0 days). Setting 2 and any unlisted value
         ' mean daily. For example, with setting 4, a backup made 6 days ago is not yet due, and
         ' one made 7 days ago is.
-        Select Case SqlRowBuilder.LocalSettings.nCboBak
+        Select Case SqlRowBuilder.LocalSettings.ComboBackup
 
             Case Is = 1
                 n1Day = 0

@@ -189,7 +189,7 @@ zzc_Exit:
             ' On failure the view switches to the list screen first, unless it is already showing.
             If Not StartupModule.AaaKind = "aas" Then
                 If bAas = True Then
-                    Call DialogRouter.CachedAaa1Dialog.aAaa_Aaa("aas")
+                    Call DialogRouter.CachedAaa1Dialog.SwitchMode("aas")
                     AppState.q0Msg = "ファイルエラーのため処理できません。" & vbNewLine & vbNewLine & _
                     "安全のために「一覧選択」画面に移ります。"
                     AppState.q0Ttl = "■ ファイルエラー ■"
@@ -218,14 +218,14 @@ zzc_Exit:
             Call aZzc_Msg(True, "　しばらくお待ちください・・・")
         End If
         With DialogRouter.CachedAas1Dialog
-            Call GridUtilities.aXss_ColWidFil(.ResultSpread, 2, 85, SqlRowBuilder.LocalSettings.qClpAasCW)
+            Call GridUtilities.aXss_ColWidFil(.ResultSpread, 2, 85, SqlRowBuilder.LocalSettings.ClipboardAasWidth)
             ' The loop repeats only after an empty result. An active filter is cleared, or one new
             ' data file is created, and then the sheet is loaded again. A failed load or a refused
             ' or failed creation ends it with False.
             Do
                 If SqlRowBuilder.RunLoadOperation("aas") = True Then
                     If .ResultSpread.ActiveSheet.RowCount > 0 Then
-                        Call GridUtilities.aXss_ColWidFil(.ResultSpread, 1, 85, SqlRowBuilder.LocalSettings.qClpAasCW)
+                        Call GridUtilities.aXss_ColWidFil(.ResultSpread, 1, 85, SqlRowBuilder.LocalSettings.ClipboardAasWidth)
                         ' nRowNow codes: -1 selects the last row. -2 selects the row whose id
                         ' equals IdzNewCopy. 0 selects the row of the id shown in LblIdz1, or the
                         ' current active row if that id is not found. Positive values are used as
@@ -238,7 +238,7 @@ zzc_Exit:
                             ' match and gets row 0.
                             StartupModule.IdzNewCopy = ""
                         ElseIf nRowNow = 0 Then
-                            nRowNow = nZzc_RowIdz(DialogRouter.CachedAaa1Dialog.LblIdz1.Text)
+                            nRowNow = nZzc_RowIdz(DialogRouter.CachedAaa1Dialog.IdLabel.Text)
                             If nRowNow = 0 Then
                                 nRowNow = DialogRouter.CachedAas1Dialog.ResultSpread.ActiveSheet.ActiveRowIndex + 1
                             End If
@@ -250,7 +250,7 @@ zzc_Exit:
                         Exit Do
                     Else
                         'データがない場合
-                        If DialogRouter.CachedAas1Dialog.BtnFlt1.Enabled = True Then  '絞り込みがかかってる場合
+                        If DialogRouter.CachedAas1Dialog.FilterClearButton.Enabled = True Then  '絞り込みがかかってる場合
                             ' The grid is hidden while the message shows and the filter is
                             ' cleared, and shown again afterwards.
                             .ResultSpread.Visible = False
@@ -489,7 +489,7 @@ zzc_Exit:
 
         ' One shared control on the main dialog draws every barcode. CodeType, CheckSumEnabled and
         ' Text stay set from the last call.
-        cdBase = DialogRouter.CachedAaa1Dialog.BcdBcd1
+        cdBase = DialogRouter.CachedAaa1Dialog.Barcode
 
         With cdBase
 
@@ -514,7 +514,7 @@ zzc_Exit:
             End Select
 
             Try
-                .CheckSumEnabled = SqlRowBuilder.IniData.bChkBcdCD
+                .CheckSumEnabled = SqlRowBuilder.IniData.CheckBarcodeCd
             Catch oErr As Exception
             End Try
 
@@ -1085,7 +1085,7 @@ zzc_Exit:
                         SqlRowBuilder.MasterBuffer.Clipboard = .ToString
                     End With
                     If SqlRowBuilder.RunSaveOperation("mas", New SqlRowBuilder.HedStr, Nothing) Then
-                        If SqlRowBuilder.LocalSettings.bDiaFin Then
+                        If SqlRowBuilder.LocalSettings.DialogFinished Then
                             AppState.q0Msg = "マスター登録いたしました。"
                             AppState.q0Ttl = "■ マスター登録 ■"
                             AppState.n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(1, AppState.q0Msg, AppState.q0Ttl, 10, True)

@@ -293,7 +293,7 @@ L0000:
         Dim oSB As New System.Text.StringBuilder
 
         bDio = False
-        With DialogRouter.CachedAah1Dialog.XssAah1.ActiveSheet
+        With DialogRouter.CachedAah1Dialog.MainSpread.ActiveSheet
             ' ヘッダの作成
             If (DialogTransfer.bAddHed = True) Then
                 'ヘッダ行の１列目は必ず書く
@@ -426,7 +426,7 @@ L0000:
 
         '----------------------------------------------------------------------------------------------------
         '行ループ
-        With DialogRouter.CachedAah1Dialog.XssAah1
+        With DialogRouter.CachedAah1Dialog.MainSpread
             .SuspendLayout()
             With .ActiveSheet
                 For nLopH = 1 To nCntR
@@ -481,7 +481,7 @@ L_Ext:
         Dim oSB As New System.Text.StringBuilder
 
         bDio = False
-        With DialogRouter.CachedAas1Dialog.XssAas1.ActiveSheet
+        With DialogRouter.CachedAas1Dialog.ResultSpread.ActiveSheet
             ' ヘッダの作成
             If (DialogTransfer.bAddHed = True) Then
                 'ヘッダ行の１列目は必ず書く
@@ -641,7 +641,7 @@ L_Ext:
 
         ' Only a 16-character ID is searched; any other length returns 0 at once.
         If (qIdz.Length = "1000000000000000".Length) Then
-            With DialogRouter.CachedAas1Dialog.XssAas1.ActiveSheet
+            With DialogRouter.CachedAas1Dialog.ResultSpread.ActiveSheet
                 For nLopR = 0 To .RowCount - 1
                     If (.GetValue(nLopR, nCelIdz) = qIdz) Then
                         ' Returns the 1-based row number of the first match, or 0 when no row

@@ -159,7 +159,7 @@ Partial Module AppHelpers
         Dim qTmp As String = "" '一時フォルダ＆ファイル（リサイズ後のイメージファイル）
         ' This is Static, so the last folder used survives between calls. It starts at
         ' LocalSettings.qFolDio.
-        Static CurrentPath As String = LocalSettings.qFolDio
+        Static CurrentPath As String = LocalSettings.FolderDio
 
         ' The temporary file name is built from the current date and time numbers.
         qTmp = o0App.qFolTmp & CStr(n_Dte("now")) & CStr(n_Tme("now")) & ".png"
@@ -227,7 +227,7 @@ Partial Module AppHelpers
         End With
 
         ' The header keeps its text on the first line and shows the total below it, e.g. "（計：3）".
-        qRet = CurrentHeader.qAahChk & vbCrLf & "（計：" & nRetChkS.ToString & "）"
+        qRet = CurrentHeader.AahCheck & vbCrLf & "（計：" & nRetChkS.ToString & "）"
         aXss_SetHedCol(DialogRouter.CachedAah1Dialog.MainSpread, 1, qRet)
 
     End Sub
@@ -431,8 +431,8 @@ Partial Module AppHelpers
 
             '数値フォーマット設定
             aXss_FmtNum(.MainSpread, 8, o1Max.nAahRowS,
-                              SqlRowBuilder.CurrentHeader.bCmaAahSum, True, True, True,
-                              SqlRowBuilder.CurrentHeader.nKtaAahSum, False, 0, 0, True)
+                              SqlRowBuilder.CurrentHeader.CommaAahTotal, True, True, True,
+                              SqlRowBuilder.CurrentHeader.KetaAahTotal, False, 0, 0, True)
 
             ' The new row's column 8 holds a computed total, so it is locked against entry.
             aXss_CelLok(.MainSpread, 8, nActRow, Nothing)
@@ -505,8 +505,8 @@ Partial Module AppHelpers
 
             '数値フォーマット設定
             aXss_FmtNum(.MainSpread, 8, nNewRow,
-                              SqlRowBuilder.CurrentHeader.bCmaAahSum, True, True, True,
-                              SqlRowBuilder.CurrentHeader.nKtaAahSum, False, 0, 0, True)
+                              SqlRowBuilder.CurrentHeader.CommaAahTotal, True, True, True,
+                              SqlRowBuilder.CurrentHeader.KetaAahTotal, False, 0, 0, True)
 
             aXss_CelLok(.MainSpread, 8, nNewRow, Nothing)
             aXss_CelMve(.MainSpread, nActCol, nNewRow, True, False, False)
@@ -563,8 +563,8 @@ Partial Module AppHelpers
 
             '数値フォーマット設定
             aXss_FmtNum(.MainSpread, 8, nActRow,
-                              SqlRowBuilder.CurrentHeader.bCmaAahSum, True, True, True,
-                              SqlRowBuilder.CurrentHeader.nKtaAahSum, False, 0, 0, True)
+                              SqlRowBuilder.CurrentHeader.CommaAahTotal, True, True, True,
+                              SqlRowBuilder.CurrentHeader.KetaAahTotal, False, 0, 0, True)
 
             aXss_CelLok(.MainSpread, 8, nActRow, Nothing)
             aXss_CelMve(.MainSpread, nActCol, nActRow, True, False, False)

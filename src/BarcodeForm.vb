@@ -210,7 +210,7 @@ Public Class BarcodeForm
         Dim wBcdZip As String = ""
 
 
-        lngFldNo = CurrentHeader.nHedBcd
+        lngFldNo = CurrentHeader.HeaderBarcode
 
         If lngFldNo = 0 Then
 
@@ -229,23 +229,23 @@ Public Class BarcodeForm
 
                 With CachedAab1Dialog
                     aXss_SetTxt(BarcodeSpread, 1, 1, qXss_GetTxt(.MainSpread, 2, lngFldNo))   'バーコードのデータ
-                    wZip = qXss_GetTxt(.MainSpread, 2, CurrentHeader.nHedZipZ1)
+                    wZip = qXss_GetTxt(.MainSpread, 2, CurrentHeader.HeaderZip1)
 
                     ' The address is gathered only when a postal code is present. Address parts
                     ' whose field number is zero are skipped, and the rest are joined with single
                     ' spaces.
                     If wZip <> "" Then  '郵便番号が設定されている場合
 
-                        If CurrentHeader.nHedAdrZ1 <> 0 Then
-                            wAdr = qXss_GetTxt(.MainSpread, 2, CurrentHeader.nHedAdrZ1)
+                        If CurrentHeader.HeaderAddressZ1 <> 0 Then
+                            wAdr = qXss_GetTxt(.MainSpread, 2, CurrentHeader.HeaderAddressZ1)
                         End If
 
-                        If CurrentHeader.nHedAdr2 <> 0 Then
-                            wAdr = wAdr & " " & qXss_GetTxt(.MainSpread, 2, CurrentHeader.nHedAdr2)
+                        If CurrentHeader.HeaderAddress2 <> 0 Then
+                            wAdr = wAdr & " " & qXss_GetTxt(.MainSpread, 2, CurrentHeader.HeaderAddress2)
                         End If
 
-                        If CurrentHeader.nHedAdr3 <> 0 Then
-                            wAdr = wAdr & " " & qXss_GetTxt(.MainSpread, 2, CurrentHeader.nHedAdr3)
+                        If CurrentHeader.HeaderAddress3 <> 0 Then
+                            wAdr = wAdr & " " & qXss_GetTxt(.MainSpread, 2, CurrentHeader.HeaderAddress3)
                         End If
 
                     End If

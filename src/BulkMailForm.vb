@@ -351,7 +351,7 @@ Public Class BulkMailForm
         Dim t_Fil As String = ""
 
         '*** ダイアログ設定 ***
-        If AppState.b_DiaFilOpn(0, SqlRowBuilder.LocalSettings.qFolDio, "", t_Fil, False, "") = True Then
+        If AppState.b_DiaFilOpn(0, SqlRowBuilder.LocalSettings.FolderDio, "", t_Fil, False, "") = True Then
 
             '*** 値設定 ***
             GridUtilities.aXss_SetTxt(RecipientGrid, 1, nRow, t_Fil)
@@ -437,7 +437,7 @@ Public Class BulkMailForm
         If bMly_SndChk() = True Then
 
             '*** メール項目指定チェック ***
-            If SqlRowBuilder.CurrentHeader.nHedMal = 0 Then
+            If SqlRowBuilder.CurrentHeader.HeaderMail = 0 Then
 
                 AppState.q0Msg = "「項目設定」で、メール項目が指定されていません。" & vbCrLf & _
                             vbCrLf & _
@@ -482,12 +482,12 @@ Public Class BulkMailForm
                     Next
 
                     '*** 指定文字設定 ***
-                    If AppHelpers.Features.bSir = True Then
+                    If AppHelpers.Features.SirEnabled = True Then
                         ' Suffixes are filled only when bSir and CheckMailName are both on.
                         ' Otherwise t_SirCop stays Nothing, and VB's & treats that as an empty
                         ' string, so names are written without a suffix.
                         If SqlRowBuilder.IniData.CheckMailName = t_NohUni Then
-                            If SqlRowBuilder.LocalSettings.bSirCop = t_NohUni Then
+                            If SqlRowBuilder.LocalSettings.ReportCopy = t_NohUni Then
                                 For t_CntSir = 1 To 3
                                     Select Case t_CntSir
                                         Case 1
@@ -529,7 +529,7 @@ Public Class BulkMailForm
                             ' The result list column is offset by one from nHedMal, so nHedMal 3
                             ' reads column 4. nHedMal 0 means no mail column is mapped and is
                             ' rejected before this loop.
-                            t_HedAdr = GridUtilities.qXss_GetTxt(.ResultSpread, 1 + SqlRowBuilder.CurrentHeader.nHedMal, t_Prp)
+                            t_HedAdr = GridUtilities.qXss_GetTxt(.ResultSpread, 1 + SqlRowBuilder.CurrentHeader.HeaderMail, t_Prp)
                             ' Rows whose address fails b_MailChk are skipped without any notice,
                             ' so fewer mails can go out than the count shown in the label.
                             If AppState.b_MailChk(t_HedAdr) = True Then
@@ -544,20 +544,20 @@ Public Class BulkMailForm
                                     t_Bdy = vbCrLf & ""
                                     ' A value of 0 means that name field is unmapped. Blank names
                                     ' add no line.
-                                    If SqlRowBuilder.CurrentHeader.nHedNme1 > 0 Then
-                                        t_HedCcc = GridUtilities.qXss_GetTxt(.ResultSpread, 1 + SqlRowBuilder.CurrentHeader.nHedNme1, t_Prp)
+                                    If SqlRowBuilder.CurrentHeader.HeaderName1 > 0 Then
+                                        t_HedCcc = GridUtilities.qXss_GetTxt(.ResultSpread, 1 + SqlRowBuilder.CurrentHeader.HeaderName1, t_Prp)
                                         If t_HedCcc <> "" Then
                                             t_Bdy = t_Bdy & t_HedCcc & t_SirCop(1) & vbCrLf
                                         End If
                                     End If
-                                    If SqlRowBuilder.CurrentHeader.nHedNme2 > 0 Then
-                                        t_HedCcc = GridUtilities.qXss_GetTxt(.ResultSpread, 1 + SqlRowBuilder.CurrentHeader.nHedNme2, t_Prp)
+                                    If SqlRowBuilder.CurrentHeader.HeaderName2 > 0 Then
+                                        t_HedCcc = GridUtilities.qXss_GetTxt(.ResultSpread, 1 + SqlRowBuilder.CurrentHeader.HeaderName2, t_Prp)
                                         If t_HedCcc <> "" Then
                                             t_Bdy = t_Bdy & t_HedCcc & t_SirCop(2) & vbCrLf
                                         End If
                                     End If
-                                    If SqlRowBuilder.CurrentHeader.nHedNme3 > 0 Then
-                                        t_HedCcc = GridUtilities.qXss_GetTxt(.ResultSpread, 1 + SqlRowBuilder.CurrentHeader.nHedNme3, t_Prp)
+                                    If SqlRowBuilder.CurrentHeader.HeaderName3 > 0 Then
+                                        t_HedCcc = GridUtilities.qXss_GetTxt(.ResultSpread, 1 + SqlRowBuilder.CurrentHeader.HeaderName3, t_Prp)
                                         If t_HedCcc <> "" Then
                                             t_Bdy = t_Bdy & t_HedCcc & t_SirCop(3) & vbCrLf
                                         End If
@@ -595,7 +595,7 @@ Again:
                     b2Chg = False
 
                     '*** 送信終了表示 ***
-                    If SqlRowBuilder.LocalSettings.bDiaFin = True Then
+                    If SqlRowBuilder.LocalSettings.DialogFinished = True Then
                         AppState.q0Msg = "メール送信しました。"
                         AppState.q0Ttl = "■ 一発メール ■"
                         AppState.n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(1, AppState.q0Msg, AppState.q0Ttl, 10, True)

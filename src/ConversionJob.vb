@@ -142,7 +142,7 @@ Lp_GrpCNX:
         End If
 
         '/ 年度末到達グループファイル分回す
-        For nGrp = 1 To o1Max.nGrpS
+        For nGrp = 1 To o1Max.GroupLimit
             ' Group numbers are padded to three digits by keeping the last three characters: 7
             ' gives "0007", then "007", so the file is kob5x007.mdb.
             qGrp = q_StrRit("000" + nGrp.ToString, 3, 0)
@@ -279,7 +279,7 @@ Lp_GrpCNX:
         End If
 
         '/ 年度末到達グループファイル分回す
-        For nGrp = 1 To o1Max.nGrpS
+        For nGrp = 1 To o1Max.GroupLimit
             qGrp = q_StrRit("000" + nGrp.ToString, 3, 0)
             qPthFil = q_AddYen(o0App.qFolTmp) + "kob6x" + qGrp + ".mdb"
 
@@ -345,8 +345,8 @@ Lp_GrpCNX:
         Call aZzv_Grp(qPthFil, o0App.qFolDatE, nRetCntO, nRetCntX)
 
         '/ その他のファイルは、チェックして、コピー
-        For nGrp = -1 To o1Max.nGrpS
-            ' Index -1 is the template kob7xtpl.mdb and index 0 is kob7x000.mdb; 1 to o1Max.nGrpS
+        For nGrp = -1 To o1Max.GroupLimit
+            ' Index -1 is the template kob7xtpl.mdb and index 0 is kob7x000.mdb; 1 to o1Max.GroupLimit
             ' are the group files. Each copy counts on its own. Unlike versions 5 and 6, a source
             ' group file that does not exist counts as a failure.
             If nGrp = -1 Then
@@ -392,7 +392,7 @@ iZzv_Cnv7Mdb:
         Call aZzv_Grp(qPthFil, o0App.qFolDatE, nRetCntO, nRetCntX)
 
         '/ その他のファイルは、チェックして、コピー
-        For nGrp = -1 To o1Max.nGrpS
+        For nGrp = -1 To o1Max.GroupLimit
             If nGrp = -1 Then
                 qPthFil = q_AddYen(o0App.qFolTmp) + "kob7xtpl.mdb"
             Else
@@ -1696,7 +1696,7 @@ Err_bZzv_CnvAaxNew:
         Call aZzv_Grp(qPthFil, o0App.qFolDatE, nRetCntO, nRetCntX)
 
         '/ その他のファイルは、チェックして、コピー
-        For nGrp = -1 To o1Max.nGrpS
+        For nGrp = -1 To o1Max.GroupLimit
             If nGrp = -1 Then
                 qPthFil = q_AddYen(qFolOld) + "kob7xtpl.mdb"
             Else
@@ -1841,7 +1841,7 @@ eZzv_Kob7Exp:
         Dim qGrx As String = ""
         Dim qPthFil As String = ""
         Dim qSql As String = ""
-        ' The group count is fixed at 30 here, independent of the o1Max.nGrpS used by the copy
+        ' The group count is fixed at 30 here, independent of the o1Max.GroupLimit used by the copy
         ' loops.
         Dim nAaxV7 As Integer = 30
 

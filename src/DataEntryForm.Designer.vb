@@ -371,7 +371,7 @@ Partial Class DataEntryForm
         Me.MainSpread.BorderStyle = System.Windows.Forms.BorderStyle.None
         Me.MainSpread.HorizontalScrollBarPolicy = FarPoint.Win.Spread.ScrollBarPolicy.AsNeeded
         Me.MainSpread.Location = New System.Drawing.Point(150, 0)
-        Me.MainSpread.Name = "MainSpread"
+        Me.MainSpread.Name = "XssAab1"
         Me.MainSpread.Sheets.AddRange(New FarPoint.Win.Spread.SheetView() {Me.XssAab1_Sheet1})
         Me.MainSpread.Size = New System.Drawing.Size(965, 766)
         Me.MainSpread.TabIndex = 165
@@ -705,7 +705,7 @@ Partial Class DataEntryForm
         Me.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
-        Me.Name = "DataEntryForm"
+        Me.Name = "aab1"
         Me.Text = "aao1"
         Me.HiddenPanel.ResumeLayout(False)
         Me.HiddenPanel.PerformLayout()

@@ -8,7 +8,7 @@ Public Class DataEntryForm
     Private Sub DataEntryForm_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
         ' Called with 2 here and with 1 in aAab_Prp, over the same 13 columns and the same stored
         ' setting.
-        aXss_ColWidFil(MainSpread, 2, 13, SqlRowBuilder.LocalSettings.qClpAabCW)
+        aXss_ColWidFil(MainSpread, 2, 13, SqlRowBuilder.LocalSettings.ClipboardAabWidth)
     End Sub
 
     Private Sub DataEntryForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
@@ -220,14 +220,14 @@ Public Class DataEntryForm
                 .Rows(i - 1).Visible = Features.bZipAdr
             Next
             'メールラー
-            .Rows(10).Visible = Features.bMal
-            .Rows(11).Visible = Features.bMlx
-            .Rows(12).Visible = Features.bBrw
+            .Rows(10).Visible = Features.MailEnabled
+            .Rows(11).Visible = Features.MlxEnabled
+            .Rows(12).Visible = Features.Browse
             'その他
             .Rows(16).Visible = o1Max.nImgS >= 1
             .Rows(17).Visible = o1Max.nPdfS >= 1
             .Rows(18).Visible = Features.bMap
-            .Rows(19).Visible = Features.bBcd
+            .Rows(19).Visible = Features.Barcode
         End With
     End Sub
 
@@ -289,7 +289,7 @@ Public Class DataEntryForm
             aXss_Clr(LeftSpread, 1, 21, Color.Ivory, Color.MidnightBlue)
         End With
         'fpSpread1 Handler
-        aXss_ColWidFil(MainSpread, 1, 13, SqlRowBuilder.LocalSettings.qClpAabCW)
+        aXss_ColWidFil(MainSpread, 1, 13, SqlRowBuilder.LocalSettings.ClipboardAabWidth)
         ' aAab_Edi runs after this in Load, so in "lit" mode its hiding of columns 2 and 10 wins
         ' over this developer display.
         If b_Dev() Then

@@ -220,12 +220,12 @@ Module DialogRouter
         ' The follow-up is chosen only after the preview dialog has closed, by reading the value
         ' left in CurrentRange. Any value other than those listed ends the flow with no further
         ' dialog.
-        Select Case PostcardPrinter.CurrentRange.nKndFlw
+        Select Case PostcardPrinter.CurrentRange.FlowKind
             Case 11 : Call DispatchByCode("pri1")
-            ' nCpyS must be set to 1 before dispatching, so the next dialog already sees one copy
+            ' CopyCount must be set to 1 before dispatching, so the next dialog already sees one copy
             ' when it opens.
-            Case 12 : PostcardPrinter.CurrentRange.nCpyS = 1 : Call DispatchByCode("prv1")
-            Case 13 : PostcardPrinter.CurrentRange.nCpyS = 1 : Call DispatchByCode("pri1")
+            Case 12 : PostcardPrinter.CurrentRange.CopyCount = 1 : Call DispatchByCode("prv1")
+            Case 13 : PostcardPrinter.CurrentRange.CopyCount = 1 : Call DispatchByCode("pri1")
             ' Negative values skip printing entirely and produce sheet output instead.
             Case -1 : Call AppHelpers.PreviewSearchSheet()
             Case -2 : Call AppHelpers.PreviewAddressSheet()

@@ -891,7 +891,7 @@ Err_Prc:
         q_Dte = (Now.Year - 1).ToString & "/01/01"        '前年の1月1日
 
         '電子帳簿保存フォルダー（定数値）
-        Call aXss_SetTxt(CriteriaSpread, 1, 1, LocalSettings.qFolEle)
+        Call aXss_SetTxt(CriteriaSpread, 1, 1, LocalSettings.FolderElement)
         Call aXss_SetTxt(CriteriaSpread, 1, 2, q_Dte)
         Call aXss_SetCboStr(CriteriaSpread, 1, 5, "＜指定なし＞")
         Call aXss_SetCboStr(CriteriaSpread, 1, 7, "通常ファイル")

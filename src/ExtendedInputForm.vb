@@ -18,7 +18,7 @@ Public Class ExtendedInputForm
         If nRtn = -1 Then aXpd_SetDat()                                             '登録
         If nRtn = 0 Then e.Cancel = True : Exit Sub Else b2Chg = False              '登録確認(処理中断)／フラグ降ろす
         '２．カラム幅保存
-        aXss_ColWidFil(InputSpread, 2, 8, SqlRowBuilder.LocalSettings.qClpXpdCW)
+        aXss_ColWidFil(InputSpread, 2, 8, SqlRowBuilder.LocalSettings.ClipboardExpandWidth)
     End Sub
 
     Private Sub ExtendedInputForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -97,12 +97,12 @@ Public Class ExtendedInputForm
         With InputSpread
             .Dock = DockStyle.Fill
             ' This replaces the 30 rows set in the designer.
-            .ActiveSheet.RowCount = o1Max.nXpdS
+            .ActiveSheet.RowCount = o1Max.XpdLimit
             aXss_Clr(InputSpread, 1, -1, Color.White, Color.FromArgb(32, 48, 32))
             aXss_FmtDte(InputSpread, 6, -1, True, True)
             aXss_FmtChk(InputSpread, 8, -1, True)
             aXss_RowAlternation(InputSpread, EditColor1, EditColor2)                '縞々
-            aXss_ColWidFil(InputSpread, 1, 8, SqlRowBuilder.LocalSettings.qClpXpdCW) 'カラム幅復元
+            aXss_ColWidFil(InputSpread, 1, 8, SqlRowBuilder.LocalSettings.ClipboardExpandWidth) 'カラム幅復元
         End With
     End Sub
 

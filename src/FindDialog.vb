@@ -70,7 +70,7 @@ Public Class FindDialog
             End With
             ' The fuzzy choice is saved only when a search starts; cancelling discards a changed
             ' checkbox.
-            SqlRowBuilder.IniData.bChkFndFzy = FuzzyCheckBox.Checked
+            SqlRowBuilder.IniData.CheckFindFuzzy = FuzzyCheckBox.Checked
 
             '***************************************************
             '//終了
@@ -99,13 +99,13 @@ Public Class FindDialog
             End With
             ' The box starts with the latest term.
             .Text = AppHelpers.FindState.FindTerm1
-            Select Case SqlRowBuilder.IniData.bChkFndIme
+            Select Case SqlRowBuilder.IniData.CheckFindIme
                 Case True : .ImeMode = ImeMode.On
                 Case Else : .ImeMode = ImeMode.Off
             End Select
         End With
 
-        FuzzyCheckBox.Checked = SqlRowBuilder.IniData.bChkFndFzy
+        FuzzyCheckBox.Checked = SqlRowBuilder.IniData.CheckFindFuzzy
     End Sub
 #End Region
 End Class

@@ -64,7 +64,7 @@ Public Class GroupFileCountForm
         Dim n1Grp As Integer = 0
         Dim qDat As String = ""
         ' Indexed by group number 1 to nGrpS, so index 0 is never used.
-        Dim nFilA(o1Max.nGrpS + 1) As Integer
+        Dim nFilA(o1Max.GroupLimit + 1) As Integer
 
         '----------------------------------------------
         '　厳密に調べるかどうか？問い合わせる
@@ -90,7 +90,7 @@ Public Class GroupFileCountForm
         '　このPCのオリジナルダウンロード
         '-------------------------------
         Select Case o0App.nKndPrd
-            Case enmKndPrd.enmSKY   'スカイ製品の場合
+            Case AppState.eKndPrd.ePrd2   'スカイ製品の場合
                 If bGrj_Dtl1Sky(n1Grp, qDat) = False Then GoTo L_END
             Case Else
                 If bGrj_Dtl1Evr(n1Grp, qDat) = False Then GoTo L_END
@@ -102,7 +102,7 @@ Public Class GroupFileCountForm
         b0Dmy = RunDataArrayOperation("grg", nFilA)
         b0Dmy = RunDataArrayOperation("grs", nFilA)
         Select Case o0App.nKndPrd
-            Case enmKndPrd.enmSKY   'スカイ製品の場合
+            Case AppState.eKndPrd.ePrd2   'スカイ製品の場合
                 ' Only the .grx files rebuilt in the temp folder are uploaded or copied back,
                 ' after both passes have finished.
                 If bGrj_Dtl2Sky(nFilA, n1Grp, qDat) = False Then GoTo L_END
@@ -117,7 +117,7 @@ Public Class GroupFileCountForm
         '-------------------------
         '　メッセージ
         '-------------------------
-        If LocalSettings.bDiaFin = True Then
+        If LocalSettings.DialogFinished = True Then
             q0Msg = "厳密調査いたしました。"
             q0Ttl = "■ 厳密調査 ■"
             n0Dmy = MessageBoxHelper.n_MsgBox(1, q0Msg,
@@ -139,7 +139,7 @@ L_END:
         ' Per-group ceiling shown after each count. The total ceiling is this limit times the
         ' group count, so 1000 rows and 12 groups give 12000.
         q1To_n1 = "/" & q_NumFmt(True, True, 10, 0, o1Max.nAasRowS)
-        q1To_n2 = "／" & q_NumFmt(True, True, 10, 0, o1Max.nAasRowS * o1Max.nGrpS)
+        q1To_n2 = "／" & q_NumFmt(True, True, 10, 0, o1Max.nAasRowS * o1Max.GroupLimit)
 
         '-------------------------------------
         '　スプレッドへの設定
@@ -150,7 +150,7 @@ L_END:
 
             With .ActiveSheet
                 ' Groups are 1-based and sheet rows are 0-based, so group n is written to row n-1.
-                For n1Grp = 1 To o1Max.nGrpS
+                For n1Grp = 1 To o1Max.GroupLimit
                     qDat = q_NumFmt(True, True, 10, 0, nFilA(n1Grp)) & q1To_n1 & "　"
                     .SetValue(n1Grp - 1, 1, qDat)
                     ' A count of -1 marks a failed read. It is shown as 未取得 and left out of the
@@ -221,7 +221,7 @@ L_END:
         Me.MinimumSize = New Size(z2FrmMinWid, z2FrmMinHei)
         ' More than 10 groups would need scrolling at the designer height, so the form opens
         ' taller.
-        If o1Max.nGrpS > 10 Then
+        If o1Max.GroupLimit > 10 Then
             Me.Height = 780
         End If
     End Sub
@@ -247,7 +247,7 @@ L_END:
 
         qFtpDir = o0SksA(o0App.nSvrNbr).qFtpSkyDat &
             o0App.qNbx & "/"
-        For n1Grp = 1 To o1Max.nGrpS
+        For n1Grp = 1 To o1Max.GroupLimit
             q1Fil = GetFileName("bas", n1Grp)
             ' Groups with no file name have nothing to fetch and are skipped.
             If q1Fil = "" Then Continue For
@@ -292,7 +292,7 @@ L_END:
 
         qFtpDir = o0SksA(o0App.nSvrNbr).qFtpSkyDat &
             o0App.qNbx & "/"
-        For n1Grp = 1 To o1Max.nGrpS
+        For n1Grp = 1 To o1Max.GroupLimit
             q1Fil = GetFileName("grx", n1Grp)
             If q1Fil = "" Then Continue For
 
@@ -325,7 +325,7 @@ L_END:
         Dim q1To_n1 As String           '(1:Max)
         Dim q1To_n2 As String           '(1/Max)
         q1To_n1 = "/" & q_NumFmt(True, True, 10, 0, o1Max.nAasRowS)
-        q1To_n2 = "／" & q_NumFmt(True, True, 10, 0, o1Max.nAasRowS * o1Max.nGrpS)
+        q1To_n2 = "／" & q_NumFmt(True, True, 10, 0, o1Max.nAasRowS * o1Max.GroupLimit)
 
         Dim nGrxRec(o1Max.nAasRowS + 1) As Integer
 
@@ -333,7 +333,7 @@ L_END:
         '　グループファイル情報の取得(grx)
         '-------------------------------
         Select Case o0App.nKndPrd
-            Case enmKndPrd.enmSKY   'スカイ製品の場合
+            Case AppState.eKndPrd.ePrd2   'スカイ製品の場合
                 If bGrj_SkyGrx() = False Then GoTo L_END
                 qAasFil = o0App.qFolTmp
             Case Else
@@ -350,9 +350,9 @@ L_END:
 
             With .ActiveSheet
                 ' Replaces the designer's 10 rows with one row per group.
-                .RowCount = o1Max.nGrpS
+                .RowCount = o1Max.GroupLimit
 
-                For n1Grp = 1 To o1Max.nGrpS
+                For n1Grp = 1 To o1Max.GroupLimit
                     .SetValue(n1Grp - 1, 0, q0GrpA(n1Grp))  'グループ名
                     ' Counts for the open group come from the rows already loaded in the open
                     ' dialog, not from the grx data.
@@ -363,7 +363,7 @@ L_END:
                         'すでに開いている工程の表示データ数を
                         'データ数とする
                         '------------------------------------
-                        n1Rec = DialogRouter.CachedAas1Dialog.XssAas1.ActiveSheet.RowCount
+                        n1Rec = DialogRouter.CachedAas1Dialog.ResultSpread.ActiveSheet.RowCount
                     Else    '普通のグループ
                         n1Rec = nGrxRec(n1Grp)
                     End If
@@ -413,7 +413,7 @@ L_END:
         '----------------------------------------------
         'ダウンロード (grx)
         '----------------------------------------------
-        For n1Grp = 1 To o1Max.nGrpS
+        For n1Grp = 1 To o1Max.GroupLimit
             qFil = GetFileName("grx", n1Grp)
 
             With o0SksA(o0App.nSvrNbr)

@@ -95,7 +95,7 @@ Public Class GroupNameForm
             .Dock = DockStyle.Fill
             ' There is one row per group. Grid row i-1 holds q0GrpA(i), so with nGrpS = 20, row 0
             ' maps to q0GrpA(1) and row 19 maps to q0GrpA(20).
-            Me.GroupSpread.ActiveSheet.RowCount = AppHelpers.o1Max.nGrpS
+            Me.GroupSpread.ActiveSheet.RowCount = AppHelpers.o1Max.GroupLimit
         End With
         GridUtilities.aXss_FmtTxt(GroupSpread, 1, -1, True, 60, False, "", False, False)
         GridUtilities.aXss_RowAlternation(GroupSpread, StartupModule.EditColor1, StartupModule.EditColor2)
@@ -104,7 +104,7 @@ Public Class GroupNameForm
         Me.MinimumSize = New Size(z2FrmMinWid, z2FrmMinHei)
         ' The designer sheet has 10 rows. Beyond that the form grows to 95% of n1Scr, so with
         ' n1Scr = 1000 the height is 950.
-        If AppHelpers.o1Max.nGrpS > 10 Then
+        If AppHelpers.o1Max.GroupLimit > 10 Then
             Me.Height = n1Scr * 0.95
         End If
     End Sub
@@ -119,7 +119,7 @@ Public Class GroupNameForm
         With Me.GroupSpread
             .SuspendLayout()
             With .ActiveSheet
-                For i = 1 To AppHelpers.o1Max.nGrpS
+                For i = 1 To AppHelpers.o1Max.GroupLimit
                     .SetText(i - 1, 0, AppState.q0GrpA(i))
                 Next
             End With
@@ -137,7 +137,7 @@ Public Class GroupNameForm
         With Me.GroupSpread
             .SuspendLayout()
             With .ActiveSheet
-                For i = 1 To AppHelpers.o1Max.nGrpS
+                For i = 1 To AppHelpers.o1Max.GroupLimit
                     AppState.q0GrpA(i) = CStr(.GetValue(i - 1, 0))
                 Next
             End With
@@ -165,7 +165,7 @@ Public Class GroupNameForm
             End With
             b2Chg = False
             ' The confirmation box appears only when bDiaFin is set.
-            If SqlRowBuilder.LocalSettings.bDiaFin Then
+            If SqlRowBuilder.LocalSettings.DialogFinished Then
                 AppState.q0Msg = "保存しました。" : AppState.q0Ttl = "■ グループ名編集保存 ■"
                 AppState.n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(1, AppState.q0Msg, AppState.q0Ttl, 10, True)
             End If

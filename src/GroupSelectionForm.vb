@@ -91,7 +91,7 @@ Public Class GroupSelectionForm
         MinimumSize = New Size(z2FrmMinWid, z2FrmMinHei)
 
         'グループの数が多過ぎないように
-        If AppHelpers.o1Max.nGrpS > 10 Then
+        If AppHelpers.o1Max.GroupLimit > 10 Then
             ' The window only grows when there are more than ten groups.
             Me.Height = 780
         End If
@@ -113,9 +113,9 @@ Public Class GroupSelectionForm
 
                 With .ActiveSheet
                     'スプレッドの行数
-                    .RowCount = AppHelpers.o1Max.nGrpS
+                    .RowCount = AppHelpers.o1Max.GroupLimit
 
-                    For nL1 = 1 To AppHelpers.o1Max.nGrpS
+                    For nL1 = 1 To AppHelpers.o1Max.GroupLimit
                         ' Row nL1 - 1 holds group nL1; aSel_Ent relies on this one-row offset.
                         .SetValue(nL1 - 1, 0, AppState.q0GrpA(nL1))
                     Next

@@ -153,7 +153,7 @@ Public Class ImageForm
 
   Private Sub aImg_ImgSet(ByVal nCol As Integer)
     ' Static keeps the folder of the last chosen file for the next dialog on this form.
-    Static qFolDio As String = LocalSettings.qFolDio
+    Static qFolDio As String = LocalSettings.FolderDio
     Dim qFilImg As String = ""
     Dim qFil1 As String = ""
     Dim qFol2 As String = ""

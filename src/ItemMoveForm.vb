@@ -209,7 +209,7 @@ Public Class ItemMoveForm
 
 
         '-- 使用中チェック --
-        For nCnfNoNow = 1 To AppHelpers.o1Max.nGrpS
+        For nCnfNoNow = 1 To AppHelpers.o1Max.GroupLimit
 
             Cursor = Cursors.WaitCursor
 

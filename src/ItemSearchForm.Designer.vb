@@ -438,7 +438,7 @@ Partial Class ItemSearchForm
         Me.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
-        Me.Name = "ItemSearchForm"
+        Me.Name = "aas1"
         Me.TopPanel.ResumeLayout(False)
         Me.FilterGroup.ResumeLayout(False)
         Me.BarcodeGroup.ResumeLayout(False)

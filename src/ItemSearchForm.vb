@@ -8,7 +8,7 @@ Public Class ItemSearchForm
     ''' </summary>
     Private Sub ItemSearchForm_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
         '■■■画面の終了
-        GridUtilities.aXss_ColWidFil(ResultSpread, 2, 85, SqlRowBuilder.LocalSettings.qClpAasCW) '列幅の保存
+        GridUtilities.aXss_ColWidFil(ResultSpread, 2, 85, SqlRowBuilder.LocalSettings.ClipboardAasWidth) '列幅の保存
     End Sub
 
     Private Sub ItemSearchForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -84,7 +84,7 @@ Public Class ItemSearchForm
     ''' together.
     ''' </summary>
     Private Sub ResultSpread_CellDoubleClick(sender As Object, e As FarPoint.Win.Spread.CellClickEventArgs) Handles ResultSpread.CellDoubleClick
-        DialogRouter.CachedAaa1Dialog.aAaa_Aaa("")
+        DialogRouter.CachedAaa1Dialog.SwitchMode("")
     End Sub
 
     ''' <summary>
@@ -96,7 +96,7 @@ Public Class ItemSearchForm
 
     Private Sub ResultSpread_KeyDown(sender As Object, e As KeyEventArgs) Handles ResultSpread.KeyDown
         If e.KeyCode = Keys.Enter Then
-            DialogRouter.CachedAaa1Dialog.aAaa_Aaa("") 'A1業務へ
+            DialogRouter.CachedAaa1Dialog.SwitchMode("") 'A1業務へ
         End If
     End Sub
 
@@ -121,9 +121,9 @@ Public Class ItemSearchForm
     ''' </summary>
     Private Sub UpdateControlStates()
         '■■■画面の編集
-        GroupChangeButton.Enabled = AppHelpers.o1Max.nGrpS > 1 And AppState.o0App.bOfflin = False 'グループの変更(ClickEventへ)
-        QuickSearchGroup.Visible = AppHelpers.Features.bIpf '一発検索(TextChangedEventへ)
-        BarcodeGroup.Visible = AppHelpers.Features.bBcd 'BarCode(TextChangedEventへ)
+        GroupChangeButton.Enabled = AppHelpers.o1Max.GroupLimit > 1 And AppState.o0App.bOfflin = False 'グループの変更(ClickEventへ)
+        QuickSearchGroup.Visible = AppHelpers.Features.IpfEnabled '一発検索(TextChangedEventへ)
+        BarcodeGroup.Visible = AppHelpers.Features.Barcode 'BarCode(TextChangedEventへ)
     End Sub
 
     Private Sub InitializeScreen()
@@ -137,8 +137,8 @@ Public Class ItemSearchForm
         ' designer's fixed size.
         ResultSpread.Dock = DockStyle.Fill
         GridUtilities.aXss_RowAlternation(ResultSpread, Color.WhiteSmoke, Color.MintCream)
-        GroupChangeButton.Enabled = AppHelpers.o1Max.nGrpS > 1 '一覧(G)初期項目のグループ(ClickEventへ)
-        GridUtilities.aXss_ColWidFil(ResultSpread, 1, 85, SqlRowBuilder.LocalSettings.qClpAasCW) '列幅の設定
+        GroupChangeButton.Enabled = AppHelpers.o1Max.GroupLimit > 1 '一覧(G)初期項目のグループ(ClickEventへ)
+        GridUtilities.aXss_ColWidFil(ResultSpread, 1, 85, SqlRowBuilder.LocalSettings.ClipboardAasWidth) '列幅の設定
     End Sub
 #End Region
 

@@ -62,7 +62,7 @@ Public Class LinkForm
         With AppHelpers.CurrentLink
             Select Case .Kind
                 Case 1
-                    If AppHelpers.Features.bPro = False Then
+                    If AppHelpers.Features.ProEnabled = False Then
                         With LinkSpreadFirst.ActiveSheet
                             ' Without Pro, rows 12 and 13 are hidden rather than removed, so the
                             ' rows below keep their indexes and LinkId values.

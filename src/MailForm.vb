@@ -280,7 +280,7 @@ Public Class MailForm
         AppState.a_TolTip(HelpButton, "表示しているウインドウのヘルプを表示します", 500, 5000)
 
         'ボタン使用可制御
-        ServiceSendButton.Enabled = AppHelpers.Features.bSx0
+        ServiceSendButton.Enabled = AppHelpers.Features.Sx0Enabled
 
         '初期化
         Call GridUtilities.aXss_Ini(MailSpread, 1, True, True, True, False, False, False, False, True, True)
@@ -338,7 +338,7 @@ Public Class MailForm
         q2Fil = ""
 
         ' Cancelling the dialog leaves the attachment cell unchanged.
-        If AppState.b_DiaFilOpn(0, SqlRowBuilder.LocalSettings.qFolDio, "", q2Fil, False, "") = True Then
+        If AppState.b_DiaFilOpn(0, SqlRowBuilder.LocalSettings.FolderDio, "", q2Fil, False, "") = True Then
 
             Call GridUtilities.aXss_SetTxt(MailSpread, 1, nRow, q2Fil)
 
@@ -359,10 +359,10 @@ Public Class MailForm
         Dim q2Arr(4) As String
 
         'メールアドレス、名前1～3を取得
-        q2Mal = GridUtilities.qXss_GetTxt(DialogRouter.CachedAab1Dialog.MainSpread, 2, SqlRowBuilder.CurrentHeader.nHedMal)      'メールアドレス
-        q2Arr(1) = GridUtilities.qXss_GetTxt(DialogRouter.CachedAab1Dialog.MainSpread, 2, SqlRowBuilder.CurrentHeader.nHedNme1)   '名前1
-        q2Arr(2) = GridUtilities.qXss_GetTxt(DialogRouter.CachedAab1Dialog.MainSpread, 2, SqlRowBuilder.CurrentHeader.nHedNme2)   '名前2
-        q2Arr(3) = GridUtilities.qXss_GetTxt(DialogRouter.CachedAab1Dialog.MainSpread, 2, SqlRowBuilder.CurrentHeader.nHedNme3)   '名前3
+        q2Mal = GridUtilities.qXss_GetTxt(DialogRouter.CachedAab1Dialog.MainSpread, 2, SqlRowBuilder.CurrentHeader.HeaderMail)      'メールアドレス
+        q2Arr(1) = GridUtilities.qXss_GetTxt(DialogRouter.CachedAab1Dialog.MainSpread, 2, SqlRowBuilder.CurrentHeader.HeaderName1)   '名前1
+        q2Arr(2) = GridUtilities.qXss_GetTxt(DialogRouter.CachedAab1Dialog.MainSpread, 2, SqlRowBuilder.CurrentHeader.HeaderName2)   '名前2
+        q2Arr(3) = GridUtilities.qXss_GetTxt(DialogRouter.CachedAab1Dialog.MainSpread, 2, SqlRowBuilder.CurrentHeader.HeaderName3)   '名前3
 
         With MailSpread
 
@@ -372,37 +372,37 @@ Public Class MailForm
             Call GridUtilities.aXss_SetClp(MailSpread, 1, 1, 1, 1, q2Mal, False, True)
 
             '差出人
-            Call GridUtilities.aXss_SetTxt(MailSpread, 1, 7, SqlRowBuilder.IniData.qMlxMal)
+            Call GridUtilities.aXss_SetTxt(MailSpread, 1, 7, SqlRowBuilder.IniData.MailAddress)
             '差出人名
-            Call GridUtilities.aXss_SetTxt(MailSpread, 1, 8, SqlRowBuilder.IniData.qMlxNme)
+            Call GridUtilities.aXss_SetTxt(MailSpread, 1, 8, SqlRowBuilder.IniData.MailName)
             '件名
-            Call GridUtilities.aXss_SetTxt(MailSpread, 1, 9, SqlRowBuilder.IniData.qMlxTtl)
+            Call GridUtilities.aXss_SetTxt(MailSpread, 1, 9, SqlRowBuilder.IniData.MailTitle)
 
             '============================================================================
             'SMTPサーバー
-            Call GridUtilities.aXss_SetTxt(MailSpread, 1, 11, SqlRowBuilder.IniData.qMlxSmtp)
+            Call GridUtilities.aXss_SetTxt(MailSpread, 1, 11, SqlRowBuilder.IniData.MailSmtp)
             'SMTP-PORT番号
             Call GridUtilities.aXss_SetTxt(MailSpread, 1, 12, SqlRowBuilder.IniData.qMlxPort)
             '認証用ユーザー名（アカウント名）
-            Call GridUtilities.aXss_SetTxt(MailSpread, 1, 13, SqlRowBuilder.IniData.qMlxUsr)
+            Call GridUtilities.aXss_SetTxt(MailSpread, 1, 13, SqlRowBuilder.IniData.MailUser)
             '認証用パスワード
-            Call GridUtilities.aXss_SetTxt(MailSpread, 1, 14, SqlRowBuilder.IniData.qMlxPwd)
+            Call GridUtilities.aXss_SetTxt(MailSpread, 1, 14, SqlRowBuilder.IniData.MailPassword)
             '============================================================================
             '差出人Bcc
-            Call GridUtilities.aXss_SetChk(MailSpread, 1, 15, SqlRowBuilder.IniData.bChkMlxBcc)
+            Call GridUtilities.aXss_SetChk(MailSpread, 1, 15, SqlRowBuilder.IniData.CheckMailBcc)
 
             .ResumeLayout()
 
         End With
 
         '本文：名前適用
-        If SqlRowBuilder.IniData.bChkMlxNme = True Then
+        If SqlRowBuilder.IniData.CheckMailName = True Then
 
             ' When Features.bSir is False, no greeting is built even with bChkMlxNme set, so the
             ' body is just the template.
-            If AppHelpers.Features.bSir = True Then
+            If AppHelpers.Features.SirEnabled = True Then
 
-                If SqlRowBuilder.LocalSettings.bSirCop = True Then
+                If SqlRowBuilder.LocalSettings.ReportCopy = True Then
 
                     '法人（親展）
                     For n2i = 1 To 3
@@ -413,11 +413,11 @@ Public Class MailForm
 
                             Select Case n2i
                                 Case 1
-                                    q2Bdy &= q2Arr(n2i) & SqlRowBuilder.IniData.qSirCop1 & vbCrLf
+                                    q2Bdy &= q2Arr(n2i) & SqlRowBuilder.IniData.ReportCopy1 & vbCrLf
                                 Case 2
-                                    q2Bdy &= q2Arr(n2i) & SqlRowBuilder.IniData.qSirCop2 & vbCrLf
+                                    q2Bdy &= q2Arr(n2i) & SqlRowBuilder.IniData.ReportCopy2 & vbCrLf
                                 Case 3
-                                    q2Bdy &= q2Arr(n2i) & SqlRowBuilder.IniData.qSirCop3 & vbCrLf
+                                    q2Bdy &= q2Arr(n2i) & SqlRowBuilder.IniData.ReportCopy3 & vbCrLf
                             End Select
 
                         End If
@@ -433,11 +433,11 @@ Public Class MailForm
 
                             Select Case n2i
                                 Case 1
-                                    q2Bdy &= q2Arr(n2i) & SqlRowBuilder.IniData.qSirPer1 & vbCrLf
+                                    q2Bdy &= q2Arr(n2i) & SqlRowBuilder.IniData.ReportPeriod1 & vbCrLf
                                 Case 2
-                                    q2Bdy &= q2Arr(n2i) & SqlRowBuilder.IniData.qSirPer2 & vbCrLf
+                                    q2Bdy &= q2Arr(n2i) & SqlRowBuilder.IniData.ReportPeriod2 & vbCrLf
                                 Case 3
-                                    q2Bdy &= q2Arr(n2i) & SqlRowBuilder.IniData.qSirPer3 & vbCrLf
+                                    q2Bdy &= q2Arr(n2i) & SqlRowBuilder.IniData.ReportPeriod3 & vbCrLf
                             End Select
 
                         End If
@@ -452,12 +452,12 @@ Public Class MailForm
             ' greeting was written. With names "A", "", "C" in the personal branch, the body is A
             ' & qSirPer1, C & qSirPer3, an empty line, then qMlxBdy.
             If q2Bdy <> "" Then q2Bdy &= vbCrLf
-            BodyTextBox.Text = q2Bdy & SqlRowBuilder.IniData.qMlxBdy
+            BodyTextBox.Text = q2Bdy & SqlRowBuilder.IniData.MailBody
 
         Else
 
             '本文
-            BodyTextBox.Text = SqlRowBuilder.IniData.qMlxBdy
+            BodyTextBox.Text = SqlRowBuilder.IniData.MailBody
 
         End If
 
@@ -593,7 +593,7 @@ Retry:
             ' not ask about discarding changes.
             b2Chg = False
 
-            If SqlRowBuilder.LocalSettings.bDiaFin = True Then
+            If SqlRowBuilder.LocalSettings.DialogFinished = True Then
                 AppState.q0Msg = "メール送信しました。"
                 AppState.q0Ttl = "■ 独自メーラー ■"
                 AppState.n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(1, AppState.q0Msg, AppState.q0Ttl, 10, True)

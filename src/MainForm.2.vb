@@ -78,7 +78,7 @@ Partial Public Class MainForm
         PrintPreviewButton.Enabled = bChg                                          'プレビュー有効
         ExportPdfButton.Visible = False                                         'PDF保存非表示
         ' Batch printing needs more than one group and an online session.
-        GroupButton.Enabled = bChg And (o1Max.nGrpS > 1) And Not o0App.bOfflin  '一括印刷有効
+        GroupButton.Enabled = bChg And (o1Max.GroupLimit > 1) And Not o0App.bOfflin  '一括印刷有効
         RxgRecB.Enabled = bChg                                          '　削除取消有効
         FileComboBox.SelectedIndex = 0                                       '　複数変更有効
 
@@ -88,8 +88,8 @@ Partial Public Class MainForm
             FileMoveButton.Enabled = False                                     'D種類別一括更新無効
             FileComboBox.Enabled = False                                     '　複数変更無効
         End If
-        TemplateButton.Enabled = bChg And Features.bTpl                           'テンプレート新規有効
-        SaveTemplateButton.Enabled = Not bChg And Features.bTpl                       'テンプレート保存有効
+        TemplateButton.Enabled = bChg And Features.TemplateEnabled                           'テンプレート新規有効
+        SaveTemplateButton.Enabled = Not bChg And Features.TemplateEnabled                       'テンプレート保存有効
         DesignButton.Enabled = bChg                                          'デザイン変更有効
         IncreaseIndentButton.Enabled = bAah1                                         '表示定義有効
         DecreaseIndentButton.Enabled = bAah1                                         '場所定義と移動有効
@@ -119,11 +119,11 @@ Partial Public Class MainForm
         Call SetRibbonItemEnabled("fol", Nothing, DeleteFolderButton, Nothing, bChg)        'フォルダ出力有効
 
         With o0App
-            BackupButton.Enabled = bChg And Features.bCldBak And (.nKndPrd = 1) And Not .bOfflin       'クラウドバックアップ
-            ElementButton.Enabled = Features.bEleMng
+            BackupButton.Enabled = bChg And Features.ClipboardBackup And (.nKndPrd = 1) And Not .bOfflin       'クラウドバックアップ
+            ElementButton.Enabled = Features.ElectronicManage
 
             SortButton.Enabled = Not bAab1
-            UngroupButton.Enabled = bChg And (o1Max.nGrpS > 1) And Not o0App.bOfflin                '一括印刷指定
+            UngroupButton.Enabled = bChg And (o1Max.GroupLimit > 1) And Not o0App.bOfflin                '一括印刷指定
             Call SetRibbonItemEnabled("skd", Nothing, SkipButton, Nothing, bChg)        'お知らせ制御
             Call SetRibbonItemEnabled("skd", Nothing, SkipSecondButton, Nothing, bChg)        'お知らせ制御
             ImportSheetButton.Enabled = bAab1                                 '　画像指定/登録
@@ -403,7 +403,7 @@ Partial Public Class MainForm
 
                 ' Either an active conditional search or an active notice filter counts as a
                 ' filter in progress. Declining to clear it cancels the new record.
-                If SearchState.qSql <> "" Then                        '条件検索
+                If SearchState.SqlText <> "" Then                        '条件検索
                     bSchNow = True
                 End If
                 If ScheduleState.SqlText <> "" Then                        'お知らせ
@@ -421,7 +421,7 @@ Partial Public Class MainForm
                                 .Text = "未実行"
                                 .BackColor = Color.Transparent
                             End With
-                            .BtnFlt1.Enabled = False
+                            .FilterClearButton.Enabled = False
                         End With
                     Else
                         Exit Sub
@@ -454,7 +454,7 @@ Partial Public Class MainForm
         If LoadAaxSheet(False) = True Then               'ファイル読込（一覧シート呼出）
             ' The list sheet is reloaded only when bPrnStb is set. If LoadAaxSheet fails, nothing
             ' is printed.
-            If LocalSettings.bPrnStb = True Then                        '前回が一覧選択の場合
+            If LocalSettings.PrintStandby = True Then                        '前回が一覧選択の場合
                 If LoadAasSheet(0, 0, 0, False) = False Then
                     FlowState = "abt"
                     CachedAaa1Dialog.Close()
@@ -576,7 +576,7 @@ Partial Public Class MainForm
         End Select
 
         '（条件検索）が実行されていたら、一度解除してからでないとお知らせは実行できない
-        If SearchState.qSql <> "" Then
+        If SearchState.SqlText <> "" Then
             cSql00 = "「条件検索」が実行されています。" & vbCrLf & vbCrLf _
                       & "「条件検索」を解除して、"
         End If
@@ -597,7 +597,7 @@ Partial Public Class MainForm
                 .Text = cSkd & "お知らせ実行中"
                 .BackColor = Color.LightGreen
             End With
-            .BtnFlt1.Enabled = True
+            .FilterClearButton.Enabled = True
         End With
 
         With ScheduleState
@@ -700,7 +700,7 @@ Partial Public Class MainForm
                 If bZzf_New("tpl") = False Then Exit Sub
                 ' The completion message appears only when bDiaFin is set, while the list reload
                 ' always runs.
-                If LocalSettings.bDiaFin Then
+                If LocalSettings.DialogFinished Then
                     q0Msg = "テンプレート新規作成いたしました。"
                     q0Ttl = "■ テンプレート新規 ■"
                     n0Dmy = MessageBoxHelper.n_MsgBox(1, q0Msg, q0Ttl, 10, True)

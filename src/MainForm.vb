@@ -9,7 +9,7 @@ Partial Public Class MainForm
 
         ' An empty list leaves nothing to show in the entry or history views, so the switch is
         ' refused and the current view stays as it is.
-        If DialogRouter.CachedAas1Dialog.XssAas1.ActiveSheet.RowCount = 0 Then
+        If DialogRouter.CachedAas1Dialog.ResultSpread.ActiveSheet.RowCount = 0 Then
             q0Msg = "処理する行がありません。" & vbCrLf & vbCrLf &
                     "行を新規作成するか、条件検索実行中の場合は それを解除してください。"
             q0Ttl = "■ 行非存在 ■"
@@ -24,7 +24,7 @@ Partial Public Class MainForm
         ' unchanged and is not checked.
         Select Case qKnd
             Case ""
-                Select Case IniData.nCboSttAax
+                Select Case IniData.ComboStartAax
                     Case 2
                         qNxt = "aah"
                     Case Else
@@ -37,7 +37,7 @@ Partial Public Class MainForm
         Call UpdateModeControls(qNxt)
     End Sub
 
-    Private Sub aaa1_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub aaa1_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         '* 変更中のときは終了を止める--------------------------------------------------------------
         If ConfirmSaveChanges() = False Then
             ' ConfirmSaveChanges returning False keeps the form open, and aAaa_SetDat is then
@@ -53,7 +53,7 @@ Partial Public Class MainForm
     ''' This acts on key release, and the modifier flags come from the same event. A shortcut
     ''' therefore fires once per release, however long the key was held.
     ''' </summary>
-    Private Sub aaa1_KeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub aaa1_KeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
         Dim bShf As Boolean = False
         Dim bCtl As Boolean = False
         Dim bAlt As Boolean = False
@@ -90,7 +90,7 @@ Partial Public Class MainForm
                 Case Keys.F2
                     ' Group change needs list-selection mode, more than one group (nGrpS > 1)
                     ' and an online session. All three must hold.
-                    If AaaKind = "aas" And o1Max.nGrpS > 1 And o0App.bOfflin = False Then
+                    If AaaKind = "aas" And o1Max.GroupLimit > 1 And o0App.bOfflin = False Then
                         Call ChangeGroup()              'グループ選択
                     End If
 
@@ -126,12 +126,12 @@ Partial Public Class MainForm
                     End If
 
                 Case Keys.I
-                    If bCtl = True AndAlso Features.bSkd = True AndAlso AaaKind = "aas" Then
+                    If bCtl = True AndAlso Features.ScheduleEnabled = True AndAlso AaaKind = "aas" Then
                         Call RunScheduledNotice(1)
                     End If
 
                 Case Keys.J
-                    If bCtl = True AndAlso Features.bSkd = True AndAlso AaaKind = "aas" Then
+                    If bCtl = True AndAlso Features.ScheduleEnabled = True AndAlso AaaKind = "aas" Then
                         Call RunScheduledNotice(2)
                     End If
 
@@ -188,7 +188,7 @@ Partial Public Class MainForm
         End With
     End Sub
 
-    Private Sub aaa1_Load(sender As Object, e As EventArgs)
+    Private Sub aaa1_Load(sender As Object, e As EventArgs) Handles Me.Load
         '* 非表示の場合の処理（初期非表示　他）---------------------------------------------------
         Call a_FrmHid(Me, True)
         '* 開始時処理（デーブル範囲設定／初期値設定）---------------------------------------------
@@ -198,7 +198,7 @@ Partial Public Class MainForm
     End Sub
 
 #Region "開始時処理"
-    Private Sub aaa1_Shown(sender As Object, e As EventArgs)
+    Private Sub aaa1_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Dim bRet As Boolean = False
 
         '*表示 Last更新 事務所　選択１０件リスト
@@ -230,7 +230,7 @@ Partial Public Class MainForm
             End If
         End With
         '* 開始時処理 連続処理（ 一覧データロード ）-----------------------------------------------
-        DialogRouter.CachedAas1Dialog.XssAas1.ActiveSheet.RowCount = 0
+        DialogRouter.CachedAas1Dialog.ResultSpread.ActiveSheet.RowCount = 0
         ' The group passed here is the one shown in GroupLabel, so the label and the loaded
         ' rows agree.
         bRet = LoadAasSheet(-1, 0, o0App.nGrpNow, True)
@@ -258,7 +258,7 @@ Partial Public Class MainForm
     '     クリック イベント
     '--------------------------------------------------------------------------------------------------
     '　一覧選択
-    Private Sub RxbAasA_Click(sender As Object, e As EventArgs) Handles RxbAasA.Click
+    Private Sub RxbAasA_Click(sender As Object, e As EventArgs) Handles SaveAsButton.Click
         '一覧選択　未変更の場合の処理
         If ConfirmSaveChanges() = True Then
             ' Only the return to list selection asks ConfirmSaveChanges. The switches to "aab"
@@ -267,45 +267,45 @@ Partial Public Class MainForm
         End If
     End Sub
     '　一覧表示
-    Private Sub RxbAabA_Click(sender As Object, e As EventArgs) Handles RxbAabA.Click
+    Private Sub RxbAabA_Click(sender As Object, e As EventArgs) Handles OpenButton.Click
         '一覧表示
         Call DialogRouter.CachedAaa1Dialog.SwitchMode("aab")
     End Sub
     '　履歴表示
-    Private Sub RxbAahA_Click(sender As Object, e As EventArgs) Handles RxbAahA.Click
+    Private Sub RxbAahA_Click(sender As Object, e As EventArgs) Handles SaveButton.Click
         '　履歴表示
         Call DialogRouter.CachedAaa1Dialog.SwitchMode("aah")
     End Sub
     'ファイル：保存
-    Private Sub RxbSveB_Click(sender As Object, e As EventArgs) Handles RxbSveB.Click
+    Private Sub RxbSveB_Click(sender As Object, e As EventArgs) Handles SaveButton2.Click
         Call SaveRecords()
     End Sub
     'ファイル：印刷
-    Private Sub RxbPrnB_Click(sender As Object, e As EventArgs) Handles RxbPrnB.Click
+    Private Sub RxbPrnB_Click(sender As Object, e As EventArgs) Handles PrintButton.Click
         Call PrintRecords(11)              '印刷
     End Sub
     'ファイル：プレビュー
-    Private Sub RxbPrvB_Click(sender As Object, e As EventArgs) Handles RxbPrvB.Click
+    Private Sub RxbPrvB_Click(sender As Object, e As EventArgs) Handles PrintPreviewButton.Click
         Call PrintRecords(12)              'プレビュー
     End Sub
     'グループ選択
-    Private Sub RxbGrpB_Click(sender As Object, e As EventArgs) Handles RxbGrpB.Click
+    Private Sub RxbGrpB_Click(sender As Object, e As EventArgs) Handles GroupButton.Click
         Call ChangeGroup()              'グループ選択
     End Sub
     '新規作成
-    Private Sub RxbNewB_Click(sender As Object, e As EventArgs) Handles RxbNewB.Click
+    Private Sub RxbNewB_Click(sender As Object, e As EventArgs) Handles NewButton.Click
         Call CreateNewRecord()
     End Sub
     'フォルダー：コピー
-    Private Sub RxbFcpB_Click(sender As Object, e As EventArgs) Handles RxbFcpB.Click
+    Private Sub RxbFcpB_Click(sender As Object, e As EventArgs) Handles FileCopyButton.Click
         Call CopyDataFile()
     End Sub
     'フォルダー：移動
-    Private Sub RxbFmvB_Click(sender As Object, e As EventArgs) Handles RxbFmvB.Click
+    Private Sub RxbFmvB_Click(sender As Object, e As EventArgs) Handles FileMoveButton.Click
         Call MoveDataFile()
     End Sub
     'フォルダー：削除
-    Private Sub RxbFdlB_Click(sender As Object, e As EventArgs) Handles RxbFdlB.Click
+    Private Sub RxbFdlB_Click(sender As Object, e As EventArgs) Handles FileDeleteButton.Click
         Call aZzc_FilDel()
     End Sub
     'フィルター
@@ -315,7 +315,7 @@ Partial Public Class MainForm
         Call RunFileListCommand(FileComboBox.Text)         '２．一覧フィルター
     End Sub
     'テンプレート新規作成
-    Private Sub RxbTpnB_Click(sender As Object, e As EventArgs) Handles RxbTpnB.Click
+    Private Sub RxbTpnB_Click(sender As Object, e As EventArgs) Handles TemplateButton.Click
         Call RunTemplateCommand("new")                '新規テンプレート作成
     End Sub
     'テンプレート保存
@@ -324,7 +324,7 @@ Partial Public Class MainForm
     End Sub
 
     '一覧　エクスポート（空白を正常文字として脱字文字変換）
-    Private Sub RxbDesB_Click(sender As Object, e As EventArgs) Handles RxbDesB.Click
+    Private Sub RxbDesB_Click(sender As Object, e As EventArgs) Handles DesignButton.Click
         ' 36 text + 12 date + 12 number + 12 check = 72 columns, plus history or update date
         ' when requested. The output is tab-separated with no quoting.
         q0Msg = "「一覧選択」エクスポートは、文字36列分／日付12列分／数値12列分／" &
@@ -340,7 +340,7 @@ Partial Public Class MainForm
         Call RunTransfer(12)
     End Sub
     '履歴　インポート（数値以外に記号があるとNGﾃﾞｰﾀ）---------------------------------------
-    Private Sub RxbDihB_Click(sender As Object, e As EventArgs) Handles RxbDihB.Click
+    Private Sub RxbDihB_Click(sender As Object, e As EventArgs) Handles IncreaseIndentButton.Click
         ' 1 check + 1 date + 4 text + 1 number = 7 columns per imported history row. Rows past
         ' the history limit, and rows with bad data, are skipped.
         q0Msg = "「履歴入力」インポートは、チェック／日付／文字4列分／数値のデータの合計7列分をインポートします。" & vbNewLine &
@@ -354,7 +354,7 @@ Partial Public Class MainForm
         Call RunTransfer(21)
     End Sub
     '履歴　エクスポート
-    Private Sub RxbDehB_Click(sender As Object, e As EventArgs) Handles RxbDehB.Click
+    Private Sub RxbDehB_Click(sender As Object, e As EventArgs) Handles DecreaseIndentButton.Click
         ' Export adds the cumulative number to the 7 import columns, giving 8 columns. The
         ' import therefore cannot read back the export's last column as-is.
         q0Msg = "「履歴入力」エクスポートは、チェック／日付／文字4列分／数値／累積数値のデータの合計8列分を" &
@@ -367,23 +367,23 @@ Partial Public Class MainForm
         Call RunTransfer(22)
     End Sub
     '検索順　<
-    Private Sub RxbFndB_Click(sender As Object, e As EventArgs) Handles RxbFndB.Click
+    Private Sub RxbFndB_Click(sender As Object, e As EventArgs) Handles FindButton.Click
         Call FindText(True)          '項目検索<
     End Sub
     '検索順　>
-    Private Sub RxbFneB_Click(sender As Object, e As EventArgs) Handles RxbFneB.Click
+    Private Sub RxbFneB_Click(sender As Object, e As EventArgs) Handles FindNextButton.Click
         Call FindText(False)         '項目検索>
     End Sub
     '一覧　選択 絞り込み
-    Private Sub RxbSchF_Click(sender As Object, e As EventArgs) Handles RxbSchF.Click
+    Private Sub RxbSchF_Click(sender As Object, e As EventArgs) Handles SearchButton.Click
         Call DialogRouter.DispatchByCode("sch1")
     End Sub
     '一覧　選択　一括変更
-    Private Sub RxbChgF_Click(sender As Object, e As EventArgs) Handles RxbChgF.Click
+    Private Sub RxbChgF_Click(sender As Object, e As EventArgs) Handles ChangeFileButton.Click
         Call DialogRouter.DispatchByCode("chg1")         '一括変更
     End Sub
     '郵便	事務所　郵便番号１－７桁　変換
-    Private Sub RxbZz1F_Click(sender As Object, e As EventArgs) Handles RxbZz1F.Click
+    Private Sub RxbZz1F_Click(sender As Object, e As EventArgs) Handles ZipAllButton.Click
         ' Focus goes to the ribbon and then back to the spread before converting, so the
         ' conversion starts with the spread focused.
         Me.MainRibbon.Focus()
@@ -393,75 +393,75 @@ Partial Public Class MainForm
         Call aZzc_ZipAdr(1, 1)      '郵便番号変換 １行１郵便番号
     End Sub
     '郵便	事務所　住所１－７桁　変換
-    Private Sub RxbZa1F_Click(sender As Object, e As EventArgs) Handles RxbZa1F.Click
+    Private Sub RxbZa1F_Click(sender As Object, e As EventArgs) Handles ZipAddButton.Click
         Me.MainRibbon.Focus()
         Call DialogRouter.CachedAab1Dialog.MainSpread.Focus()
         Call aZzc_ZipAdr(1, 2)      '住所変換 １行１郵便番号
     End Sub
 
     '郵便　１－７桁　変換
-    Private Sub RxbZz2F_Click(sender As Object, e As EventArgs) Handles RxbZz2F.Click
+    Private Sub RxbZz2F_Click(sender As Object, e As EventArgs) Handles FindButton2.Click
         Me.MainRibbon.Focus()
         Call DialogRouter.CachedAab1Dialog.MainSpread.Focus()
         Call aZzc_ZipAdr(2, 1)      '郵便番号変換
     End Sub
     '住所　１－７桁　変換
-    Private Sub RxbZa2F_Click(sender As Object, e As EventArgs) Handles RxbZa2F.Click
+    Private Sub RxbZa2F_Click(sender As Object, e As EventArgs) Handles FindNextButton2.Click
         Me.MainRibbon.Focus()
         Call DialogRouter.CachedAab1Dialog.MainSpread.Focus()
         Call aZzc_ZipAdr(2, 2)      '住所変換
     End Sub
     '郵便　個別入力　メール送信
-    Private Sub RxbMalF_Click(sender As Object, e As EventArgs) Handles RxbMalF.Click
+    Private Sub RxbMalF_Click(sender As Object, e As EventArgs) Handles MailButton.Click
         Call OpenMailer()
     End Sub
     '郵便　事務所入力　メール送信
-    Private Sub RxbMlxF_Click(sender As Object, e As EventArgs) Handles RxbMlxF.Click
+    Private Sub RxbMlxF_Click(sender As Object, e As EventArgs) Handles MailExportButton.Click
         Call OpenCustomMailer()
     End Sub
     '郵便　ＨＰ参照
-    Private Sub RxbBrwF_Click(sender As Object, e As EventArgs) Handles RxbBrwF.Click
+    Private Sub RxbBrwF_Click(sender As Object, e As EventArgs) Handles BrowseButton.Click
         Call OpenUrlInBrowser()
     End Sub
     '郵便　月別表参照
-    Private Sub RxbMlyF_Click(sender As Object, e As EventArgs) Handles RxbMlyF.Click
+    Private Sub RxbMlyF_Click(sender As Object, e As EventArgs) Handles ShareFileButton.Click
         Call DialogRouter.DispatchByCode("mly1")       '事務所月別一覧
     End Sub
     '一覧　作成メニュー／選択
-    Private Sub RxbMscM_Click(sender As Object, e As EventArgs) Handles RxbMscM.Click
+    Private Sub RxbMscM_Click(sender As Object, e As EventArgs) Handles MiscButton.Click
         Call RunMasterFunction(1)          '一覧作成　選択
     End Sub
     '一覧　作成メニュー／連続
-    Private Sub RxbMsrM_Click(sender As Object, e As EventArgs) Handles RxbMsrM.Click
+    Private Sub RxbMsrM_Click(sender As Object, e As EventArgs) Handles MiscRestoreButton.Click
         Call RunMasterFunction(2)          '一覧作成　連続
     End Sub
     '一覧　作成メニュー／一括
-    Private Sub RxbMseM_Click(sender As Object, e As EventArgs) Handles RxbMseM.Click
+    Private Sub RxbMseM_Click(sender As Object, e As EventArgs) Handles MiscSendButton.Click
         Call RunMasterFunction(3)          '一覧作成　一括
     End Sub
     '事務所一覧　一括処理メニュー／ＨＰ参照（ファイル管理名）を含む文字参照
-    Private Sub RxbOboM_Click(sender As Object, e As EventArgs) Handles RxbOboM.Click
+    Private Sub RxbOboM_Click(sender As Object, e As EventArgs) Handles OpenMediaButton.Click
         Call DialogRouter.DispatchByCode("obo1")     '事務所一覧　一括処理
     End Sub
 
     '英数字ファイル登録
-    Private Sub RxbExtM_Click(sender As Object, e As EventArgs) Handles RxbExtM.Click
+    Private Sub RxbExtM_Click(sender As Object, e As EventArgs) Handles ExtractMediaButton.Click
         Call DialogRouter.DispatchByCode("xpd1")          '英数字ファイル登録(エクスプローラー選択)
     End Sub
     '　　イメージ登録
-    Private Sub RxbImgM_Click(sender As Object, e As EventArgs) Handles RxbImgM.Click
+    Private Sub RxbImgM_Click(sender As Object, e As EventArgs) Handles ExportImageButton.Click
         Call DialogRouter.DispatchByCode("img1")       'イメージファイル登録
     End Sub
     '　　ＰＤＦ登録
-    Private Sub RxbPdfM_Click(sender As Object, e As EventArgs) Handles RxbPdfM.Click
+    Private Sub RxbPdfM_Click(sender As Object, e As EventArgs) Handles ExportPdfButton2.Click
         Call DialogRouter.DispatchByCode("pdf1")       'PDFファイル登録
     End Sub
     '　　フォルダー：全件Dir取得
-    Private Sub RxbFolA_Click(sender As Object, e As EventArgs) Handles RxbFolA.Click
+    Private Sub RxbFolA_Click(sender As Object, e As EventArgs) Handles AddFolderButton.Click
         Call OpenFolder(Me, 1)       '項目指定　領域選択　該当フォルダ作成⇒フォルダ選択
     End Sub
     '　　フォルダー：指定Dir展開
-    Private Sub RxbFolD_Click(sender As Object, e As EventArgs) Handles RxbFolD.Click
+    Private Sub RxbFolD_Click(sender As Object, e As EventArgs) Handles DeleteFolderButton.Click
         Call OpenFolder(Me, 2)       '項目指定　領域選択　該当フォルダ作成⇒フォルダ選択
     End Sub
     '　　バックアプ（クラウドバックアップ／ミラーリング）
@@ -479,23 +479,23 @@ Partial Public Class MainForm
             Case Else
                 ' With nHedEle = 0 no field is mapped, and ElectronicFindName keeps whatever
                 ' value it held before.
-                If o1Add.nHedEle <> 0 Then                                      '該当フィールドの時
+                If o1Add.HeaderElement1 <> 0 Then                                      '該当フィールドの時
                     ' The phone number is read from spread row 2 at the mapped header column.
-                    ElectronicFindName = qXss_GetTxt(DialogRouter.CachedAab1Dialog.MainSpread, 2, o1Add.nHedEle)                                        '電話番号
+                    ElectronicFindName = qXss_GetTxt(DialogRouter.CachedAab1Dialog.MainSpread, 2, o1Add.HeaderElement1)                                        '電話番号
                 End If
         End Select
         Call DialogRouter.DispatchByCode("ele1")
     End Sub
     '　　一覧　ソート／グループメニュー
-    Private Sub RxbSrtD_Click(sender As Object, e As EventArgs) Handles RxbSrtD.Click
+    Private Sub RxbSrtD_Click(sender As Object, e As EventArgs) Handles SortButton.Click
         Call DialogRouter.DispatchByCode("srt1")         'ソート／グループ
     End Sub
     '　　一覧　絞込メニュー
-    Private Sub RxbGrpD_Click(sender As Object, e As EventArgs) Handles RxbGrpD.Click
+    Private Sub RxbGrpD_Click(sender As Object, e As EventArgs) Handles UngroupButton.Click
         Call DialogRouter.DispatchByCode("grj1")
     End Sub
     '　　一覧　絞込メニュー／スマート検索
-    Private Sub RxbSk1D_Click(sender As Object, e As EventArgs) Handles RxbSk1D.Click
+    Private Sub RxbSk1D_Click(sender As Object, e As EventArgs) Handles SkipButton.Click
         ' Same call as Ctrl+I, but without the schedule-feature and mode checks.
         Call RunScheduledNotice(1)
     End Sub
@@ -504,15 +504,15 @@ Partial Public Class MainForm
         Call RunScheduledNotice(2)
     End Sub
     '　　イメージセット
-    Private Sub RxbImsD_Click(sender As Object, e As EventArgs) Handles RxbImsD.Click
+    Private Sub RxbImsD_Click(sender As Object, e As EventArgs) Handles ImportSheetButton.Click
         Call aZzc_AabImgSet()
     End Sub
     '　　イメージクリア
-    Private Sub RxbImcD_Click(sender As Object, e As EventArgs) Handles RxbImcD.Click
+    Private Sub RxbImcD_Click(sender As Object, e As EventArgs) Handles ImportCsvButton.Click
         Call aZzc_AabImgCls()
     End Sub
     '　　イメージ表示
-    Private Sub RxbImdD_Click(sender As Object, e As EventArgs) Handles RxbImdD.Click
+    Private Sub RxbImdD_Click(sender As Object, e As EventArgs) Handles ImportDataButton.Click
         Call aZzc_AabImgDsp()
     End Sub
     '　　地図
@@ -520,87 +520,87 @@ Partial Public Class MainForm
         Call aZzc_Map()
     End Sub
     '　　バーコード
-    Private Sub RxbBcdD_Click_1(sender As Object, e As EventArgs) Handles RxbBcdD.Click
+    Private Sub RxbBcdD_Click_1(sender As Object, e As EventArgs) Handles BarcodeDataButton.Click
         Call DialogRouter.DispatchByCode("bcd1")
     End Sub
     '　  一覧　行番号移動
-    Private Sub RxbMv1D_Click(sender As Object, e As EventArgs) Handles RxbMv1D.Click
+    Private Sub RxbMv1D_Click(sender As Object, e As EventArgs) Handles MoveButton1.Click
         ' Navigator codes 11, 12, 13, 21, 22 and 23 are shared with the BtnNav buttons, so
         ' both routes move the same way.
         Call aZzc_NavMov(11)        'ナビゲーター　移動
     End Sub
 
-    Private Sub RxbMv2D_Click(sender As Object, e As EventArgs) Handles RxbMv2D.Click
+    Private Sub RxbMv2D_Click(sender As Object, e As EventArgs) Handles MoveButton2.Click
         Call aZzc_NavMov(12)        'ナビゲーター　移動
     End Sub
 
-    Private Sub RxbMv3D_Click(sender As Object, e As EventArgs) Handles RxbMv3D.Click
+    Private Sub RxbMv3D_Click(sender As Object, e As EventArgs) Handles MoveButton3.Click
         Call aZzc_NavMov(13)        'ナビゲーター　移動
     End Sub
 
-    Private Sub RxbMv4D_Click(sender As Object, e As EventArgs) Handles RxbMv4D.Click
+    Private Sub RxbMv4D_Click(sender As Object, e As EventArgs) Handles MoveButton4.Click
         Call aZzc_NavMov(21)        'ナビゲーター　移動
     End Sub
 
-    Private Sub RxbMv5D_Click(sender As Object, e As EventArgs) Handles RxbMv5D.Click
+    Private Sub RxbMv5D_Click(sender As Object, e As EventArgs) Handles MoveButton5.Click
         Call aZzc_NavMov(22)        'ナビゲーター　移動
     End Sub
 
-    Private Sub RxbMv6D_Click(sender As Object, e As EventArgs) Handles RxbMv6D.Click
+    Private Sub RxbMv6D_Click(sender As Object, e As EventArgs) Handles MoveButton6.Click
         Call aZzc_NavMov(23)        'ナビゲーター　移動
     End Sub
 
     '    キー項目／行操作
 
-    Private Sub RxbInoR1_Click(sender As Object, e As EventArgs) Handles RxbInoR1.Click
+    Private Sub RxbInoR1_Click(sender As Object, e As EventArgs) Handles InsertButton.Click
         ' Row commands are selected by three-letter code: ins, cut, cpy, upp, dwn, pst and
         ' del.
         Call ExecuteRowCommand("ins")
     End Sub
 
-    Private Sub RxbCutR_Click(sender As Object, e As EventArgs) Handles RxbCutR.Click
+    Private Sub RxbCutR_Click(sender As Object, e As EventArgs) Handles CutButton2.Click
         Call ExecuteRowCommand("cut")
     End Sub
 
-    Private Sub RxbCpyR_Click(sender As Object, e As EventArgs) Handles RxbCpyR.Click
+    Private Sub RxbCpyR_Click(sender As Object, e As EventArgs) Handles CopyButton2.Click
         Call ExecuteRowCommand("cpy")
     End Sub
 
-    Private Sub RxbUppR_Click(sender As Object, e As EventArgs) Handles RxbUppR.Click
+    Private Sub RxbUppR_Click(sender As Object, e As EventArgs) Handles MoveUpButton.Click
         Call ExecuteRowCommand("upp")
     End Sub
 
-    Private Sub RxbDwnR_Click(sender As Object, e As EventArgs) Handles RxbDwnR.Click
+    Private Sub RxbDwnR_Click(sender As Object, e As EventArgs) Handles MoveDownButton.Click
         Call ExecuteRowCommand("dwn")
     End Sub
 
-    Private Sub RxbPstR_Click(sender As Object, e As EventArgs) Handles RxbPstR.Click
+    Private Sub RxbPstR_Click(sender As Object, e As EventArgs) Handles PasteButton2.Click
         Call ExecuteRowCommand("pst")
     End Sub
 
-    Private Sub RxbDelR_Click(sender As Object, e As EventArgs) Handles RxbDelR.Click
+    Private Sub RxbDelR_Click(sender As Object, e As EventArgs) Handles DeleteButton.Click
         Call ExecuteRowCommand("del")
     End Sub
 
-    Private Sub RxbRlsR_Click(sender As Object, e As EventArgs) Handles RxbRlsR.Click
+    Private Sub RxbRlsR_Click(sender As Object, e As EventArgs) Handles ReleaseButton.Click
         Call MoveToNextHistoryRow()
     End Sub
 
     '    設定　オプション
 
-    Private Sub RxbIniS_Click(sender As Object, e As EventArgs) Handles RxbIniS.Click
+    Private Sub RxbIniS_Click(sender As Object, e As EventArgs) Handles InitializeButton.Click
         Call DialogRouter.DispatchByCode("ini1")
     End Sub
 
-    Private Sub RxbPrsS_Click(sender As Object, e As EventArgs) Handles RxbPrsS.Click
+    Private Sub RxbPrsS_Click(sender As Object, e As EventArgs) Handles PresetsButton.Click
         Call DialogRouter.DispatchByCode("prs1")
     End Sub
 
-    Private Sub RxbHedS_Click(sender As Object, e As EventArgs) Handles RxbHedS.Click
+    Private Sub RxbHedS_Click(sender As Object, e As EventArgs) Handles HeaderSettingsButton.Click
         Call DialogRouter.DispatchByCode("hed1")
     End Sub
 
-    Private Sub RxbMvhS_Click(sender As Object, e As EventArgs) Handles RxbMvhS.Click
+    Private Sub RxbMvhS_Click(sender As Object, e As EventArgs) Handles MoveSheetButton.Click
         '一覧名対応　サンプルデーター保留フォーム
         Call DialogRouter.DispatchByCode("mvh1")
 
@@ -611,44 +611,44 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub RxbMvmS_Click(sender As Object, e As EventArgs) Handles RxbMvmS.Click
+    Private Sub RxbMvmS_Click(sender As Object, e As EventArgs) Handles MoveSelectionButton.Click
         Call DialogRouter.DispatchByCode("mvm1")
     End Sub
 
-    Private Sub RxbTlnS_Click(sender As Object, e As EventArgs) Handles RxbTlnS.Click
+    Private Sub RxbTlnS_Click(sender As Object, e As EventArgs) Handles PrintButton2.Click
         Call ConvertPhoneNumbers()
     End Sub
 
-    Private Sub RxbLclS_Click(sender As Object, e As EventArgs) Handles RxbLclS.Click
+    Private Sub RxbLclS_Click(sender As Object, e As EventArgs) Handles LocalButton.Click
         Call ClearLocalData()
     End Sub
 
     '    ヘルプ　ヘルプ
 
-    Private Sub RxbHlpH_Click(sender As Object, e As EventArgs) Handles RxbHlpH.Click
+    Private Sub RxbHlpH_Click(sender As Object, e As EventArgs) Handles HelpButton.Click
         ' The help topic is chosen by the active MDI child's form name, so a child must be
         ' active when this runs.
         Call ShowHelp(DialogRouter.CachedAaa1Dialog, DialogRouter.CachedAaa1Dialog.ActiveMdiChild.Name)         'ヘルプ
     End Sub
 
-    Private Sub RxbShtH_Click(sender As Object, e As EventArgs) Handles RxbShtH.Click
+    Private Sub RxbShtH_Click(sender As Object, e As EventArgs) Handles ShortcutButton.Click
         Call DialogRouter.DispatchByCode("sht1")
     End Sub
 
-    Private Sub RxbWslH_Click(sender As Object, e As EventArgs) Handles RxbWslH.Click
+    Private Sub RxbWslH_Click(sender As Object, e As EventArgs) Handles WebsiteButton.Click
         ' The return value is not used.
         b0Dmy = OpenSiteInBrowser(True, "https://www.vendor.example/")           'サイト表示
     End Sub
 
-    Private Sub RxbUpdH_Click(sender As Object, e As EventArgs) Handles RxbUpdH.Click
+    Private Sub RxbUpdH_Click(sender As Object, e As EventArgs) Handles UpdateButton.Click
         b0Dmy = OpenSiteInBrowser(True, "https://www.vendor.example/kob8/KobUpd.html")           'サイト表示
     End Sub
 
-    Private Sub RxbQueH_Click(sender As Object, e As EventArgs) Handles RxbQueH.Click
+    Private Sub RxbQueH_Click(sender As Object, e As EventArgs) Handles QueryButton.Click
         b0Dmy = OpenSiteInBrowser(True, "https://www.vendor.example/qfrm/SslUsr.html")  'サイト表示
     End Sub
 
-    Private Sub RxbVerH_Click(sender As Object, e As EventArgs) Handles RxbVerH.Click
+    Private Sub RxbVerH_Click(sender As Object, e As EventArgs) Handles VersionButton.Click
         Call DialogRouter.DispatchByCode("ver1")                        'バージョン情報
     End Sub
 

@@ -179,7 +179,7 @@ Public Class MainMenuForm
         ' Group slots run from -22 to nGrpS, which is nGrpS + 23 slots. For example, nGrpS = 10
         ' gives 33 slots. qCpyFil is filled from index 1, so its upper bound of nCpyMax + 1 leaves
         ' room for every slot.
-        Dim nCpyMax As Integer = o1Max.nGrpS + 23
+        Dim nCpyMax As Integer = o1Max.GroupLimit + 23
         Dim qErrMsg = "", q1BakDir As String = "c:\"
         Dim qZipFil(2) As String
         Dim qCpyFil(nCpyMax + 1) As String
@@ -216,7 +216,7 @@ Public Class MainMenuForm
                     ' the local data folder in one wildcard call.
                     Case 2
                         q2FolGrp = o0SksA(o0App.nSvrNbr).qFtpSkyDat & o0App.qNbx & "/"
-                        For nBakGrp = -22 To o1Max.nGrpS
+                        For nBakGrp = -22 To o1Max.GroupLimit
                             q2FilNme = GetFileName("bas", nBakGrp)
                             If q2FilNme <> "" Then
                                 Do
@@ -243,7 +243,7 @@ Public Class MainMenuForm
                         Loop
                 End Select
 
-                For nBakGrp = -22 To o1Max.nGrpS
+                For nBakGrp = -22 To o1Max.GroupLimit
 
                     qFilNme = GetFileName("bas", nBakGrp)
 
@@ -562,7 +562,7 @@ EndSub:
                     q2FolGrp = o0SksA(o0App.nSvrNbr).qFtpSkyDat & o0App.qNbx & "/"
                     ' Optimisation downloads, processes and uploads only slots -1 to nGrpS. Slots
                     ' below -1, which backup and restore do cover, are left alone.
-                    For nBakGrp = -1 To o1Max.nGrpS
+                    For nBakGrp = -1 To o1Max.GroupLimit
                         q2FilNme = GetFileName("bas", nBakGrp)
                         If q2FilNme <> "" Then
                             Do
@@ -601,7 +601,7 @@ EndSub:
                 Case 2
                     q2FolGrp = o0SksA(o0App.nSvrNbr).qFtpSkyDat & o0App.qNbx & "/"
 
-                    For nBakGrp = -1 To o1Max.nGrpS
+                    For nBakGrp = -1 To o1Max.GroupLimit
                         q2FilNme = GetFileName("bas", nBakGrp)
                         If q2FilNme <> "" Then
 
@@ -772,7 +772,7 @@ StartBak:
 
             Call a_FolDelMak(o0App.qFolTmp)
 
-            For nBakGrp = -22 To o1Max.nGrpS
+            For nBakGrp = -22 To o1Max.GroupLimit
                 qFilNme = GetFileName("bas", nBakGrp)
                 If qFilNme <> "" Then
 
@@ -804,7 +804,7 @@ StartBak:
                 Case 2
                     qFolGrp = o0SksA(o0App.nSvrNbr).qFtpSkyDat & o0App.qNbx & "/"
 
-                    For nBakGrp = -22 To o1Max.nGrpS
+                    For nBakGrp = -22 To o1Max.GroupLimit
                         qFilNme = GetFileName("bas", nBakGrp)
                         If qFilNme <> "" Then
                             ' Only files that were actually extracted are uploaded.

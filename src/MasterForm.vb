@@ -390,7 +390,7 @@ Public Class MasterForm
             .SuspendLayout()
             ' The cap o1Max.nMasS is checked before adding, so the row count never grows past it
             ' here.
-            If .ActiveSheet.RowCount < o1Max.nMasS Then
+            If .ActiveSheet.RowCount < o1Max.MasterLimit Then
                 Call GridUtilities.aXss_CelNow(MasterSpread, nClm, nRow)
                 Call GridUtilities.aXss_RowEdt(MasterSpread, "add", 0, 1, Nothing)
                 Call GridUtilities.aXss_CelMve(MasterSpread, nClm, nRow, True, False, False)
@@ -401,7 +401,7 @@ Public Class MasterForm
         End With
 
         If bOvr Then
-            q0Msg = "すでに最大マスター登録数（" + Format(o1Max.nMasS, "###,###,##0") + "）に達していますので、行追加できません。"
+            q0Msg = "すでに最大マスター登録数（" + Format(o1Max.MasterLimit, "###,###,##0") + "）に達していますので、行追加できません。"
             q0Ttl = "■ 行編集 ■"
             n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(3, q0Msg, q0Ttl, 30, True)
         End If
@@ -464,7 +464,7 @@ Public Class MasterForm
 
         With MasterSpread
             .SuspendLayout()
-            If .ActiveSheet.RowCount < o1Max.nMasS Then
+            If .ActiveSheet.RowCount < o1Max.MasterLimit Then
                 Call GridUtilities.aXss_CelNow(MasterSpread, nClm, nRow)
                 Call GridUtilities.aXss_RowEdt(MasterSpread, "ins", nRow, 1, Nothing)
                 Call GridUtilities.aXss_CelMve(MasterSpread, nClm, nRow, True, False, False)
@@ -475,7 +475,7 @@ Public Class MasterForm
         End With
 
         If bOvr Then
-            q0Msg = "すでに最大マスター登録数（" + Format(o1Max.nMasS, "###,###,##0") + "）に達していますので、行挿入できません。"
+            q0Msg = "すでに最大マスター登録数（" + Format(o1Max.MasterLimit, "###,###,##0") + "）に達していますので、行挿入できません。"
             q0Ttl = "■ 行編集 ■"
             n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(3, q0Msg, q0Ttl, 30, True)
         End If
@@ -554,7 +554,7 @@ Public Class MasterForm
             If MasterBuffer.Precision = 3 Then
                 ' In edit mode one blank row is added for new entries, unless the cap has been
                 ' reached.
-                If MasterBuffer.nRowS < o1Max.nMasS Then
+                If MasterBuffer.nRowS < o1Max.MasterLimit Then
                     MasterBuffer.nRowS += 1
                     .ActiveSheet.RowCount = MasterBuffer.nRowS
                 End If
@@ -877,8 +877,8 @@ Get_Read:
                     ' lines, the last 5 lines are dropped.
                     .RowCount += nRowC
                     Call GridUtilities.aXss_SetClp(MasterSpread, 1, nRowR + 1, .ColumnCount, nRowR + nRowC, qDat, False, True)
-                    If .RowCount > o1Max.nMasS Then
-                        .RowCount = o1Max.nMasS
+                    If .RowCount > o1Max.MasterLimit Then
+                        .RowCount = o1Max.MasterLimit
                     End If
                 End With
                 .ResumeLayout()

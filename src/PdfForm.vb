@@ -148,7 +148,7 @@ Public Class PdfForm
     '
     Private Sub aPdf_Edi()
         '
-        If Features.bPro Then
+        If Features.ProEnabled Then
             ' The extra 102 pixels give more rows of the grid room to show.
             Me.Height = Me.Height + 102
         End If
@@ -226,7 +226,7 @@ Public Class PdfForm
         Dim q0Fol As String = ""
         ' A Static local keeps the last folder across calls for this form instance, starting from
         ' LocalSettings.qFolDio.
-        Static q0FolStc As String = LocalSettings.qFolDio
+        Static q0FolStc As String = LocalSettings.FolderDio
         '
         If b_DiaFilOpn(31, q0FolStc, q0Gai, q0Gai, False, "") Then
             q0Fiz = qPdf_FilNmePdf(nRow)

@@ -286,9 +286,9 @@ Module PostcardPrinter
 
         ' When enabled, name columns get a suffix from IniData, taken from the copy set or the
         ' period set depending on bSirCop. The suffix is appended only to non-empty names.
-        If AppHelpers.Features.bSir = True Then
+        If AppHelpers.Features.SirEnabled = True Then
             With SqlRowBuilder.IniData
-                Select Case SqlRowBuilder.LocalSettings.bSirCop
+                Select Case SqlRowBuilder.LocalSettings.ReportCopy
                     Case True
                         qPut(1) = .ReportCopy1
                         qPut(2) = .ReportCopy2
@@ -363,23 +363,23 @@ Module PostcardPrinter
                                         ' address columns, joined by spaces. Other types print the
                                         ' barcode column as stored.
                                         Case 8
-                                            qZip = GridUtilities.qXss_GetTxt(.ResultSpread, 1 + SqlRowBuilder.CurrentHeader.nHedZipZ1, nRowAas)
+                                            qZip = GridUtilities.qXss_GetTxt(.ResultSpread, 1 + SqlRowBuilder.CurrentHeader.HeaderZip1, nRowAas)
                                             If qZip <> "" Then
-                                                If SqlRowBuilder.CurrentHeader.nHedAdrZ1 <> 0 Then
-                                                    qZip2 = GridUtilities.qXss_GetTxt(.ResultSpread, 1 + SqlRowBuilder.CurrentHeader.nHedAdrZ1, nRowAas)
+                                                If SqlRowBuilder.CurrentHeader.HeaderAddressZ1 <> 0 Then
+                                                    qZip2 = GridUtilities.qXss_GetTxt(.ResultSpread, 1 + SqlRowBuilder.CurrentHeader.HeaderAddressZ1, nRowAas)
                                                 End If
-                                                If SqlRowBuilder.CurrentHeader.nHedAdr2 <> 0 Then
-                                                    qZip2 = qZip2 & " " & GridUtilities.qXss_GetTxt(.ResultSpread, 1 + SqlRowBuilder.CurrentHeader.nHedAdr2, nRowAas)
+                                                If SqlRowBuilder.CurrentHeader.HeaderAddress2 <> 0 Then
+                                                    qZip2 = qZip2 & " " & GridUtilities.qXss_GetTxt(.ResultSpread, 1 + SqlRowBuilder.CurrentHeader.HeaderAddress2, nRowAas)
                                                 End If
-                                                If SqlRowBuilder.CurrentHeader.nHedAdr3 <> 0 Then
-                                                    qZip2 = qZip2 & " " & GridUtilities.qXss_GetTxt(.ResultSpread, 1 + SqlRowBuilder.CurrentHeader.nHedAdr3, nRowAas)
+                                                If SqlRowBuilder.CurrentHeader.HeaderAddress3 <> 0 Then
+                                                    qZip2 = qZip2 & " " & GridUtilities.qXss_GetTxt(.ResultSpread, 1 + SqlRowBuilder.CurrentHeader.HeaderAddress3, nRowAas)
                                                 End If
                                             End If
                                             qZps = AppState.q_PostBcd(qZip, qZip2)
 
                                         Case Else
-                                            If SqlRowBuilder.CurrentHeader.nHedBcd <> 0 Then
-                                                qZps = GridUtilities.qXss_GetTxt(.ResultSpread, 1 + SqlRowBuilder.CurrentHeader.nHedBcd, nRowAas)
+                                            If SqlRowBuilder.CurrentHeader.HeaderBarcode <> 0 Then
+                                                qZps = GridUtilities.qXss_GetTxt(.ResultSpread, 1 + SqlRowBuilder.CurrentHeader.HeaderBarcode, nRowAas)
                                             End If
                                     End Select
                                 End With
@@ -429,17 +429,17 @@ Module PostcardPrinter
                                 End Select
                                 Select Case nRowAmj
                                     Case 19 To 54
-                                        If AppHelpers.Features.bSir = True Then
+                                        If AppHelpers.Features.SirEnabled = True Then
                                             Select Case nRowAmj - 18
-                                                Case SqlRowBuilder.CurrentHeader.nHedNme1
+                                                Case SqlRowBuilder.CurrentHeader.HeaderName1
                                                     If qPut(4) <> "" Then
                                                         qPut(4) = qPut(4) & qPut(1)
                                                     End If
-                                                Case SqlRowBuilder.CurrentHeader.nHedNme2
+                                                Case SqlRowBuilder.CurrentHeader.HeaderName2
                                                     If qPut(4) <> "" Then
                                                         qPut(4) = qPut(4) & qPut(2)
                                                     End If
-                                                Case SqlRowBuilder.CurrentHeader.nHedNme3
+                                                Case SqlRowBuilder.CurrentHeader.HeaderName3
                                                     If qPut(4) <> "" Then
                                                         qPut(4) = qPut(4) & qPut(3)
                                                     End If
@@ -450,7 +450,7 @@ Module PostcardPrinter
                                         ' the code boxes instead of as plain text. This happens
                                         ' only when the layout enables postal-code placement
                                         ' (bCmn).
-                                        If nRowAmj - 18 = SqlRowBuilder.CurrentHeader.nHedZipZ1 Then
+                                        If nRowAmj - 18 = SqlRowBuilder.CurrentHeader.HeaderZip1 Then
                                             With GridUtilities.o0PrfT
                                                 bPst = True
                                             End With

@@ -182,7 +182,7 @@ Public Class PrintPreviewForm
     Private Sub aPra_Prp()
         Dim nDum As Integer = 0                                                             'ダミー
         Dim nDum999 As Double = 999                                                         'ダミー
-        Dim nCntRow As Double = DialogRouter.CachedAas1Dialog.XssAas1.ActiveSheet.RowCount  '一覧Ｘｓｓの行数
+        Dim nCntRow As Double = DialogRouter.CachedAas1Dialog.ResultSpread.ActiveSheet.RowCount  '一覧Ｘｓｓの行数
         ' Each time the dialog opens, the end row is reset to the row count of the Aas1 list grid.
         ' Any end row entered last time is lost.
         PostcardPrinter.CurrentRange.nEnd = nCntRow                                         '印刷範囲終行
@@ -227,8 +227,8 @@ Public Class PrintPreviewForm
         Dim Spd1 As FarPoint.Win.Spread.SheetView : Spd1 = FormatSpread.ActiveSheet
         ' The row count set in the designer is replaced by nPrfS. ProfileNames is indexed from 1,
         ' so name n goes to row n-1.
-        Spd1.RowCount = AppHelpers.o1Max.nPrfS
-        For nDum1 = 1 To AppHelpers.o1Max.nPrfS
+        Spd1.RowCount = AppHelpers.o1Max.ProfileLimit
+        For nDum1 = 1 To AppHelpers.o1Max.ProfileLimit
             Spd1.SetValue(nDum1 - 1, 0, StartupModule.ProfileNames(nDum1))                  '項目名
         Next
         Spd1 = Nothing

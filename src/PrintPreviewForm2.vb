@@ -27,7 +27,7 @@ Public Class PrintPreviewForm2
         Call PostcardPrinter.PrintPostcards(PreviewControl, PrintDocument)
 
         ' Only flows 11 and 13 also save a PDF.
-        Select Case PostcardPrinter.CurrentRange.nKndFlw
+        Select Case PostcardPrinter.CurrentRange.FlowKind
 
             Case 11
                 Call AppHelpers.aZzc_PrnPdf(PreviewControl, PrintDocument, 1)

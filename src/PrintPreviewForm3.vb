@@ -74,7 +74,7 @@ Public Class PrintPreviewForm3
         '*** [PDF出力]ボタン押下 ***
         '   IN : eventArgs
         '  OUT :
-        PostcardPrinter.CurrentRange.nKndFlw = 13
+        PostcardPrinter.CurrentRange.FlowKind = 13
         Call AppHelpers.aZzc_PrnPdf(PreviewControl, PrintDocument, 2)   'PDFの保存
     End Sub
 
@@ -83,7 +83,7 @@ Public Class PrintPreviewForm3
         '*** [印刷]ボタン押下 ***
         '   IN : eventArgs
         '  OUT :
-        PostcardPrinter.CurrentRange.nKndFlw = 11
+        PostcardPrinter.CurrentRange.FlowKind = 11
         Call AppHelpers.aZzc_PrnPdf(PreviewControl, PrintDocument, 1)   '印刷
     End Sub
 
@@ -120,8 +120,8 @@ Public Class PrintPreviewForm3
         Call AppState.a_TolTip(HelpButton, "表示しているウインドウのヘルプを表示します", 500, 5000)
 
         ' Print and PDF output are both disabled when nKndFlw is 21.
-        BtnPrn1.Enabled = (21 <> PostcardPrinter.CurrentRange.nKndFlw)
-        PdfButton.Enabled = (21 <> PostcardPrinter.CurrentRange.nKndFlw)
+        BtnPrn1.Enabled = (21 <> PostcardPrinter.CurrentRange.FlowKind)
+        PdfButton.Enabled = (21 <> PostcardPrinter.CurrentRange.FlowKind)
 
         With PreviewControl
             .Dock = DockStyle.Fill

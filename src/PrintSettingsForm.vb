@@ -347,7 +347,7 @@ Public Class PrintSettingsForm
                  & "よろしいですか？"
         AppState.q0Ttl = "■ 入力処理 ■"
         If My.Forms.MessageBoxHelper.n_MsgBox(2, AppState.q0Msg, AppState.q0Ttl, 30, True) = DialogResult.OK Then
-            If AppState.b_DiaFilOpn(11, SqlRowBuilder.LocalSettings.qFolDio, qFleNme, qFleSpc, False, "") = True Then            '／ファイル選択時
+            If AppState.b_DiaFilOpn(11, SqlRowBuilder.LocalSettings.FolderDio, qFleNme, qFleSpc, False, "") = True Then            '／ファイル選択時
 
                 ' Reading is retried until it succeeds or the user declines a retry. Declining
                 ' leaves everything unchanged.
@@ -367,7 +367,7 @@ Public Class PrintSettingsForm
                     aPrs_ClrPaint(-1)                                                                   '／着色処理  
                     b2Chg = True
 
-                    If SqlRowBuilder.LocalSettings.bDiaFin = True Then                                  '／終了ダイアログ表示  
+                    If SqlRowBuilder.LocalSettings.DialogFinished = True Then                                  '／終了ダイアログ表示  
                         AppState.q0Msg = "現在表示の印刷書式設定値に対して、外部設定値を入力・反映しました。"
                         AppState.q0Ttl = "■ 入力処理 ■"
                         AppState.n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(1, AppState.q0Msg, AppState.q0Ttl, 10, True)
@@ -393,13 +393,13 @@ Public Class PrintSettingsForm
             & "よろしいですか？"
         AppState.q0Ttl = "■ 出力処理 ■"
         If My.Forms.MessageBoxHelper.n_MsgBox(2, AppState.q0Msg, AppState.q0Ttl, 30, True) = DialogResult.OK Then
-            If AppState.b_DiaFilSve(11, SqlRowBuilder.LocalSettings.qFolDio, qFleNme, qFleSpc, "") = True Then      '／ファイル選時  
+            If AppState.b_DiaFilSve(11, SqlRowBuilder.LocalSettings.FolderDio, qFleNme, qFleSpc, "") = True Then      '／ファイル選時  
 
                 Do While AppState.b_FilDioO(qFleSpc, qClp, nErr, qMsg) = False                          '／出力時
                     If My.Forms.MessageBoxHelper.b_ErrRetry(nErr, "ファイルエラー", qMsg) = False Then Exit Sub
                 Loop
 
-                If SqlRowBuilder.LocalSettings.bDiaFin = True Then                                      '／終了ダイアログ表示  
+                If SqlRowBuilder.LocalSettings.DialogFinished = True Then                                      '／終了ダイアログ表示  
                     AppState.q0Msg = "現在表示の印刷書式設定値を、設定値ファイルとして出力しました。" & vbNewLine & vbNewLine _
                                 & "出力ファイル名： 「" & qFleSpc & "」"
                     AppState.q0Ttl = "■ 出力処理 ■"
@@ -546,9 +546,9 @@ Public Class PrintSettingsForm
     '---------------------------------------------------------------------
     Private Sub aPrs_Edi()                                              '／画面編集
         '///*** ＦＣＰ用印刷書式（旧定数ファイル　→　印刷設定） ***///
-        Me.FormatSpread.ActiveSheet.Rows(90).Visible = AppHelpers.Features.bBcd        '／バーコード印刷
+        Me.FormatSpread.ActiveSheet.Rows(90).Visible = AppHelpers.Features.Barcode        '／バーコード印刷
         ' Without this feature, file input, output, copy and paste are all unavailable.
-        If AppHelpers.Features.bPrsUtl = False Then
+        If AppHelpers.Features.ParseUtility = False Then
             Me.BtnDioI.Enabled = False                                  '／入力       
             Me.BtnDioO.Enabled = False                                  '／出力       
             Me.CopyButton.Enabled = False                               '／コピー  
@@ -664,7 +664,7 @@ Public Class PrintSettingsForm
 
         ' This is the record count of the main sheet and sets the upper limit of both range
         ' spinners.
-        nRow = DialogRouter.CachedAas1Dialog.XssAas1.ActiveSheet.RowCount
+        nRow = DialogRouter.CachedAas1Dialog.ResultSpread.ActiveSheet.RowCount
 
         AppHelpers.ApplyFormStyle(Me, Me.StatusLabel, z2FrmTtl, z2FrmMsg)              '／フォームデザイン
 
@@ -772,7 +772,7 @@ Public Class PrintSettingsForm
     Private Sub aPrs_Prv()                                              '／プレビュー
         Dim nRow As Integer = 0
 
-        nRow = DialogRouter.CachedAas1Dialog.XssAas1.ActiveSheet.ActiveRowIndex + 1
+        nRow = DialogRouter.CachedAas1Dialog.ResultSpread.ActiveSheet.ActiveRowIndex + 1
 
         ' bSet True stores the grid's current edits into the array before preview and refreshes
         ' the combo names. The reload also clears nothing the user has not already kept.
@@ -828,7 +828,7 @@ Public Class PrintSettingsForm
             aPrs_SetPrf(False, Me.FormatComboBox.SelectedIndex + 1)
             b2Chg = True
 
-            If SqlRowBuilder.LocalSettings.bDiaFin = True Then                                  '／終了ダイアログ表示  
+            If SqlRowBuilder.LocalSettings.DialogFinished = True Then                                  '／終了ダイアログ表示  
                 AppState.q0Msg = "現在表示の印刷書式設定値を、既定の印刷書式設定値にリセットしました。"
                 AppState.q0Ttl = "■ リセット処理 ■"
                 AppState.n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(1, AppState.q0Msg, AppState.q0Ttl, 10, True)
@@ -849,7 +849,7 @@ Public Class PrintSettingsForm
             .Items.Clear()
             ' Items are added in format order, so combo index k is format k+1. FormatNames has
             ' slots only up to 21, so nPrfS must not go past that.
-            For i = 1 To AppHelpers.o1Max.nPrfS
+            For i = 1 To AppHelpers.o1Max.ProfileLimit
                 .Items.Add("書式" & i.ToString & " ： " & Me.FormatNames(i))
             Next
             ' nSelIdx is 1-based, while SelectedIndex is 0-based.
@@ -871,10 +871,10 @@ Public Class PrintSettingsForm
 
         '///***  印刷書式配列構造体　→　局所配列  ***///
         aPrs_Ary(1, SqlRowBuilder.ClipboardValues)              '／印刷書式値
-        For i = 1 To AppHelpers.o1Max.nPrfS                     '／書式名（現在値）
+        For i = 1 To AppHelpers.o1Max.ProfileLimit                     '／書式名（現在値）
             Me.FormatNames(i) = StartupModule.ProfileNames(i)
         Next i
-        With DialogRouter.CachedAas1Dialog.XssAas1.ActiveSheet
+        With DialogRouter.CachedAas1Dialog.ResultSpread.ActiveSheet
             ' The preview range defaults from the main sheet's current row to its last row.
             GridUtilities.aXss_SetTxt(Me.RangeSpread, 1, 1, (.ActiveRowIndex + 1).ToString)        '／現在行
             GridUtilities.aXss_SetTxt(Me.RangeSpread, 3, 1, .RowCount.ToString)                    '／最大行
@@ -897,7 +897,7 @@ Public Class PrintSettingsForm
         Me.q2ClpPrfA(Me.n2Prf) = GridUtilities.qXss_GetClp(Me.FormatSpread, 1, 1, 14, 97, False)   '／書式値
         Me.FormatNames(Me.n2Prf) = GridUtilities.qXss_GetTxt(Me.FormatSpread, 1, 2)                '／書式名
         aPrs_Ary(2, oRetPrs)                                                '／局所配列 → 構造体
-        For i = 1 To AppHelpers.o1Max.nPrfS                                 '／書式名
+        For i = 1 To AppHelpers.o1Max.ProfileLimit                                 '／書式名
             StartupModule.ProfileNames(i) = Me.FormatNames(i)
         Next i
     End Sub
@@ -974,7 +974,7 @@ Public Class PrintSettingsForm
             ' The flag is cleared only on success. A False return keeps FormClosing from closing.
             b2Chg = False
 
-            If SqlRowBuilder.LocalSettings.bDiaFin = True Then                                  '／終了ダイアログ表示  
+            If SqlRowBuilder.LocalSettings.DialogFinished = True Then                                  '／終了ダイアログ表示  
                 AppState.q0Msg = "保存しました。"
                 AppState.q0Ttl = "■ ファイル保存 ■"
                 AppState.n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(1, AppState.q0Msg, AppState.q0Ttl, 10, True)

@@ -303,7 +303,7 @@ Public Class SearchForm
 
         Call aXss_SetTxt(PatternSheet, z2ColCls, nRow, q0New)
         ' The whole name column, rows 1 to nSchPtnS, is copied rather than just the edited row.
-        SchedulePatternName = qXss_GetClp(PatternSheet, z2ColCls, 1, z2ColCls, AppHelpers.o1Max.nSchPtnS, False)
+        SchedulePatternName = qXss_GetClp(PatternSheet, z2ColCls, 1, z2ColCls, AppHelpers.o1Max.SearchPatternLimit, False)
         Call aZza_RegSchPtn(2)
 
     End Sub
@@ -389,8 +389,8 @@ Public Class SearchForm
             ' change only through the rename button.
             .Columns(z2ColCls - 1).Locked = False
             ' The rows must exist before the names are pasted into them.
-            .RowCount = AppHelpers.o1Max.nSchPtnS
-            Call aXss_SetClp(PatternSheet, z2ColCls, 1, z2ColCls, AppHelpers.o1Max.nSchPtnS, SchedulePatternName, False, True)   'グローバル変数の値をセット
+            .RowCount = AppHelpers.o1Max.SearchPatternLimit
+            Call aXss_SetClp(PatternSheet, z2ColCls, 1, z2ColCls, AppHelpers.o1Max.SearchPatternLimit, SchedulePatternName, False, True)   'グローバル変数の値をセット
             .Columns(z2ColCls - 1).Locked = True
         End With
 

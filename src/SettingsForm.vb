@@ -141,7 +141,7 @@ Public Class SettingsForm
     Private Sub TabIni1_Selecting(sender As Object, e As TabControlCancelEventArgs) Handles TabIni1.Selecting
         ' The mail tab is index 1, because TabPageS is added first in the designer. Without the
         ' mail feature it can never be selected, and aIni_Edi renames it to "－".
-        If (AppHelpers.Features.bMlx = False) Then
+        If (AppHelpers.Features.MlxEnabled = False) Then
             Select Case e.TabPageIndex
                 Case 1
                     e.Cancel = True
@@ -300,20 +300,20 @@ Public Class SettingsForm
             ' Helper and loop row numbers are 1-based, while Rows() is 0-based, hence i - 1. For
             ' example, 7 to 8 hides sheet rows 6 and 7, the one-shot search options.
             For i = 7 To 8
-                .Rows(i - 1).Visible = AppHelpers.Features.bIpf
+                .Rows(i - 1).Visible = AppHelpers.Features.IpfEnabled
             Next
             For i = 9 To 13
-                .Rows(i - 1).Visible = AppHelpers.Features.bBcd
+                .Rows(i - 1).Visible = AppHelpers.Features.Barcode
             Next
             For i = 16 To 17
                 .Rows(i - 1).Visible = AppHelpers.Features.bZipAdr
             Next
-            .Rows(20 - 1).Visible = AppHelpers.Features.bSkd
+            .Rows(20 - 1).Visible = AppHelpers.Features.ScheduleEnabled
             For i = 22 To 27
-                .Rows(i - 1).Visible = AppHelpers.Features.bSir
+                .Rows(i - 1).Visible = AppHelpers.Features.SirEnabled
             Next
-            .Rows(37 - 1).Visible = AppHelpers.Features.bEleMng
-            .Rows(39 - 1).Visible = AppHelpers.Features.bSir
+            .Rows(37 - 1).Visible = AppHelpers.Features.ElectronicManage
+            .Rows(39 - 1).Visible = AppHelpers.Features.SirEnabled
 
             ' The backup span row shows only for ePrd1, and the four cloud check rows below show
             ' only for ePrd2. The same rows are read and written in both cases.
@@ -332,7 +332,7 @@ Public Class SettingsForm
                 Next
             End If
         End With
-        If (AppHelpers.Features.bMlx = False) Then
+        If (AppHelpers.Features.MlxEnabled = False) Then
             Me.TabIni1.TabPages(1).Text = "－"
         End If
 
@@ -372,12 +372,12 @@ Public Class SettingsForm
         aXss_FmtCbo(XssStd1, 1, 1, True)
 
         ' 整数
-        aXss_FmtNum(XssStd1, 1, 2, True, True, True, True, 0, True, 1, AppHelpers.o1Max.nJmpAas, True)
-        aXss_FmtNum(XssStd1, 1, 3, True, True, True, True, 0, True, 1, AppHelpers.o1Max.nJmpPrv, True)
+        aXss_FmtNum(XssStd1, 1, 2, True, True, True, True, 0, True, 1, AppHelpers.o1Max.JumpAasLimit, True)
+        aXss_FmtNum(XssStd1, 1, 3, True, True, True, True, 0, True, 1, AppHelpers.o1Max.JumpPrevLimit, True)
         ' The caption repeats the same maximum as the number format above, so both change together
         ' when o1Max changes.
-        aXss_SetTxt(XssStd1, 3, 2, "（1～" & AppHelpers.o1Max.nJmpAas.ToString & "）")
-        aXss_SetTxt(XssStd1, 3, 3, "（1～" & AppHelpers.o1Max.nJmpPrv.ToString & "）")
+        aXss_SetTxt(XssStd1, 3, 2, "（1～" & AppHelpers.o1Max.JumpAasLimit.ToString & "）")
+        aXss_SetTxt(XssStd1, 3, 3, "（1～" & AppHelpers.o1Max.JumpPrevLimit.ToString & "）")
         ' The fixed-column count is limited to 1 to 12, and the caption below is built from the
         ' same number.
         aXss_FmtNum(XssStd1, 1, 4, True, True, True, True, 0, True, 1, 12, True)

@@ -227,7 +227,7 @@ Public Class SharedMessageForm
             b2Chg = False
             ' The confirmation box appears only when this local setting is on. The save itself
             ' does not depend on it.
-            If SqlRowBuilder.LocalSettings.bDiaFin Then
+            If SqlRowBuilder.LocalSettings.DialogFinished Then
                 AppState.q0Msg = "保存しました。"
                 AppState.q0Ttl = "■ 共有伝言 ■"
                 AppState.n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(1, AppState.q0Msg, AppState.q0Ttl, 10, True)

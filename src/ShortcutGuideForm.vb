@@ -31,7 +31,7 @@ Public Class ShortcutGuideForm
     '-------------------------------------------------------------------------------------------
     Private Sub ShortcutGuideForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Call FormHelper.a_FrmHid(Me, True)
+        Call AppState.a_FrmHid(Me, True)
 
         '初期処理
 
@@ -44,7 +44,7 @@ Public Class ShortcutGuideForm
     '-------------------------------------------------------------------------------------------
     Private Sub ShortcutGuideForm_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
 
-        Call FormHelper.a_FrmCtr(Me, False)
+        Call AppState.a_FrmCtr(Me, False)
 
         ' Focus is set in Shown rather than Load because a control cannot take focus before the
         ' form is visible.
@@ -91,9 +91,9 @@ Public Class ShortcutGuideForm
 
         Call AppHelpers.ApplyFormStyle(Me, StatusLabel, z2FrmTtl, z2FrmMsg)
 
-        Call FormHelper.a_TolTip(HelpButton, "表示しているウインドウのヘルプを表示します", 500, 5000)
+        Call AppState.a_TolTip(HelpButton, "表示しているウインドウのヘルプを表示します", 500, 5000)
 
-        Call SpreadHelper.aXss_Ini(Spread, 2, True, True, True, False, False, False, False, True, True)
+        Call GridUtilities.aXss_Ini(Spread, 2, True, True, True, False, False, False, False, True, True)
         Call AppHelpers.ApplySpreadColors(Spread, 1, 1)
 
     End Sub

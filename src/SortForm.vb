@@ -165,7 +165,7 @@ Public Class SortForm
 
         ziBodHed(1) = "＜新規作成順＞"
 
-        s11Shh = DialogRouter.CachedAas1Dialog.XssAas1.ActiveSheet.ColumnHeader
+        s11Shh = DialogRouter.CachedAas1Dialog.ResultSpread.ActiveSheet.ColumnHeader
 
         ' Header columns 1–76 fill slots 2–77. Slot 2 becomes ＜文字1＞, slot 38 becomes ＜日付1＞, and
         ' slots 74–77 keep the bare header text.

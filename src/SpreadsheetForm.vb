@@ -7,7 +7,7 @@ Public Class SpreadsheetForm
         '****************************************************************************************************
         'フォームを閉じる時の処理
         '****************************************************************************************************
-        Call GridUtilities.aXss_ColWidFil(MainSpread, 2, 8, SqlRowBuilder.LocalSettings.qClpAahCW)
+        Call GridUtilities.aXss_ColWidFil(MainSpread, 2, 8, SqlRowBuilder.LocalSettings.ClipboardAahWidth)
     End Sub
 
     Private Sub SpreadsheetForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -128,7 +128,7 @@ Public Class SpreadsheetForm
         Call GridUtilities.aXss_FmtDte(MainSpread, 2, -1, True, True)
         Call GridUtilities.aXss_RowAlternation(MainSpread, StartupModule.EditColor1, StartupModule.EditColor2)
 
-        Call GridUtilities.aXss_ColWidFil(MainSpread, 1, 8, SqlRowBuilder.LocalSettings.qClpAahCW)
+        Call GridUtilities.aXss_ColWidFil(MainSpread, 1, 8, SqlRowBuilder.LocalSettings.ClipboardAahWidth)
     End Sub
 
     ''' <summary>

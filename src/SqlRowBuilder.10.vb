@@ -366,7 +366,7 @@ ExitTry:
         ' The current record's qIdz, from cell 0,0 of the result sheet, is excluded so the record
         ' never matches itself.
         qIdz = GridUtilities.qXss_Idz(DialogRouter.CachedAas1Dialog.ResultSpread, 0, 0)
-        With DialogRouter.CachedAab1Dialog.XssAab1.ActiveSheet
+        With DialogRouter.CachedAab1Dialog.MainSpread.ActiveSheet
             ' The compared column is [qStrNN], derived from nHedNot, and it has to name one of the
             ' qStr01 to qStr36 columns that bZzf_NewTpl2 writes. Only the column name is spliced
             ' into the SQL; the value goes through a parameter.
@@ -614,7 +614,7 @@ ExitTry:
             Dim oWrt As New System.IO.StreamWriter(qTxtPath, False, System.Text.Encoding.GetEncoding("shift_jis"))
             ' Entries 1 to nGrpS are written and index 0 is skipped. If nGrpS is below 1, the file
             ' is left empty.
-            For nGrp = 1 To AppHelpers.o1Max.nGrpS
+            For nGrp = 1 To AppHelpers.o1Max.GroupLimit
                 oWrt.WriteLine(AppState.q0GrpA(nGrp))
             Next
             oWrt.Close()

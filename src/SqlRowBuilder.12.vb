@@ -11,7 +11,7 @@ Partial Module SqlRowBuilder
         ' The id is read from CachedAaa1Dialog, while every other field below comes from
         ' CachedAab1Dialog or CachedAah1Dialog. q_RplApoDQ is applied to it only when it is
         ' written into the result.
-        qRetIdz = CachedAaa1Dialog.LblIdz1.Text
+        qRetIdz = CachedAaa1Dialog.IdLabel.Text
 
         With CachedAab1Dialog
             ' The text cells pass 2 as the first position and 1 to 36 as the second. Cell 2,1 ends

@@ -331,7 +331,7 @@ Bye:
         '
         Dim oCnn As New OleDb.OleDbConnection
         Dim oCmd As New OleDb.OleDbCommand
-        For nFil = 1 To o1Max.nGrpS
+        For nFil = 1 To o1Max.GroupLimit
             ' -1 marks a group that was not counted because its file check failed, the file was
             ' missing, or the open failed or threw. TrySaveGroupCounts skips these entries.
             nRetFilA(nFil) = -1
@@ -372,7 +372,7 @@ Bye:
         Dim nFil As Integer = 0
         Dim qPthFil As String = ""
         '
-        For nFil = 1 To o1Max.nGrpS
+        For nFil = 1 To o1Max.GroupLimit
             ' Entries of -1 are skipped, so an uncounted group keeps whatever count file it
             ' already had.
             If nFilA(nFil) <> -1 Then
@@ -404,7 +404,7 @@ Bye:
         Dim qPthFil As String = ""
         Dim qIdzA() As String
         '
-        For nGrp = -1 To o1Max.nGrpS
+        For nGrp = -1 To o1Max.GroupLimit
             If nGrp = 0 Then nGrp = 1
             qPthFil = o0App.qFolTmp & GetFileName("bas", nGrp)
             ' The array is sized again for each group so that keys from the previous group do not

@@ -277,7 +277,7 @@ Ex1:
         qCndtn = "Provider=Microsoft.JET.OLEDB.4.0;data source=" & qBasNme & ";Jet OLEDB:Database Password=DB_PASSWORD;"
 
         '順方向
-        qSql = "SELECT * FROM TblAax" & AppHelpers.SearchState.qSql & AppHelpers.ScheduleState.qSql & qSrt & ";"
+        qSql = "SELECT * FROM TblAax" & AppHelpers.SearchState.SqlText & AppHelpers.ScheduleState.SqlText & qSrt & ";"
 
         Try
             Dim o1Mdb As New OleDb.OleDbConnection(qCndtn)
@@ -453,7 +453,7 @@ Ex1:
         qIdzNow = qXss_Idz(CachedAas1Dialog.ResultSpread, 0, 0)  '詳細表示欄に復元する為にも収得して置く
         ' The label is set before the database read, so it holds the new qIdz even when the load
         ' fails.
-        CachedAaa1Dialog.LblIdz1.Text = qIdzNow    'これを判定に使うので残す
+        CachedAaa1Dialog.IdLabel.Text = qIdzNow    'これを判定に使うので残す
         '
         qSql = "SELECT * FROM TblAax WHERE [qIdz]=?;"
 

@@ -186,7 +186,7 @@ Partial Module SqlRowBuilder
         Dim qFil As String = ""
 
         '指定フォルダー マニュアルファイルget ------------------------------------------
-        For i = 1 To AppHelpers.o1Max.nGrpS
+        For i = 1 To AppHelpers.o1Max.GroupLimit
             qFil = AppHelpers.GetFileName("grx", i)
             ' The error details are per file and are dropped. A failed read is not retried here
             ' and only shows up as -1 in that group's slot.

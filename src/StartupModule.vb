@@ -684,7 +684,7 @@ Tag_End:
             If RunDataOperation("grx",
                                 .nGrpNow,
                                 n0DmyA,
-                                DialogRouter.CachedAas1Dialog.XssAas1.ActiveSheet.RowCount,
+                                DialogRouter.CachedAas1Dialog.ResultSpread.ActiveSheet.RowCount,
                                 "") Then
 TAG_USE:
                 ' Kind 2 pairs with kind 1 in aZza_EvrFst. Declining a retry sets FlowState "end"
@@ -1834,7 +1834,7 @@ Tag_Eva_File01:
             If RunDataOperation("grx",
                                 .nGrpNow,
                                 n0DmyA,
-                                DialogRouter.CachedAas1Dialog.XssAas1.ActiveSheet.RowCount,
+                                DialogRouter.CachedAas1Dialog.ResultSpread.ActiveSheet.RowCount,
                                 qDat) Then
 Tag_Eva_File02:
                 qOth = AppHelpers.GetFileName("grx", o0App.nGrpNow)
