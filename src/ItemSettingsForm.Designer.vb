@@ -192,9 +192,10 @@ Partial Class ItemSettingsForm
         Me.XssHed1_Sheet1.Columns.Get(8).VerticalAlignment = FarPoint.Win.Spread.CellVerticalAlignment.Center
         Me.XssHed1_Sheet1.Columns.Get(8).Width = 200.0!
         Me.XssHed1_Sheet1.Columns.Get(9).CellType = ComboBoxCellType1
+        Me.XssHed1_Sheet1.Columns.Get(9).HorizontalAlignment = FarPoint.Win.Spread.CellHorizontalAlignment.Left
         Me.XssHed1_Sheet1.Columns.Get(9).Label = "小数桁"
         Me.XssHed1_Sheet1.Columns.Get(9).VerticalAlignment = FarPoint.Win.Spread.CellVerticalAlignment.Center
-        Me.XssHed1_Sheet1.Columns.Get(9).Width = 80.0!
+        Me.XssHed1_Sheet1.Columns.Get(9).Width = 90.0!
         Me.XssHed1_Sheet1.Columns.Get(10).CellType = CheckBoxCellType1
         Me.XssHed1_Sheet1.Columns.Get(10).HorizontalAlignment = FarPoint.Win.Spread.CellHorizontalAlignment.Center
         Me.XssHed1_Sheet1.Columns.Get(10).Label = "コンマ"
