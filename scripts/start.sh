@@ -3,7 +3,7 @@
 # (on $DISPLAY, or on a new Xvfb display :90 when none is set).
 cd "$(dirname "$0")/.."
 dotnet build src/AppSettings.vbproj -nologo -clp:ErrorsOnly -v:q || exit 1
-sh stubs/servers/run.sh start
+sh stubs/servers/run.sh status > /dev/null || { sh stubs/servers/run.sh start || exit 1; STOP=1; }
 bash scripts/printer.sh > /dev/null 2>&1
 if [ -z "$DISPLAY" ]; then
   Xvfb :90 -screen 0 1280x1024x24 > /dev/null 2>&1 & XPID=$!
@@ -13,6 +13,6 @@ export MONO_IOMAP=all
 export PATH="$PWD/stubs/shims:$PATH"
 mono src/bin/Debug/AppSettings.exe "$@"
 RC=$?
-sh stubs/servers/run.sh stop
+[ -n "$STOP" ] && sh stubs/servers/run.sh stop
 [ -n "$XPID" ] && kill $XPID
 exit $RC

@@ -36,6 +36,16 @@ Public Module TestSupport
 
     ' Main's steps up to the main window, for a free-edition user, with the data of a new install.
     Public Sub StartFreeEdition()
+        StartProgram(False, "", 1, "")
+    End Sub
+
+    ' Behind the licence (the test's own call sets the paid state): Main's steps for a paid install after a successful
+    ' sign-in at fst1, offline ("ofl", so fst2 is skipped), with the edition, product and paid services given.
+    Public Sub StartPaidEdition(Optional qEdi As String = "hyp", Optional nKndPrd As Integer = 1, Optional qPay As String = "")
+        StartProgram(True, qEdi, nKndPrd, qPay)
+    End Sub
+
+    Private Sub StartProgram(bPaid As Boolean, qEdi As String, nKndPrd As Integer, qPay As String)
         Dim qDatf = IO.Path.Combine(AppState.q_AppPth(False), "datf")
         If IO.Directory.Exists(qDatf) Then IO.Directory.Delete(qDatf, True)
         IO.Directory.CreateDirectory(qDatf)
@@ -67,11 +77,21 @@ Public Module TestSupport
                     q_MacAdr(), z1AdrFrom, z1NmeFrom, SmtpServer, SmtpPort, CredentialUser, CredentialPassword, o0App.mUseS)
         ReDim o0SksA(o0App.nSvrS + 1)
         aSky_SetEch(1, z1FtpKob8EvrDat01, z1FtpKob8EvrBak01, z1FtpKob8SkyDat01, FtpLogin, z1FtpKob8Pwd)
-        OnForm(Of FreeEditionForm)(Sub(f) f.BtnStt1.PerformClick())
-        DialogRouter.DispatchByCode("fre1")
+        If bPaid Then
+            o0App.nKndPaid = 1 : o0App.nKndPrd = nKndPrd : o0App.qEdi = qEdi : o0App.qPay = qPay : o0App.bOfflin = True
+            o0App.qAppNme = AppHelpers.qZzc_AppNme(False, qEdi, 0)
+        Else
+            OnForm(Of FreeEditionForm)(Sub(f) f.BtnStt1.PerformClick())
+            DialogRouter.DispatchByCode("fre1")
+        End If
         CallStartup("aZza_Ini2")
         LoadPrefectureNames()
-        CallStartup("aZza_EvrFst")
+        If bPaid Then
+            If qPay <> "" Then CallStartup("aZza_LicPay")
+            CallStartup("aZza_SetPro")
+        Else
+            CallStartup("aZza_EvrFst")
+        End If
         aZza_RegSchPtn(1)
     End Sub
 
