@@ -195,6 +195,8 @@ Namespace C1.Win.C1Ribbon
             oPnl.Controls.Add(oLbl)
             oPnl.Controls.Add(oCbo)
             AddHandler oCbo.SelectedIndexChanged, AddressOf aTxtChg
+            oCbo.DrawMode = DrawMode.OwnerDrawFixed
+            AddHandler oCbo.DrawItem, Sub(s, e) FarPoint.Win.Spread.SpreadComboBox.ComboDrawItem(oCbo, e)
             AddHandler oCbo.TextChanged, AddressOf aTxtChg
         End Sub
 
@@ -252,6 +254,7 @@ Namespace C1.Win.C1Ribbon
         Friend Overrides Function nWid(o As Control) As Integer
             Dim nLbl = TextRenderer.MeasureText(oLbl.Text, o.Font).Width + 4
             oCbo.Location = New Point(nLbl, 1)
+            oCbo.DropDownWidth = Math.Max(oCbo.Width, Items.Select(Function(i) TextRenderer.MeasureText(i.Text, o.Font).Width + 8).DefaultIfEmpty().Max())
             Return nLbl + oCbo.Width
         End Function
     End Class

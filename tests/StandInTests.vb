@@ -1,0 +1,111 @@
+' The stand-ins (grid, ribbon, print document, barcode) as the program's own forms and routines use them.
+Public Class StandInTests
+    Private Shared Function StartMain() As MainForm
+        StartFreeEdition()
+        Answer("BtnEnt1")                       ' 「データファイルを一つ新規作成します。」
+        Dim oFrm = ShowMainWindow()
+        Pump(1000)
+        Xdo("windowfocus " & oFrm.Handle.ToString())
+        Return oFrm
+    End Function
+
+    ' Keyboard and mouse as a user's, through the X server (xdotool), while the forms keep processing events.
+    Private Shared Sub Xdo(qArgs As String)
+        Using oPrc = Process.Start("xdotool", qArgs)
+            Do Until oPrc.HasExited
+                Pump(20)
+            Loop
+        End Using
+        Pump()
+    End Sub
+
+    Private Shared Sub EndMain()
+        If IsChanged Then Answer("BtnNo1")     ' 「保存しますか？」
+        CloseMainWindow()
+        ClearAnswers()
+    End Sub
+
+    ' A name typed into 名前1 of the 基本入力 grid raises Change; the row's 登録 button cell reaches the form's
+    ' ButtonClicked, whose master registration reads the typed text from the grid (the "XssAab1" branch).
+    <Fact>
+    Public Sub TypedCellAndButtonCellReachTheEntryFormsHandlers()
+        Dim oFrm = StartMain()
+        oFrm.OpenButton.PerformClick()
+        Pump()
+        Dim oXss = DialogRouter.CachedAab1Dialog.MainSpread
+        IsChanged = False
+        oXss.Focus()
+        oXss.ActiveSheet.ActiveRowIndex = 7 : oXss.ActiveSheet.ActiveColumnIndex = 1
+        Xdo("type --delay 20 ""Yamada Taro""") : Xdo("key Return")
+        Assert.Equal("Yamada Taro", oXss.ActiveSheet.Cells(7, 1).Text)
+        Assert.True(IsChanged)
+        oXss.ActiveSheet.ActiveRowIndex = 7 : oXss.ActiveSheet.ActiveColumnIndex = 6
+        Xdo("key space")
+        Assert.Equal("Yamada Taro" & vbCrLf, QueryValue(DataFile("kob8x000.mdb"), "SELECT qClp FROM TblMas WHERE nKnd = 1008"))
+        EndMain()
+    End Sub
+
+    ' A click on the ribbon's 基本入力 runs MainForm's handler, which shows the entry window as the active MDI child;
+    ' Shift+F12 reaches aaa1_KeyUp, which shows the history window (the name F1 looks its help topic up by).
+    <Fact>
+    Public Sub RibbonButtonAndShortcutKeyReachMainFormsHandlers()
+        Dim oFrm = StartMain()
+        oFrm.MainRibbon.SelectedTabIndex = 0
+        Pump()
+        Dim oBtn = FindControl(oFrm.MainRibbon, "基本入力")
+        Dim p = oBtn.PointToScreen(New Point(oBtn.Width \ 2, oBtn.Height \ 2))
+        Xdo("mousemove " & p.X & " " & p.Y & " click 1")
+        Assert.Equal("aab", AaaKind)
+        Assert.Same(DialogRouter.CachedAab1Dialog, oFrm.ActiveMdiChild)
+        Assert.False(DialogRouter.CachedAas1Dialog.Visible)
+        Assert.False(oFrm.OpenButton.Enabled)
+        Xdo("keydown shift key F12 keyup shift")
+        Assert.Equal("aah", AaaKind)
+        Assert.Equal("aah1", oFrm.ActiveMdiChild.Name)
+        EndMain()
+    End Sub
+
+    ' A table built from given rows on each of two pages is exported as a two-page PDF, with a password when asked.
+    <Fact>
+    Public Sub TableRowsExportAsPdfPages()
+        Dim oXpd As New C1.C1Preview.C1PrintDocument()
+        PrintDocumentHelpers.InitializeDocument(oXpd, True, False, "A4縦")
+        oXpd.StartDoc()
+        For nPge = 1 To 2
+            If nPge = 2 Then oXpd.NewPage()
+            Assert.True(PrintDocumentHelpers.bXpv_TblFraTxt(oXpd, 3, 2, 20, 20, 20, "40" & vbTab & "60" & vbTab & "60",
+                String.Join(vbCrLf, {"5:番号" & vbTab & "5:名前" & vbTab & "5:住所", "6:" & nPge & vbTab & "4:山田 太郎" & vbTab & "4:東京都千代田区"})))
+        Next
+        oXpd.EndDoc()
+        Dim qPdf = IO.Path.Combine(IO.Path.GetTempPath(), "standin-table.pdf"), qPwd = IO.Path.ChangeExtension(qPdf, ".pwd.pdf")
+        Assert.True(PrintDocumentHelpers.ExportPdf(oXpd, False, False, qPdf))
+        Assert.True(PrintDocumentHelpers.ExportPdfWithPassword(oXpd, False, qPwd, "secret"))
+        Assert.Equal(2, Text.RegularExpressions.Regex.Matches(IO.File.ReadAllText(qPdf), "/Type\s*/Page\b").Count)
+        Assert.DoesNotContain("/Encrypt", IO.File.ReadAllText(qPdf))
+        Assert.Contains("/Encrypt", IO.File.ReadAllText(qPwd))
+    End Sub
+
+    ' The main window's barcode control draws an EAN-13 and a customer barcode; an EAN-13 text with a wrong check
+    ' digit gives bRetSuc False.
+    <Fact>
+    Public Sub BarcodeImagesForEan13AndCustomerBarcode()
+        StartFreeEdition()
+        Dim bSuc As Boolean
+        Dim qPost = AppState.q_PostBcd("100-0014", "東京都千代田区永田町1丁目7-1")
+        Assert.NotNull(AppHelpers.oZzc_BcdImg(2, "4901234567894", bSuc))
+        Assert.True(bSuc)
+        Assert.NotNull(AppHelpers.oZzc_BcdImg(8, qPost, bSuc))
+        Assert.True(bSuc)
+        Assert.Null(AppHelpers.oZzc_BcdImg(2, "4901234567890", bSuc))
+        Assert.False(bSuc)
+    End Sub
+
+    Private Shared Function FindControl(oCtl As Control, qText As String) As Control
+        For Each c As Control In oCtl.Controls
+            If c.Text = qText AndAlso c.Visible Then Return c
+            Dim o = FindControl(c, qText)
+            If o IsNot Nothing Then Return o
+        Next
+        Return Nothing
+    End Function
+End Class
