@@ -6,7 +6,7 @@ bash scripts/install.sh
 bash scripts/build.sh
 bash scripts/printer.sh > /dev/null 2>&1
 sh stubs/servers/run.sh status > /dev/null || { sh stubs/servers/run.sh start > /dev/null; STOP=1; }
-export MONO_IOMAP=all
+export MONO_IOMAP=all FONTCONFIG_FILE="$PWD/scripts/fonts.conf"
 Xvfb :91 -screen 0 1280x1024x24 > /dev/null 2>&1 & XPID=$!
 export DISPLAY=:91
 export PATH="$PWD/stubs/shims:$PATH"

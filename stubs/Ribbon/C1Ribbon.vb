@@ -195,8 +195,6 @@ Namespace C1.Win.C1Ribbon
             oPnl.Controls.Add(oLbl)
             oPnl.Controls.Add(oCbo)
             AddHandler oCbo.SelectedIndexChanged, AddressOf aTxtChg
-            oCbo.DrawMode = DrawMode.OwnerDrawFixed
-            AddHandler oCbo.DrawItem, Sub(s, e) FarPoint.Win.Spread.SpreadComboBox.ComboDrawItem(oCbo, e)
             AddHandler oCbo.TextChanged, AddressOf aTxtChg
         End Sub
 

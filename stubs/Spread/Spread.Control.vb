@@ -18,17 +18,6 @@ Namespace FarPoint.Win.Spread
 
     Friend Class SpreadComboBox
         Inherits ComboBox
-        Public Sub New()
-            DrawMode = DrawMode.OwnerDrawFixed
-        End Sub
-        ' Mono's own drop-down list draws no Japanese text, so the items are drawn here.
-        Protected Overrides Sub OnDrawItem(e As DrawItemEventArgs)
-            ComboDrawItem(Me, e)
-        End Sub
-        Friend Shared Sub ComboDrawItem(o As ComboBox, e As DrawItemEventArgs)
-            e.DrawBackground()
-            If e.Index >= 0 Then TextRenderer.DrawText(e.Graphics, o.GetItemText(o.Items(e.Index)), o.Font, e.Bounds, e.ForeColor, TextFormatFlags.VerticalCenter Or TextFormatFlags.NoPrefix)
-        End Sub
         Protected Overrides Function IsInputKey(keyData As Keys) As Boolean
             Return FpSpread.IsEditKey(keyData) OrElse MyBase.IsInputKey(keyData)
         End Function
