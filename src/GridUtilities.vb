@@ -79,19 +79,24 @@ Public Module GridUtilities
             Dim n = DirectCast(t, NumberCellType).DecimalPlaces
             Return dFix(DirectCast(t, NumberCellType), d).ToString("F" & Math.Max(0, n).ToString(), CultureInfo.CurrentCulture)
         End If
-        If TypeOf t Is TextCellType OrElse TypeOf o Is String AndAlso Not TypeOf t Is ComboBoxCellType Then Return Convert.ToString(o, CultureInfo.CurrentCulture)
+        If TypeOf t Is TextCellType OrElse bIdxCbo(t) OrElse TypeOf o Is String AndAlso Not TypeOf t Is ComboBoxCellType Then Return Convert.ToString(o, CultureInfo.CurrentCulture)
         Return oSht.Cells(r, c).Text
     End Function
 
     Private Sub aCel(oSht As SheetView, r As Integer, c As Integer, q As String, bRaw As Boolean)
         If q Is Nothing OrElse q = "" Then
             oSht.SetValue(r, c, Nothing)
-        ElseIf bRaw Then
+        ElseIf bRaw OrElse bIdxCbo(oSht.GetCellType(r, c)) AndAlso IsNumeric(q) Then
             oSht.SetValue(r, c, q)
         Else
             oSht.Cells(r, c).Text = q
         End If
     End Sub
+
+    ' An index combo's value (and clip text without bFmt) is its 0-based item index.
+    Private Function bIdxCbo(t As Object) As Boolean
+        Return TypeOf t Is ComboBoxCellType AndAlso DirectCast(t, ComboBoxCellType).EditorValue = EditorValue.Index
+    End Function
 
     Public Function qXss_GetTxt(ByVal oXss As FpSpread, ByVal nCol As Integer, ByVal nRow As Integer) As String
         Return qCel(oXss.ActiveSheet, nRow - 1, nCol - 1, False)
