@@ -156,7 +156,7 @@ Public Module TestSupport
                 Dim oAct = oActions(0).Value
                 oActions.RemoveAt(0)
                 Seen.Add(oFrm.GetType().Name & ":" & oFrm.Text)
-                oAct(oFrm)
+                oFrm.BeginInvoke(New MethodInvoker(Sub() oAct(oFrm)))   ' posted: an action that opens another dialog doesn't stop the timer
                 Exit For
             End If
         Next
