@@ -31,6 +31,8 @@ Public Class SpreadsheetForm
         Call aAah_Prp()
 
         Call AppHelpers.FormatHeaders(3, Nothing)
+        ' The empty sheet is the baseline until a record loads (Mono raises LostFocus as the view first shows).
+        StartupModule.ClipAahDateChanged = GridUtilities.qXss_GetClp(MainSpread, 2, 1, 2, AppHelpers.o1Max.nAahRowS, False)
         AppState.b0Evt = True
     End Sub
 
