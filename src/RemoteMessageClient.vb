@@ -9,7 +9,7 @@ Imports System.Net
 '     aco\<お客様番号>.xpw  パスワード変更依頼
 '     log\<お客様番号>.log  アクセスログ（追記）
 '     dat\<お客様番号>\      データファイル・共有伝言（Shift_JIS）、bak\<お客様番号>\ クラウドバックアップ（zip）
-'   aco／log は製品（nKndPrd=2 スカイ、ほか エバー）ごと。お客様番号のない（無料版）ときは状態・ログを持たない。
+'   aco／log は製品（nKndPrd=2 スカイ、ほか エバー）ごと。無料版（お客様番号なし）は aco\.use・log\.log。
 '******************************************************************************
 Module RemoteMessageClient
 
@@ -163,7 +163,6 @@ Module RemoteMessageClient
         Dim qTxt As String = ""
         Dim qOut As String = ""
         nRetErr = 0 : qRetErr = ""
-        If qNbx = "" Then Return True
         If Not bSky_TxtGet(qSky_Aco() & qNbx & ".use", qTxt, nRetErr, qRetErr) Then Return False
         For Each qLin As String In qTxt.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
             If qLin.Split(ControlChars.Tab)(0) <> o0Sky.qMyPc Then qOut &= qLin & vbCrLf
@@ -180,7 +179,6 @@ Module RemoteMessageClient
                                 ByRef nRetErr As Integer, ByRef qRetErr As String) As Integer
         Dim qTxt As String = ""
         nRetErr = 0 : qRetErr = "" : qRetPc = ""
-        If qNbx = "" Then Return 1
         If Not bSky_TxtGet(qSky_Aco() & qNbx & ".use", qTxt, nRetErr, qRetErr) Then Return 0
         For Each qLin As String In qTxt.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
             Dim qA() As String = qLin.Split(ControlChars.Tab)
@@ -195,7 +193,6 @@ Module RemoteMessageClient
     '排他管理情報の全クリア
     Public Function bSky_UseCls(ByVal qNbx As String, ByVal qClpXpm As String, ByRef nRetErr As Integer, ByRef qRetErr As String) As Boolean
         nRetErr = 0 : qRetErr = ""
-        If qNbx = "" Then Return True
         Return bSky_TxtPut(qSky_Aco() & qNbx & ".use", "", nRetErr, qRetErr)
     End Function
 
@@ -206,7 +203,6 @@ Module RemoteMessageClient
         Dim bDat() As Byte
         nRetErr = 0 : qRetErr = ""
         With o0Sky
-            If o0App.qNbx = "" Then Return True
             bDat = Text.Encoding.UTF8.GetBytes(String.Join(vbTab, Now.ToString("yyyy/MM/dd HH:mm:ss"), qAppId, .qVer, .qMyPc, .qMacAdr,
                                                            .mUseS.ToString) & vbCrLf)
             Return b_FtpRun(qSky_Log() & o0App.qNbx & ".log", .qFtpLgi, .qFtpPwd, WebRequestMethods.Ftp.AppendFile, bDat, nRetErr, qRetErr)
