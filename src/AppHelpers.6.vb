@@ -449,6 +449,12 @@ Partial Module AppHelpers
                 Catch ex As Exception
                 End Try
 
+            Case Is = 2
+                Dim q1Fil As String = "", q1Pth As String = ""
+                If AppState.b_DiaFilSve(31, SqlRowBuilder.LocalSettings.FolderDio, q1Fil, q1Pth, "") = False Then Exit Sub
+                Dim q1Pwd As String = PasswordDialog.q_Pwd("PDFファイルのパスワード（不要なら空欄）", "PDF出力", "", False)
+                If q1Pwd = "" Then b1Dmy = PrintDocumentHelpers.ExportPdf(oXpd, False, False, q1Pth) Else b1Dmy = PrintDocumentHelpers.ExportPdfWithPassword(oXpd, False, q1Pth, q1Pwd)
+
         End Select
 
     End Sub

@@ -238,7 +238,6 @@ Partial Class PrintPreviewForm
         Me.PdfButton.Text = "PDF出力"
         Me.PdfButton.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.PdfButton.UseVisualStyleBackColor = True
-        Me.PdfButton.Visible = False
         '
         'PdfBackLabel
         '

@@ -85,7 +85,6 @@ Partial Class PrintPreviewForm3
         Me.PdfButton.Text = "PDF出力"
         Me.PdfButton.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.PdfButton.UseVisualStyleBackColor = True
-        Me.PdfButton.Visible = False
         '
         'BtnPrn1
         '

@@ -680,7 +680,7 @@ Public Class PrintSettingsForm
         For i = 2 To 3
             GridUtilities.aXss_FmtTxt(Me.FormatSpread, 1, i, True, 60, False, "", False, False)     '／名称（ビジュアル）
         Next i
-        GridUtilities.aXss_FmtCbo(Me.FormatSpread, 1, 4, True)                  '／ビジュアル：カバー...　⇒　コンボ
+        GridUtilities.aXss_FmtCboSet(Me.FormatSpread, 1, 4, 12, Split(" A4縦 A4横 A5縦 A5横 A3縦 A3横 B5縦 B5横 B4縦 B4横 葉書縦 葉書横"), 12, False, True, False)   '／用紙コンボ（項目は設計時リソースにあったもの）
 
         For i = 5 To 6
             ' Two kinds of number cell are used: whole numbers 0 to 99, and one decimal 0.0 to
