@@ -6,6 +6,8 @@ Imports System.Reflection
 '   up to the main window, on a fresh copy of the shipped data. ShowMainWindow then opens the main window (without
 '   blocking the test) and CloseMainWindow closes it.
 ' - Answer / OnForm: dialogs the program opens modally are answered by a timer while their own message loop runs.
+'   Under Mono the timer doesn't tick again while an action runs: an action that opens another dialog posts that click
+'   with BeginInvoke.
 Public Module TestSupport
     Public Function NewConnection() As Object
         Return Activator.CreateInstance(GetType(AccessDbUtil).Assembly.GetType("System.Data.OleDb.OleDbConnection"))
@@ -159,7 +161,7 @@ Public Module TestSupport
                 Dim oAct = oActions(0).Value
                 oActions.RemoveAt(0)
                 Seen.Add(oFrm.GetType().Name & ":" & oFrm.Text)
-                oFrm.BeginInvoke(New MethodInvoker(Sub() oAct(oFrm)))   ' posted: an action that opens another dialog doesn't stop the timer
+                oAct(oFrm)
                 Exit For
             End If
         Next

@@ -185,7 +185,7 @@ Namespace C1.Win.C1Ribbon
         Inherits RibbonItem
         Private ReadOnly oPnl As New Panel
         Private ReadOnly oLbl As New Label With {.AutoSize = True, .Location = New Point(0, 5)}
-        Private ReadOnly oCbo As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .DisplayMember = "Text", .Width = 100, .ItemHeight = 20}  ' Mono draws no Japanese item text in lower rows
+        Private ReadOnly oCbo As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .DisplayMember = "Text", .Width = 100}
         Private qLst As String = ""
 
         Public Event TextChanged As EventHandler

@@ -18,14 +18,6 @@ Namespace FarPoint.Win.Spread
 
     Friend Class SpreadComboBox
         Inherits ComboBox
-        ' Mono's drop-down list leaves out items with Japanese text, so the items are drawn here.
-        Public Sub New()
-            DrawMode = DrawMode.OwnerDrawFixed
-        End Sub
-        Protected Overrides Sub OnDrawItem(e As DrawItemEventArgs)
-            e.DrawBackground()
-            If e.Index >= 0 Then Using b As New SolidBrush(e.ForeColor) : e.Graphics.DrawString(Items(e.Index).ToString(), e.Font, b, e.Bounds) : End Using
-        End Sub
         Protected Overrides Function IsInputKey(keyData As Keys) As Boolean
             Return FpSpread.IsEditKey(keyData) OrElse MyBase.IsInputKey(keyData)
         End Function
