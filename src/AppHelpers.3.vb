@@ -464,7 +464,7 @@ L_EXT:
             End Select
 
             'Windows ファイル管理できるよう、「顧客番８」終了
-            Call Process.Start("EXPLORER.EXE", "/e, " & qFolPth)
+            Call Process.Start("EXPLORER.EXE", "/e, " & AppState.q9Pth(qFolPth))
 
             ' The form is closed after Explorer starts, as the confirmation message tells the
             ' user.

@@ -281,7 +281,8 @@ ExitSub:
 			Case Else : Exit Sub
 		End Select
 
-		System.Windows.Forms.Help.ShowHelp(oFrm, "kob8.chm", System.Windows.Forms.HelpNavigator.Topic, qTpc)
+		' Mono's Help.ShowHelp does nothing: the help file and topic go to the shell (HTML Help's "file.chm::/topic" form).
+		b0Dmy = MessageBoxHelper.b_UrlExe(IO.Path.Combine(q_AppPth(False), "kob8.chm") & "::/" & qTpc, "", n0Dmy, q0Dmy)
 
 	End Sub
 

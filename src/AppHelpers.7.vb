@@ -315,7 +315,7 @@ zzc_Exit:
         End If
 
         Try
-            System.Diagnostics.Process.Start(qUrl)
+            MessageBoxHelper.aUrl_Opn(qUrl)
         Catch oErr
             ' Inside a Catch the Err object holds the caught exception, so Number and Description
             ' describe it.

@@ -487,7 +487,7 @@ Partial Module AppState
 
 #Region "files and folders"
     ' Path for System.IO: "X:\…" maps to ~/drive_x/… off Windows, and "\" becomes "/" there.
-    Private Function q9Pth(ByVal qPth As String) As String
+    Friend Function q9Pth(ByVal qPth As String) As String
         If qPth Is Nothing Then Return ""
         If Path.DirectorySeparatorChar = "\"c Then Return qPth
         If qPth.Length >= 2 AndAlso qPth(1) = ":"c AndAlso Char.IsLetter(qPth(0)) AndAlso (qPth.Length = 2 OrElse qPth(2) = "\"c OrElse qPth(2) = "/"c) Then

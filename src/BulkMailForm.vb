@@ -274,7 +274,7 @@ Public Class BulkMailForm
             Try
 
                 '*** ファイル表示 ***
-                System.Diagnostics.Process.Start(t_Fil)
+                MessageBoxHelper.aUrl_Opn(t_Fil)
 
             Catch ex As Exception
                 ' Err() reflects the exception caught here and supplies the number and description

@@ -331,7 +331,7 @@ Public Class DocumentArchiveForm
                         q_PthFol = qXss_GetTxt(CriteriaSpread, 1, nRow)
                         ' Opens whatever the folder cell holds at click time, not the folder of
                         ' the last search.
-                        System.Diagnostics.Process.Start("EXPLORER.EXE", "/e, " & q_PthFol)    'フォルダー開き
+                        System.Diagnostics.Process.Start("EXPLORER.EXE", "/e, " & AppState.q9Pth(q_PthFol))    'フォルダー開き
                 End Select
 
             End If
@@ -378,7 +378,7 @@ Public Class DocumentArchiveForm
                             Try
                                 ' Opens the file with the program the shell associates with it. A
                                 ' failure is reported in a message, not thrown.
-                                System.Diagnostics.Process.Start(q_PthFil)
+                                MessageBoxHelper.aUrl_Opn(q_PthFil)
                             Catch ex As Exception
                                 With Err()
                                     q0Msg = "ファイル表示エラーです。" & vbCrLf & vbCrLf _

@@ -249,7 +249,7 @@ Public Class MailForm
             Try
                 ' Opens the file with the program Windows associates with it. A failure is shown
                 ' to the user instead of being thrown.
-                Process.Start(q2Fil)
+                MessageBoxHelper.aUrl_Opn(q2Fil)
             Catch ex As Exception
                 With Err()
                     AppState.q0Msg = "ファイル表示エラーです。" & vbCrLf & vbCrLf & _
