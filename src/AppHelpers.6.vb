@@ -724,6 +724,8 @@ FillEnd:
             If q1Fol = "" Then Exit Function
             ' The path is normalised here so the comparisons below, which end in "\", match.
             q1Fol = AppState.q_AddYen(q1Fol)
+            ' Off Windows the picker answers with "/"; the program folder is compared below in its "\" form.
+            If IO.Path.DirectorySeparatorChar = "/"c Then q1Fol = q1Fol.Replace(AppState.q_AppPth(False) & "/", AppState.q_AppPth(True))
 
             ' The program folder and its dats, datf, tmp and tpl subfolders are refused. The loop
             ' asks again until another folder is picked or the picker is cancelled.

@@ -587,6 +587,8 @@ EndSub:
             End Select
 
             qCmdStr = o0App.qFolTmp & " <ZIP_PASSWORD>"
+            ' Mono's argument parser takes "\" as an escape, which would swallow the separators.
+            If IO.Path.DirectorySeparatorChar = "/"c Then qCmdStr = qCmdStr.Replace("\", "/")
 
             ' This waits for the external program to exit before copying back. The form does not
             ' respond until it finishes.
