@@ -339,9 +339,9 @@ Lp_GrpCNX:
         End Select
 
         '/ ワークにコピーしたグループファイルの移行処理
-        qPthFil = q_AddYen(qFolOld) + "kob7x.grp"
-        ' The group list and the database files below are taken from qFolOld, not from the work
-        ' folder.
+        qPthFil = q_AddYen(o0App.qFolTmp) + "kob7x.grp"
+        ' The group list and the database files below are taken from the work folder, where the
+        ' copy (and for Evr7Zip the expansion) put them.
         Call aZzv_Grp(qPthFil, o0App.qFolDatE, nRetCntO, nRetCntX)
 
         '/ その他のファイルは、チェックして、コピー
@@ -350,11 +350,11 @@ Lp_GrpCNX:
             ' are the group files. Each copy counts on its own. Unlike versions 5 and 6, a source
             ' group file that does not exist counts as a failure.
             If nGrp = -1 Then
-                qPthFil = q_AddYen(qFolOld) + "kob7xtpl.mdb"
+                qPthFil = q_AddYen(o0App.qFolTmp) + "kob7xtpl.mdb"
             Else
                 ' Adding 1000 and keeping the last three characters pads the number. For example,
                 ' 5 gives "1005", then "005", so the file is kob7x005.mdb.
-                qPthFil = q_AddYen(qFolOld) + "kob7x" + q_StrRit((nGrp + 1000).ToString, 3, 0) + ".mdb"
+                qPthFil = q_AddYen(o0App.qFolTmp) + "kob7x" + q_StrRit((nGrp + 1000).ToString, 3, 0) + ".mdb"
             End If
 
             ' GetFileName("bas", nGrp) uses the same index, so each old file lands on its
