@@ -671,7 +671,9 @@ Namespace FarPoint.Win.Spread
 
         Friend Sub PutValue(r As Integer, c As Integer, o As Object) Implements ICellArea.PutValue
             If TypeOf o Is DBNull Then o = Nothing
-            Info(r, c, True).Value = o
+            Dim x = Info(r, c, True)
+            If Equals(x.Value, o) Then Exit Sub
+            x.Value = o
             Models.Data.RaiseChanged()
             Repaint()
         End Sub

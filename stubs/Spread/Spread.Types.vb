@@ -28,7 +28,7 @@ Namespace FarPoint.Win.Spread.Model
         Inherits EventArgs
     End Class
 
-    ''' <summary>Raises Changed whenever a cell value of its sheet is set.</summary>
+    ''' <summary>Raises Changed whenever a cell value of its sheet changes.</summary>
     Partial Public Class DefaultSheetDataModel
         Public Event Changed(sender As Object, e As SheetDataModelEventArgs)
         Friend Sub RaiseChanged()
