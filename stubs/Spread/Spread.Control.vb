@@ -25,15 +25,6 @@ Namespace FarPoint.Win.Spread
             MyBase.OnKeyDown(e)
             If Not DroppedDown OrElse e.KeyCode = Keys.Escape Then FpSpread.EditorKey(Me, e)
         End Sub
-        ' Drawn here: Mono's own list leaves out lines whose fallback (Japanese) glyphs are taller than its item height.
-        Protected Overrides Sub OnFontChanged(e As EventArgs)
-            MyBase.OnFontChanged(e)
-            DrawMode = DrawMode.OwnerDrawFixed : ItemHeight = TextRenderer.MeasureText("あ", Font).Height
-        End Sub
-        Protected Overrides Sub OnDrawItem(e As DrawItemEventArgs)
-            e.DrawBackground()
-            If e.Index >= 0 Then TextRenderer.DrawText(e.Graphics, Items(e.Index).ToString(), e.Font, e.Bounds, e.ForeColor, TextFormatFlags.VerticalCenter)
-        End Sub
     End Class
 
     ''' <summary>The grid: shows the active sheet, lets the user select, edit and click cells.</summary>
