@@ -88,7 +88,7 @@ Public Class ConversionTests
     ' ConversionForm (cnv1) with oClick's buttons clicked and the answers given in turn (a path = the folder picked),
     ' until the form closes.
     Private Sub RunConversion(oClick As Action(Of ConversionForm), ParamArray qAns() As String)
-        OnForm(Of ConversionForm)(oClick)
+        OnForm(Of ConversionForm)(Sub(f) f.BeginInvoke(New MethodInvoker(Sub() oClick(f))))   ' posted: its dialogs get answered
         For Each q In qAns
             If q.StartsWith("/") Then PickFolder(q) Else Answer(q)
         Next

@@ -48,10 +48,9 @@ Public Module TestSupport
     End Sub
 
     Private Sub StartProgram(bPaid As Boolean, qEdi As String, nKndPrd As Integer, qPay As String)
+        ClearAnswers()                          ' answers an earlier test left unused
         Dim qDatf = IO.Path.Combine(AppState.q_AppPth(False), "datf")
         If IO.Directory.Exists(qDatf) Then IO.Directory.Delete(qDatf, True)
-        Dim qDate = IO.Path.Combine(AppState.q_AppPth(False), "date")
-        If IO.Directory.Exists(qDate) Then IO.Directory.Delete(qDate, True)
         IO.Directory.CreateDirectory(qDatf)
         For Each qFil In IO.Directory.GetFiles(IO.Path.Combine(AppState.q_AppPth(False), "tpl"))
             IO.File.Copy(qFil, IO.Path.Combine(qDatf, IO.Path.GetFileName(qFil)))
@@ -84,7 +83,6 @@ Public Module TestSupport
         If bPaid Then
             o0App.nKndPaid = 1 : o0App.nKndPrd = nKndPrd : o0App.qEdi = qEdi : o0App.qPay = qPay : o0App.bOfflin = True
             o0App.qAppNme = AppHelpers.qZzc_AppNme(False, qEdi, 0)
-            If nKndPrd = 1 Then bZzc_DatFill(AppState.q_AppPth(True) & DataFolderE)   ' a paid Ever install's data, as Main fills it
         Else
             OnForm(Of FreeEditionForm)(Sub(f) f.BtnStt1.PerformClick())
             DialogRouter.DispatchByCode("fre1")
