@@ -7,15 +7,13 @@ bash scripts/build.sh
 bash scripts/printer.sh > /dev/null 2>&1
 sh stubs/servers/run.sh status > /dev/null || { sh stubs/servers/run.sh start > /dev/null; STOP=1; }
 export MONO_IOMAP=all FONTCONFIG_FILE="$PWD/scripts/fonts.conf"
-Xvfb :91 -screen 0 1280x1024x24 > /dev/null 2>&1 & XPID=$!
-export DISPLAY=:91
 export PATH="$PWD/stubs/shims:$PATH"
-trap 'kill $XPID 2>/dev/null; [ -n "$STOP" ] && sh stubs/servers/run.sh stop > /dev/null; true' EXIT
-# One process per test class: the program keeps its state in modules, so classes don't share it.
+trap '[ -n "$STOP" ] && sh stubs/servers/run.sh stop > /dev/null; true' EXIT
+# One process and one X display (Xvfb) per test class: the program keeps its state in modules, so classes don't share it.
 set +e
 PASS=0; FAIL=0; LOG=$(mktemp)
 for C in $(grep -ho "^Public Class [A-Za-z]*Tests" tests/*.vb | awk '{print $3}'); do
-  timeout 900 mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe tests/bin/Debug/AppSettings.Tests.dll \
+  timeout 900 xvfb-run -a -s "-screen 0 1280x1024x24" mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe tests/bin/Debug/AppSettings.Tests.dll \
     -noshadow -parallel none -class "AppSettings.Tests.$C" > "$LOG" 2>&1
   RC=$?; grep -v "^\s*\(Discover\|Start\|Finish\)" "$LOG"
   T=$(grep -o "Total: [0-9]*" "$LOG" | grep -o "[0-9]*"); F=$(grep -o "Failed: [0-9]*" "$LOG" | grep -o "[0-9]*")

@@ -49,6 +49,7 @@ Public Module TestSupport
 
     Private Sub StartProgram(bPaid As Boolean, qEdi As String, nKndPrd As Integer, qPay As String)
         ClearAnswers()                          ' answers an earlier test left unused
+        IO.File.Delete(IO.Path.Combine(AppState.q_AppPth(False), "kob8x.lcl"))   ' local settings of a new install: none yet
         Dim qDatf = IO.Path.Combine(AppState.q_AppPth(False), "datf")
         If IO.Directory.Exists(qDatf) Then IO.Directory.Delete(qDatf, True)
         IO.Directory.CreateDirectory(qDatf)
