@@ -11,11 +11,17 @@ export PATH="$PWD/stubs/shims:$PATH"
 trap '[ -n "$STOP" ] && sh stubs/servers/run.sh stop > /dev/null; true' EXIT
 # One process and one X display (Xvfb) per test class: the program keeps its state in modules, so classes don't share it.
 set +e
-PASS=0; FAIL=0; LOG=$(mktemp)
+PASS=0; FAIL=0; LOG=$(mktemp); N=200
 for C in $(grep -ho "^Public Class [A-Za-z]*Tests" tests/*.vb | awk '{print $3}'); do
-  timeout 900 xvfb-run -a -s "-screen 0 1280x1024x24" mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe tests/bin/Debug/AppSettings.Tests.dll \
-    -noshadow -parallel none -class "AppSettings.Tests.$C" > "$LOG" 2>&1
-  RC=$?; grep -v "^\s*\(Discover\|Start\|Finish\)" "$LOG"
+  for TRY in 1 2; do
+    N=$((N+1)); Xvfb :$N -screen 0 1280x1024x24 -nolisten tcp > /dev/null 2>&1 & XPID=$!
+    for i in $(seq 1 50); do xdpyinfo -display :$N > /dev/null 2>&1 && break; sleep 0.2; done
+    DISPLAY=:$N timeout 900 mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe tests/bin/Debug/AppSettings.Tests.dll \
+      -noshadow -parallel none -class "AppSettings.Tests.$C" > "$LOG" 2>&1
+    RC=$?; kill $XPID; wait $XPID 2> /dev/null
+    grep -q "Could not open display" "$LOG" || break
+  done
+  grep -v "^\s*\(Discover\|Start\|Finish\)" "$LOG"
   T=$(grep -o "Total: [0-9]*" "$LOG" | grep -o "[0-9]*"); F=$(grep -o "Failed: [0-9]*" "$LOG" | grep -o "[0-9]*")
   E=$(grep -o "Errors: [0-9]*" "$LOG" | grep -o "[0-9]*")
   if [ -z "$T" ] || [ $RC -ne 0 ] && [ "${F:-0}" = 0 ]; then echo "$C: runner ended with $RC"; FAIL=$((FAIL+1)); T=0; F=0; E=0; fi
