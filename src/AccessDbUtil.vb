@@ -531,8 +531,10 @@ Module AccessDbUtil
                     q = q_StrMid(qZipAdr, n, 1, 0)
                     Select Case q
                         Case "０", "１", "２", "３", "４", "５", "６", "７", "８", "９"
-                            qr_adr = qr_adr & q
+                            Exit For
                         Case "－", "ー", "─", "｜", "│", "～", "／"
+                            Exit For
+                        Case Else
                             qr_adr = qr_adr & q
                     End Select
                 Next

@@ -125,8 +125,8 @@ Partial Module AppHelpers
 
         Try
 
-            ' Passing a file path opens it in the viewer Windows associates with .png.
-            System.Diagnostics.Process.Start(qRet)
+            ' Passing a file path opens it in the viewer associated with .png.
+            MessageBoxHelper.aUrl_Opn(qRet.Replace("\"c, IO.Path.DirectorySeparatorChar))
 
         Catch ex As Exception
 

@@ -108,8 +108,8 @@ Public Class MessageBoxHelper
 #End Region
 
 #Region "メイン処理"
-    'ＵＲＬを既定のアプリで開く（Mono のシェル実行は URL を開けないので、Unix では xdg-open に渡す）
-    Private Shared Sub aUrl_Opn(ByVal qUrl As String)
+    'ＵＲＬやファイルを既定のアプリで開く（Mono のシェル実行は URL もファイルも開けないので、Unix では xdg-open に渡す）
+    Friend Shared Sub aUrl_Opn(ByVal qUrl As String)
         If Environment.OSVersion.Platform = PlatformID.Unix Then
             Process.Start(New ProcessStartInfo("xdg-open", """" & qUrl & """") With {.UseShellExecute = False})
         Else

@@ -563,18 +563,10 @@ ExitTry:
                                , Optional ByRef qRetErr As String = "" _
                                ) As Boolean
         ' Overwrites the header text file with two lines, HeaderElement1 then HeaderElement2, in
-        ' Shift_JIS. The folder depends on nKndPrd: 2 uses qFolDatS, and any other value uses
-        ' qFolDatE.
+        ' Shift_JIS, in the data folder LoadHeaderFile reads.
         SaveHeaderFile = False
         '
-        Dim qTxtPath As String = ""
-        '
-        Select Case AppState.o0App.nKndPrd
-            Case 2
-                qTxtPath = AppState.o0App.qFolDatS & AppHelpers.GetFileName("bas", -11)
-            Case Else
-                qTxtPath = AppState.o0App.qFolDatE & AppHelpers.GetFileName("bas", -11)
-        End Select
+        Dim qTxtPath As String = AppHelpers.GetDataFolder() & AppHelpers.GetFileName("bas", -11)
         Try
             ' False opens the file for overwrite, so an existing file is truncated rather than
             ' appended to.

@@ -568,7 +568,7 @@ Namespace FarPoint.Win.Spread
                 AddHandler cb.SelectionChangeCommitted, Sub() BeginInvoke(New MethodInvoker(Sub() EndEdit(True)))
                 mEditor = cb
             Else
-                Dim tb As TextBox = If(TypeOf t Is GcTextBoxCellType, New GcTextBoxEditingControl(), New SpreadTextBox())
+                Dim tb As TextBox = If(TypeOf t Is GcTextBoxCellType OrElse TypeOf t Is TextCellType, New GcTextBoxEditingControl(), New SpreadTextBox())
                 tb.BorderStyle = BorderStyle.None : tb.Font = oFnt
                 tb.BackColor = s.BackColorAt(r, c) : tb.ForeColor = s.ForeColorAt(r, c)
                 tb.Multiline = TypeOf t Is TextCellType AndAlso DirectCast(t, TextCellType).Multiline
