@@ -191,7 +191,16 @@ Namespace FarPoint.Win.Spread
     ''' <summary>Style shared by Row and Column; it applies to every cell of the row or column.</summary>
     Public MustInherit Class RowColumnBase
         Friend ReadOnly mSt As New CellInfo()
+        Friend ReadOnly mHead As New CellInfo()         ' the header cell: Label
         Friend mSht As SheetView
+        Public Property Label As String
+            Get
+                Return If(mHead.Value Is Nothing, "", mHead.Value.ToString())
+            End Get
+            Set(q As String)
+                mHead.Value = q : Repaint()
+            End Set
+        End Property
         Friend mVisible As Boolean = True
         Protected Sub Repaint()
             mSht?.Repaint()
@@ -265,7 +274,6 @@ Namespace FarPoint.Win.Spread
     Partial Public Class Column
         Inherits RowColumnBase
         Friend mWidth As Single = 60
-        Friend ReadOnly mHead As New CellInfo()
         Public Property Resizable As Boolean = True
         Public Property Font As Font
             Get
@@ -283,20 +291,11 @@ Namespace FarPoint.Win.Spread
                 mWidth = Math.Max(0, o) : Repaint()
             End Set
         End Property
-        Public Property Label As String
-            Get
-                Return If(mHead.Value Is Nothing, "", mHead.Value.ToString())
-            End Get
-            Set(q As String)
-                mHead.Value = q : Repaint()
-            End Set
-        End Property
     End Class
 
     Partial Public Class Row
         Inherits RowColumnBase
         Friend mHeight As Single = 20
-        Friend ReadOnly mHead As New CellInfo()
         Friend ReadOnly mCells As New Dictionary(Of Integer, CellInfo)()
         Public Property Height As Single
             Get
@@ -304,14 +303,6 @@ Namespace FarPoint.Win.Spread
             End Get
             Set(o As Single)
                 mHeight = Math.Max(0, o) : Repaint()
-            End Set
-        End Property
-        Public Property Label As String
-            Get
-                Return If(mHead.Value Is Nothing, "", mHead.Value.ToString())
-            End Get
-            Set(q As String)
-                mHead.Value = q : Repaint()
             End Set
         End Property
     End Class
