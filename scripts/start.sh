@@ -9,7 +9,7 @@ if [ -z "$DISPLAY" ]; then
   Xvfb :90 -screen 0 1280x1024x24 > /dev/null 2>&1 & XPID=$!
   export DISPLAY=:90
 fi
-export MONO_IOMAP=all FONTCONFIG_FILE="$PWD/scripts/fonts.conf"
+export MONO_IOMAP=all FONTCONFIG_FILE="$PWD/scripts/fonts.conf" LANG=ja_JP.UTF-8
 export PATH="$PWD/stubs/shims:$PATH"
 mono src/bin/Debug/AppSettings.exe "$@"
 RC=$?

@@ -6,9 +6,15 @@ bash scripts/install.sh
 bash scripts/build.sh
 bash scripts/printer.sh > /dev/null 2>&1
 sh stubs/servers/run.sh status > /dev/null || { sh stubs/servers/run.sh start > /dev/null; STOP=1; }
-export MONO_IOMAP=all FONTCONFIG_FILE="$PWD/scripts/fonts.conf"
+export MONO_IOMAP=all FONTCONFIG_FILE="$PWD/scripts/fonts.conf" LANG=ja_JP.UTF-8
 export PATH="$PWD/stubs/shims:$PATH"
-trap '[ -n "$STOP" ] && sh stubs/servers/run.sh stop > /dev/null; true' EXIT
+# The tests' own home (Mono's registry, mapped drive folders) and temp folder (the single-instance lock), so a run
+# leaves the user's own program state as it was.
+RUNNER=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
+TESTHOME=$(mktemp -d)
+trap '[ -n "$STOP" ] && sh stubs/servers/run.sh stop > /dev/null; rm -rf "$TESTHOME"; true' EXIT
+mkdir "$TESTHOME/tmp"
+export HOME="$TESTHOME" TMPDIR="$TESTHOME/tmp"
 # One process and one X display (Xvfb) per test class: the program keeps its state in modules, so classes don't share it.
 set +e
 PASS=0; FAIL=0; LOG=$(mktemp); N=200
@@ -16,7 +22,7 @@ for C in $(grep -ho "^Public Class [A-Za-z]*Tests" tests/*.vb | awk '{print $3}'
   for TRY in 1 2; do
     N=$((N+1)); Xvfb :$N -screen 0 1280x1024x24 -nolisten tcp > /dev/null 2>&1 & XPID=$!
     for i in $(seq 1 50); do xdpyinfo -display :$N > /dev/null 2>&1 && break; sleep 0.2; done
-    DISPLAY=:$N timeout 900 mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe tests/bin/Debug/AppSettings.Tests.dll \
+    DISPLAY=:$N timeout 900 mono "$RUNNER" tests/bin/Debug/AppSettings.Tests.dll \
       -noshadow -parallel none -class "AppSettings.Tests.$C" > "$LOG" 2>&1
     RC=$?; kill $XPID; wait $XPID 2> /dev/null
     grep -q "Could not open display" "$LOG" || break

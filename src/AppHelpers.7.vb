@@ -250,7 +250,7 @@ zzc_Exit:
                         Exit Do
                     Else
                         'データがない場合
-                        If DialogRouter.CachedAas1Dialog.FilterClearButton.Enabled = True Then  '絞り込みがかかってる場合
+                        If DialogRouter.CachedAas1Dialog.FilterStatusLabel.Text <> "未実行" Then  '絞り込みがかかってる場合
                             ' The grid is hidden while the message shows and the filter is
                             ' cleared, and shown again afterwards.
                             .ResultSpread.Visible = False

@@ -8,14 +8,14 @@ Public Class PrintTests
     <Fact>
     Public Sub PrintsTwoRecordsAsLabelsOnThePdfPrinter()
         Dim oFrm = StartWithTwoRecords()
-        Dim qOld = Directory.GetFiles("/root/PDF")
+        Dim qOld = Directory.GetFiles(PdfFolder())
         OnForm(Of PrintPreviewForm)(Sub(f)
                                         Pump(500)
                                         GridUtilities.aXss_SetTxt(f.SettingsSpread, 1, 1, "1")
                                         f.BtnPrn1.PerformClick()
                                     End Sub)
         oFrm.PrintButton.PerformClick()
-        Dim qNew = WaitForFile(Function() Directory.GetFiles("/root/PDF").Except(qOld).FirstOrDefault())
+        Dim qNew = WaitForFile(Function() Directory.GetFiles(PdfFolder()).Except(qOld).FirstOrDefault())
         Assert.Equal(1, PageCount(qNew))
         Close()
     End Sub

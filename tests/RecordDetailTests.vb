@@ -116,7 +116,7 @@ Public Class RecordDetailTests
     End Function
 
     Private Shared Function PrintedPages() As Integer
-        Return If(IO.Directory.Exists("/root/PDF"), IO.Directory.GetFiles("/root/PDF", "*.pdf").Length, 0)
+        Return IO.Directory.GetFiles(PdfFolder(), "*.pdf").Length
     End Function
 
     ' Waits for the PDF printer's page (cups-pdf writes it apart).

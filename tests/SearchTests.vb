@@ -123,7 +123,7 @@ Public Class SearchTests
         Dim qDb = DataFile("kob8x001.mdb")
         Assert.Equal(5L, QueryValue(qDb, "SELECT COUNT(*) FROM TblAax"))
         Assert.Equal(Sorted(qNmeA), ShownSet())
-        Assert.Equal("19800315|100.0|1|03-1111-2222", QueryValue(qDb, "SELECT nDte01||'|'||dNum01||'|'||bChk01||'|'||qStr12 FROM TblAax WHERE qStr08='Tanaka Taro'"))
+        Assert.Equal("19800315|1980/03/15|100.0|1|03-1111-2222", QueryValue(qDb, "SELECT nDte01||'|'||qDte01||'|'||dNum01||'|'||bChk01||'|'||qStr12 FROM TblAax WHERE qStr08='Tanaka Taro'"))
         Assert.Equal(0L, QueryValue(qDb, "SELECT nDte02 FROM TblAax WHERE qStr08='Ito Ken'"))
         Assert.Equal(CLng(Date.Today.ToString("yyyyMMdd")), QueryValue(qDb, "SELECT nDte02 FROM TblAax WHERE qStr08='Takahashi Jiro'"))
         Finish()
@@ -259,6 +259,9 @@ Public Class SearchTests
         Assert.Equal(Sorted("Suzuki Hanako", "Sato Ichiro"), Search(True, Cnd(37, 202, "1979/01/01", "1995/12/31")))
         Assert.Equal("Ito Ken", Search(True, Cnd(38, 203)))                                             ' no 登録日
         Assert.Equal(4, Search(True, Cnd(38, 204)).Split(","c).Length)
+        OnForm(Of SearchForm)(Sub(s) Answer("BtnEnt1"))      ' nothing found: 「…絞り込みを解除します。」, no new record
+        Assert.Equal(Sorted(qNmeA), Search(True, Cnd(8, 101, "ZZZ")))
+        Assert.Equal("未実行", DialogRouter.CachedAas1Dialog.FilterStatusLabel.Text)
         Finish()
     End Sub
 

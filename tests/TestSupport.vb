@@ -21,6 +21,19 @@ Public Module TestSupport
         Return IO.Path.Combine(AppState.q_AppPth(False), "datf", qName)
     End Function
 
+    ' The PDF printer's output folder as cups-pdf finds it: its Out setting, ${HOME} being the printing user's home
+    ' (passwd, not this process's HOME); made here when the printer has not printed yet.
+    Public Function PdfFolder() As String
+        Dim qOut = "${HOME}/PDF"
+        For Each q In IO.File.ReadAllLines("/etc/cups/cups-pdf.conf")
+            If q.StartsWith("Out ") Then qOut = q.Substring(4).Trim()
+        Next
+        Dim qUsr = IO.File.ReadAllLines("/etc/passwd").Select(Function(q) q.Split(":"c)).First(Function(a) a(0) = Environment.UserName)
+        Dim qFol = qOut.Replace("${HOME}", qUsr(5)).Replace("${USER}", qUsr(0))
+        IO.Directory.CreateDirectory(qFol)
+        Return qFol
+    End Function
+
     ' One value from a SQLite file the program wrote.
     Public Function QueryValue(qFile As String, qSql As String) As Object
         Using oCon As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & qFile)
