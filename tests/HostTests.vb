@@ -1,5 +1,4 @@
 Imports System.Reflection
-Imports System.Reflection.Emit
 
 ' Issues 11 and 23: the host layer (AppState.2, RemoteMessageClient) and the network jobs of fre1, start-up and exit,
 ' against the shared stand-in servers or, where a test must serve other files, a second server of its own (Serve).
@@ -140,50 +139,26 @@ Public Class HostTests
         Assert.Equal("end", FlowState)
     End Sub
 
-    ' J14: the start-up check goes on when the served version is not newer; ソフト強制更新 with a newer one fetches the
-    ' updater into TmpUpx\, starts it with the program's path and ends.
+    ' J14: the start-up check goes on when the served version is the current one; ソフト強制更新 fetches the stand-in's
+    ' updater into TmpUpx\, starts it with the program's path and ends; the updater waits for the program to end.
     <Fact>
     Public Sub UpdateGoesOnWhenNotNewerAndForceUpdateStartsTheUpdaterAndEnds()
         StartFreeEdition()
         b_FolDel(o0Upx2.qFol, 0, "")
         Assert.False(b_Upx2(UpgradeUrl, UpgradeFile, q_StrLft(z1AppVer, 8, 0), "", o0Upx2, True))
         Assert.False(IO.Directory.Exists(o0Upx2.qFol))
-        Dim qDir = NewDir("updates.example/upx/kob8"), qMrk = o0Upx2.qFol & "ran.txt"
-        PutFile(qDir, "updates.example/upx/kob8/kob8.upx", "8.0.1.03" & vbCrLf & "kob8upd.exe" & vbCrLf)
-        MakeUpdater(IO.Path.Combine(qDir, "updates.example/upx/kob8/kob8upd.exe"), qMrk)
-        Dim oSrv = Serve("http", qDir)
-        Try
-            OnForm(Of FreeEditionForm)(Sub(f) Click(f.BtnUpd1))
-            Answer("BtnYes1")                   ' 「強制更新します。よろしいですか？」
-            RunFre1()
-        Finally
-            StopServer(oSrv, qDir)
-        End Try
+        OnForm(Of FreeEditionForm)(Sub(f) Click(f.BtnUpd1))
+        Answer("BtnYes1")                       ' 「強制更新します。よろしいですか？」
+        RunFre1()
         Assert.Equal("end", FlowState)
         Assert.True(IO.File.Exists(o0Upx2.qFol & "kob8upd.exe"))
-        For n = 1 To 100
-            If IO.File.Exists(qMrk) Then Exit For
-            Threading.Thread.Sleep(100)
-        Next
-        Assert.Equal(q_AppPth(True) & "kob8.exe", IO.File.ReadAllText(qMrk))
+        Threading.Thread.Sleep(2000)
+        Dim oUpd = Process.GetProcesses().Where(Function(p) IO.File.Exists("/proc/" & p.Id & "/cmdline") AndAlso
+                                                    IO.File.ReadAllText("/proc/" & p.Id & "/cmdline").Contains("kob8upd.exe")).ToList()
+        Assert.Equal(1, oUpd.Count)               ' still waiting: this process runs the program
+        Assert.EndsWith(vbNullChar & q_AppPth(True) & "kob8.exe" & vbNullChar, IO.File.ReadAllText("/proc/" & oUpd(0).Id & "/cmdline"))
+        oUpd(0).Kill()
         b_FolDel(o0Upx2.qFol, 0, "")
-    End Sub
-
-    ' The stand-in updater: a program that writes its arguments to qMrk.
-    Private Shared Sub MakeUpdater(qExe As String, qMrk As String)
-        Dim oAsm = AppDomain.CurrentDomain.DefineDynamicAssembly(New AssemblyName("kob8upd"), AssemblyBuilderAccess.Save, IO.Path.GetDirectoryName(qExe))
-        Dim oTyp = oAsm.DefineDynamicModule("kob8upd", "kob8upd.exe").DefineType("Updater", TypeAttributes.Public)
-        Dim oMain = oTyp.DefineMethod("Main", MethodAttributes.Public Or MethodAttributes.Static, Nothing, {GetType(String())})
-        Dim oIl = oMain.GetILGenerator()
-        oIl.Emit(OpCodes.Ldstr, qMrk)
-        oIl.Emit(OpCodes.Ldstr, " ")
-        oIl.Emit(OpCodes.Ldarg_0)
-        oIl.Emit(OpCodes.Call, GetType(String).GetMethod("Join", {GetType(String), GetType(String())}))
-        oIl.Emit(OpCodes.Call, GetType(IO.File).GetMethod("WriteAllText", {GetType(String), GetType(String)}))
-        oIl.Emit(OpCodes.Ret)
-        oTyp.CreateType()
-        oAsm.SetEntryPoint(oMain, PEFileKinds.ConsoleApplication)
-        oAsm.Save("kob8upd.exe")
     End Sub
 
     ' J15: a newer dictionary in zip.upy is fetched and unpacked beside the program (21); the same one again is not newer.

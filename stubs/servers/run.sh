@@ -7,6 +7,7 @@ case "$1" in
 start)
   running && { echo "already running ($ROOT)"; exit 0; }
   mkdir -p "$ROOT/www" && cp -r "$HERE/www/." "$ROOT/www/"
+  for H in updates.example www.vendor.example; do cp "$HERE/../kob8upd/bin/Debug/kob8upd.exe" "$ROOT/www/$H/upx/kob8/"; done
   mkdir -p "$ROOT/www/cloud.vendor.example/kob8" && head -c 262144 /dev/zero > "$ROOT/www/cloud.vendor.example/kob8/kob8.spd"
   /usr/bin/python3 "$HERE/servers.py" "$ROOT" > "$ROOT/servers.log" 2>&1 &
   echo $! > "$PID"
