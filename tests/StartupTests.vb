@@ -32,6 +32,19 @@ Public Class StartupTests
         End Try
     End Sub
 
+    ' A new Sky install's first start (paid, product 2, as its registry gives them; set by this test's own call): Main's
+    ' settings loads read the Sky data folder dats\ the build lays out, without a file error, before the sign-in.
+    <Fact>
+    Public Sub SkyFirstStartLoadsTheSettingsFromTheShippedSkyFolder()
+        HostTests.CallStartup("aZza_Ini1")
+        o0App.nKndPaid = 1 : o0App.nKndPrd = 2
+        Answer("BtnEsc1")                           ' 「ファイルエラーがありました。… 再試行しますか？」
+        For Each qKnd In {"grp", "lcl", "ini", "hed", "prs", "dt1"}
+            Assert.True(RunLoadOperation(qKnd), qKnd)
+        Next
+        ClearAnswers()
+    End Sub
+
     ' A second copy is refused while the program runs in another process (b_AppOne's lock), and allowed once it has ended.
     <Fact>
     Public Sub SecondInstanceIsRefusedWhileTheFirstRuns()
