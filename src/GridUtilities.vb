@@ -649,7 +649,7 @@ Public Module GridUtilities
     End Function
 
     ' Row names as PostcardPrinter and AppHelpers.BuildPrintSettings lay the 97 rows out; 3 and 15 are unnamed.
-    Private Function qPrfHedA() As String()
+    Public Function qPrfHedA() As String()
         If q0PrfHedA IsNot Nothing Then Return q0PrfHedA
         Dim q As New List(Of String) From {"", "共通フォント名", "書式名", "", "用紙", "タック横数（枚）", "タック縦数（枚）", "タック1枚幅（mm）",
             "タック1枚高（mm）", "タック間横隙間（mm）", "タック間縦隙間（mm）", "印刷開始座標", "タック枠", "郵便切手／郵便番号枠", "郵便番号配置", "",

@@ -617,6 +617,10 @@ Public Class PrintSettingsForm
         oXss = Me.FormatSpread
         oXss.SuspendLayout()
         With oXss.ActiveSheet.RowHeader
+            .Columns.Get(0).Width = 140                                 '／行名（印刷処理が引く名前、項目行は下で上書き）
+            For i = 1 To 97
+                .Cells(i - 1, 0).Text = GridUtilities.qPrfHedA()(i)
+            Next i
             ' Header blocks fill zero-based rows 18 to 53, 54 to 65, 66 to 77 and 78 to 89 in
             ' turn.
             nOfs = 17

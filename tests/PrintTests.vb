@@ -87,6 +87,22 @@ Public Class PrintTests
         Close()
     End Sub
 
+    ' 印刷値設定 names its format rows as the print code looks them up (19 to 90 after the items).
+    <Fact>
+    Public Sub PrintSettingsNamesTheFormatRows()
+        Dim oFrm = StartWithTwoRecords(), qHed As String() = Nothing
+        OnForm(Of PrintSettingsForm)(Sub(f)
+                                         Pump(500)
+                                         qHed = Enumerable.Range(0, 97).Select(Function(r) f.FormatSpread.ActiveSheet.RowHeader.Cells(r, 0).Text).ToArray()
+                                         f.BtnClo1.PerformClick()
+                                     End Sub)
+        oFrm.PresetsButton.PerformClick()
+        Assert.Equal({"共通フォント名", "書式名", "", "用紙", "タック横数（枚）", "タック縦数（枚）"}, qHed.Take(6))
+        Assert.Equal({"印刷開始座標", "タック枠", "郵便切手／郵便番号枠", "郵便番号配置", "", "郵便番号前3桁枠", "郵便番号後4桁枠", "行", "データ分類"}, qHed.Skip(10).Take(9))
+        Assert.Equal({"出力バーコード", "", "履歴行数", "履歴チェック数", "履歴最後日付", "履歴累計数値", "更新日"}, qHed.Skip(90))
+        Close()
+    End Sub
+
     <Fact>
     Public Sub ExportsTheListAsTsvWithItsHeader()
         Dim oFrm = StartWithTwoRecords()
