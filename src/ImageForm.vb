@@ -36,6 +36,7 @@ Public Class ImageForm
 
   Private Sub BtnCls1_Click(sender As Object, e As EventArgs) Handles BtnCls1.Click
     PicImg1.ImageLocation = Nothing
+    PicImg1.Image = Nothing
     BtnPrn1.Enabled = False
   End Sub
 
@@ -229,6 +230,7 @@ Public Class ImageForm
     Dim nWdhScl As Single = 1
     Dim nHigScl As Single = 1
     Dim oArea As Drawing.RectangleF = PrnDoc1.DefaultPageSettings.PrintableArea
+    If oArea.IsEmpty Then oArea = e.PageBounds
 
     nDspWid = oArea.Width
     nDspHei = oArea.Height

@@ -106,7 +106,8 @@ Public Class RecordDetailTests
     Private Function NewFile(qName As String) As String
         Dim q = IO.Path.Combine(IO.Path.GetTempPath(), qName)
         If q.EndsWith(".png") Then
-            Using b As New Bitmap(2000, 1000)
+            Using b As New Bitmap(2000, 1000), g = Graphics.FromImage(b)
+                g.Clear(Color.Navy)
                 b.Save(q, Imaging.ImageFormat.Png)
             End Using
         Else
@@ -316,7 +317,7 @@ Public Class RecordDetailTests
     <Fact>
     Public Sub J54_ImageManagerSetsCaptionsShowsPrintsAndClearsImages_Paid()
         Dim f = Open(True)
-        Dim qPng = NewFile("detail-image.png"), nPdf = PrintedPages(), bShown = False
+        Dim qPng = NewFile("detail-image.png"), bShown = False, bCleared = False, oPrv As New Printing.PreviewPrintController
         OnFormLater(Of ImageForm)(Sub(m)
                                  PickFile(qPng) : Press(m.XssImg1, 1, 3)      ' 1列目 設定
                                  GridUtilities.aXss_SetTxt(m.XssImg1, 1, 2, "front")
@@ -324,7 +325,10 @@ Public Class RecordDetailTests
                                  Answer("BtnYes1") : Press(m.XssImg1, 2, 4)   ' 2列目 消去
                                  Press(m.XssImg1, 1, 5)                       ' 1列目 表示
                                  bShown = m.PicImg1.ImageLocation <> ""
+                                 m.PrnDoc1.PrintController = oPrv             ' the printed page kept as an image
                                  Answer("BtnYes1") : m.BtnPrn1.PerformClick() ' 画像印刷
+                                 m.BtnCls1.PerformClick()                     ' 画像クリア
+                                 bCleared = m.PicImg1.Image Is Nothing
                                  m.BtnClo1.PerformClick()
                              End Sub)
         f.ExportImageButton.PerformClick()      ' 管理→画像管理
@@ -333,7 +337,8 @@ Public Class RecordDetailTests
         Assert.True(IO.File.Exists(qPfx & "_01.png"))
         Assert.False(IO.File.Exists(qPfx & "_02.png"))
         Assert.StartsWith("front", IO.File.ReadAllText(qPfx & "_i.tsv", Text.Encoding.GetEncoding("shift_jis")))
-        Assert.True(PrintedAfter(nPdf))
+        Assert.Equal(Color.Navy.ToArgb(), DirectCast(oPrv.GetPreviewPageInfo()(0).Image, Bitmap).GetPixel(400, 200).ToArgb())
+        Assert.True(bCleared)
     End Sub
 
     <Fact>
