@@ -111,7 +111,7 @@ Public Class MessageBoxHelper
     'ＵＲＬやファイルを既定のアプリで開く（Mono のシェル実行は URL もファイルも開けないので、Unix では xdg-open に渡す）
     Friend Shared Sub aUrl_Opn(ByVal qUrl As String)
         If Environment.OSVersion.Platform = PlatformID.Unix Then
-            Process.Start(New ProcessStartInfo("xdg-open", """" & qUrl & """") With {.UseShellExecute = False})
+            Process.Start(New ProcessStartInfo("xdg-open", """" & AppState.q9Pth(qUrl) & """") With {.UseShellExecute = False})
         Else
             Process.Start(qUrl)
         End If

@@ -116,7 +116,7 @@ Public Class SettingsJobsTests
         If IsChanged Then Answer("BtnNo1")      ' 「保存しますか？」 as the window closes
         oMain.DeleteFolderButton.PerformClick()
         Pump()
-        Assert.Contains("/e, " & o0App.qFolDatE.Replace("\", "/"), ShimLog())
+        Assert.Contains("/e, " & AppHelpers.GetDataFolder().Replace("\", "/"), ShimLog())
         Assert.False(oMain.Visible)
         Finish()
     End Sub
@@ -151,6 +151,25 @@ Public Class SettingsJobsTests
         Assert.Equal(1, nDel)
         Assert.True(IO.File.Exists(IO.Path.Combine(qFol, "20240115_山田商事_12000円_請求書_a.pdf")))
         Assert.Empty(IO.Directory.GetFiles(IO.Path.Combine(qFol, "del")))
+        Finish()
+    End Sub
+
+    <Fact>
+    Public Sub DocumentArchiveShowHandsTheFileInTheMappedFolderToTheShell()
+        Dim oMain = OpenMain(True)
+        SqlRowBuilder.LocalSettings.FolderElement = "C:\AppMibEle\"
+        Dim qFil = AppState.q9Pth("C:\AppMibEle\20261210_Beta_25000円_領収書.pdf")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(qFil))
+        IO.File.WriteAllText(qFil, "b")
+        OnFormLater(Of DocumentArchiveForm)(Sub(f)
+                                           Pump()
+                                           GridUtilities.aXss_SetTxt(f.CriteriaSpread, 1, 2, "")         '日付開始
+                                           f.BtnFnd1.PerformClick()
+                                           PressCell(f.FileSpread, 5, 1)                                  '表示
+                                           f.BtnClo1.PerformClick()
+                                       End Sub)
+        oMain.ElementButton.PerformClick()
+        Assert.Contains(qFil, ShimLog())
         Finish()
     End Sub
 
