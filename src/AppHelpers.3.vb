@@ -458,7 +458,7 @@ L_EXT:
 
             Select Case nKnd
                 Case 2
-                    qFolPth = o0App.qFolDatE
+                    qFolPth = GetDataFolder()
                 Case Else
                     qFolPth = q_AppPth(False)
             End Select
