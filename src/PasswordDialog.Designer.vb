@@ -66,6 +66,7 @@ Partial Class PasswordDialog
         Me.AcceptButton = Me.BtnEnt1
         Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoSize = True
         Me.CancelButton = Me.BtnEsc1
         Me.ClientSize = New System.Drawing.Size(280, 136)
         Me.Controls.Add(Me.MessageLabel)

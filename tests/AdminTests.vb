@@ -216,9 +216,11 @@ Public Class AdminTests
         StartSignedIn()
         o0App.qPwd = "old1"
         OnMenu(Sub(f) f.ChangePasswordButton.PerformClick())
+        Dim bWhole = True
         For Each q In {"old1", "new2", "new2"}           ' current, new, new again
             Dim qPwd = q
             OnForm(Of PasswordDialog)(Sub(f)
+                                          bWhole = bWhole AndAlso f.MessageLabel.Right <= f.ClientSize.Width   ' the prompt shown whole
                                           f.PasswordBox.Text = qPwd
                                           f.BtnEnt1.PerformClick()
                                       End Sub)
@@ -226,6 +228,7 @@ Public Class AdminTests
         Answer("BtnEnt1")                               ' 「パスワードを変更しました。」
         OnMenu(Sub(f) f.Close())
         DialogRouter.DispatchByCode("fst2")
+        Assert.True(bWhole)
         Assert.Equal("new2", o0App.qPwd)
         Assert.Equal(AppState.q_PwdEnc(1, "new2", False), IO.File.ReadAllText(qFtp & "evr/aco/" & qNbx & ".xpw"))
         Assert.Equal(AppState.q_PwdEnc(2, AppState.q_PwdEnc(1, "new2", False), False), RegValue("pwd"))
