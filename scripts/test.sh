@@ -22,10 +22,11 @@ for C in $(grep -ho "^Public Class [A-Za-z]*Tests" tests/*.vb | awk '{print $3}'
   for TRY in 1 2; do
     N=$((N+1)); Xvfb :$N -screen 0 1280x1024x24 -nolisten tcp > /dev/null 2>&1 & XPID=$!
     for i in $(seq 1 50); do xdpyinfo -display :$N > /dev/null 2>&1 && break; sleep 0.2; done
-    DISPLAY=:$N timeout 900 mono "$RUNNER" tests/bin/Debug/AppSettings.Tests.dll \
+    DISPLAY=:$N timeout -k 10 300 mono "$RUNNER" tests/bin/Debug/AppSettings.Tests.dll \
       -noshadow -parallel none -class "AppSettings.Tests.$C" > "$LOG" 2>&1
     RC=$?; kill $XPID; wait $XPID 2> /dev/null
-    grep -q "Could not open display" "$LOG" || break
+    # No summary: the display could not be opened, or the runner hung on exit (Mono's AppDomain unload): once more.
+    grep -q "Total:" "$LOG" && break
   done
   grep -v "^\s*\(Discover\|Start\|Finish\)" "$LOG"
   T=$(grep -o "Total: [0-9]*" "$LOG" | grep -o "[0-9]*"); F=$(grep -o "Failed: [0-9]*" "$LOG" | grep -o "[0-9]*")
