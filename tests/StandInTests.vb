@@ -65,6 +65,28 @@ Public Class StandInTests
         EndMain()
     End Sub
 
+    ' F2 on 基本入力's データ種類, then clicks on the ribbon's 管理 tab and its 登録: neither takes the focus, so the cell
+    ' editor is still the active control that MainForm's master registration reads, and the typed text is registered.
+    <Fact>
+    Public Sub RibbonClicksLeaveTheCellEditorToTheMasterRegistration()
+        Dim oFrm = StartMain()
+        oFrm.OpenButton.PerformClick()
+        Pump()
+        Dim oXss = DialogRouter.CachedAab1Dialog.MainSpread
+        oXss.Focus()
+        oXss.ActiveSheet.ActiveRowIndex = 2 : oXss.ActiveSheet.ActiveColumnIndex = 1
+        Xdo("key F2") : Xdo("type --delay 20 ""Bravo""")
+        Dim oTbc = oFrm.MainRibbon.Controls.OfType(Of TabControl)().First()
+        Dim rc = oTbc.GetTabRect(oTbc.TabPages.Cast(Of TabPage)().ToList().FindIndex(Function(o) o.Text = "管理"))
+        Dim p = oTbc.PointToScreen(New Point(rc.X + rc.Width \ 2, rc.Y + rc.Height \ 2))
+        Xdo("mousemove " & p.X & " " & p.Y & " click 1")
+        Dim oBtn = FindControl(oFrm.MainRibbon, "登録")
+        p = oBtn.PointToScreen(New Point(oBtn.Width \ 2, oBtn.Height \ 2))
+        Xdo("mousemove " & p.X & " " & p.Y & " click 1")
+        Assert.Equal("Bravo" & vbCrLf, QueryValue(DataFile("kob8x000.mdb"), "SELECT qClp FROM TblMas WHERE nKnd = 1003"))
+        EndMain()
+    End Sub
+
     ' A table built from given rows on each of two pages is exported as a two-page PDF, with a password when asked.
     <Fact>
     Public Sub TableRowsExportAsPdfPages()

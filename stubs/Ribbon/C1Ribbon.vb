@@ -72,6 +72,30 @@ Namespace C1.Win.C1Ribbon
         End Sub
     End Module
 
+    ' A button and the tab strip that, as the real ribbon's items, never take the focus: a click leaves the form's active control (a grid's cell editor) as it is.
+    Friend Class RibbonButtonView
+        Inherits Button
+        Public Sub New()
+            SetStyle(ControlStyles.Selectable, False)
+        End Sub
+    End Class
+
+    Friend Class RibbonTabStrip
+        Inherits TabControl
+        Public Sub New()
+            SetStyle(ControlStyles.Selectable, False)
+        End Sub
+        ' Mono's TabControl focuses itself when its page changes (after Deselecting): a disabled control is not focused.
+        Protected Overrides Sub OnDeselecting(e As TabControlCancelEventArgs)
+            MyBase.OnDeselecting(e)
+            Enabled = False
+        End Sub
+        Protected Overrides Sub OnSelectedIndexChanged(e As EventArgs)
+            Enabled = True
+            MyBase.OnSelectedIndexChanged(e)
+        End Sub
+    End Class
+
     ' One command; each place it is added to (group, quick-access toolbar) gets its own control.
     Public MustInherit Class RibbonItem
         Friend ReadOnly oVws As New List(Of Control)
@@ -162,7 +186,7 @@ Namespace C1.Win.C1Ribbon
         End Sub
 
         Friend Overrides Function oNewVw() As Control
-            Dim o As New Button With {.Text = Text, .Image = oSml, .ImageAlign = ContentAlignment.MiddleLeft,
+            Dim o As New RibbonButtonView With {.Text = Text, .Image = oSml, .ImageAlign = ContentAlignment.MiddleLeft,
                 .TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText, .UseVisualStyleBackColor = True}
             AddHandler o.Click, Sub(s, e) PerformClick()
             Return o
@@ -353,7 +377,7 @@ Namespace C1.Win.C1Ribbon
         Implements ISupportInitialize
 
         Private Const nRowHei As Integer = 24
-        Private ReadOnly oTbc As New TabControl With {.Dock = DockStyle.Fill}
+        Private ReadOnly oTbc As New RibbonTabStrip With {.Dock = DockStyle.Fill}
         Private oQat As RibbonQat
         Private bIni As Boolean
 
