@@ -27,6 +27,8 @@ Namespace FarPoint.Win.Spread
                     Sub(o As Object, e As PrintPageEventArgs)
                         Dim mb = e.MarginBounds, g = e.Graphics
                         Dim k = If(nW > mb.Width, mb.Width / CSng(nW), 1.0!)
+                        ' Mono's printer Graphics (one for all pages) places text in points whatever its PageUnit: draw in points, scaled to 1/100 inch.
+                        If Not pi.Preview Then g.ResetTransform() : g.PageUnit = GraphicsUnit.Point : g.ScaleTransform(0.72!, 0.72!)
                         g.TranslateTransform(mb.Left, mb.Top) : g.ScaleTransform(k, k)
                         Dim y = 0, x = hw
                         If hh > 0 Then
