@@ -27,13 +27,17 @@ Namespace FarPoint.Win.Spread
                     Sub(o As Object, e As PrintPageEventArgs)
                         Dim mb = e.MarginBounds, g = e.Graphics
                         Dim k = If(nW > mb.Width, mb.Width / CSng(nW), 1.0!)
+                        ' Mono's printer Graphics (one for all pages) places text in points whatever its PageUnit: draw in points, scaled to 1/100 inch.
+                        If Not pi.Preview Then g.ResetTransform() : g.PageUnit = GraphicsUnit.Point : g.ScaleTransform(0.72!, 0.72!)
                         g.TranslateTransform(mb.Left, mb.Top) : g.ScaleTransform(k, k)
                         Dim y = 0, x = hw
                         If hh > 0 Then
                             If hw > 0 Then DrawHeader(g, "", New Rectangle(0, 0, hw, hh), Font)
+                            Dim nLast = -1
                             For Each c In cols
-                                Dim w = CInt(sheet.mCols(c).mWidth)
-                                DrawHeader(g, sheet.ColumnHeader.Cells(0, c).Text, New Rectangle(x, 0, w, hh), Font) : x += w
+                                Dim w = CInt(sheet.mCols(c).mWidth), a = Enumerable.Range(0, c + 1).First(Function(i) i + sheet.ColumnHeader.Info(0, i, False).ColumnSpan > c)
+                                If a <> nLast Then DrawHeader(g, sheet.ColumnHeader.Cells(0, a).Text, New Rectangle(x, 0, cols.Where(Function(i) i >= a AndAlso i < a + sheet.ColumnHeader.Info(0, a, False).ColumnSpan).Sum(Function(i) CInt(sheet.mCols(i).mWidth)), hh), Font)
+                                nLast = a : x += w
                             Next
                             y = hh
                         End If
