@@ -278,21 +278,23 @@ Namespace FarPoint.Win.Spread
             If hh > 0 Then
                 Dim nLast = -1
                 For Each cc In cs
-                    Dim a = Enumerable.Range(0, cc.Index + 1).First(Function(i) i + s.ColumnHeader.Info(0, i, False).ColumnSpan > cc.Index)
+                    Dim nSpan As Integer
+                    Dim a = s.HeadCellAt(cc.Index, False, nSpan)
                     If a = nLast Then Continue For Else nLast = a
                     Dim q = s.ColumnHeader.Cells(0, a).Text
                     If q = "" Then q = If(s.ReferenceStyle = Model.ReferenceStyle.R1C1, (a + 1).ToString(), ColName(a))
-                    DrawHeader(g, q, New Rectangle(cc.Pos, rc.Top, cs.Where(Function(o) o.Index >= a AndAlso o.Index < a + s.ColumnHeader.Info(0, a, False).ColumnSpan).Sum(Function(o) o.Size), hh), Font)
+                    DrawHeader(g, q, New Rectangle(cc.Pos, rc.Top, cs.Where(Function(o) o.Index >= a AndAlso o.Index < a + nSpan).Sum(Function(o) o.Size), hh), Font)
                 Next
             End If
             If hw > 0 Then
                 Dim nLast = -1
                 For Each rr In rs
-                    Dim a = Enumerable.Range(0, rr.Index + 1).First(Function(i) i + s.RowHeader.Info(i, 0, False).RowSpan > rr.Index)
+                    Dim nSpan As Integer
+                    Dim a = s.HeadCellAt(rr.Index, True, nSpan)
                     If a = nLast Then Continue For Else nLast = a
                     Dim q = s.RowHeader.Cells(a, 0).Text
                     If q = "" Then q = (a + 1).ToString()
-                    DrawHeader(g, q, New Rectangle(rc.Left, rr.Pos, hw, rs.Where(Function(o) o.Index >= a AndAlso o.Index < a + s.RowHeader.Info(a, 0, False).RowSpan).Sum(Function(o) o.Size)), Font)
+                    DrawHeader(g, q, New Rectangle(rc.Left, rr.Pos, hw, rs.Where(Function(o) o.Index >= a AndAlso o.Index < a + nSpan).Sum(Function(o) o.Size)), Font)
                 Next
             End If
             If hw > 0 AndAlso hh > 0 Then DrawHeader(g, "", New Rectangle(rc.Left, rc.Top, hw, hh), Font)

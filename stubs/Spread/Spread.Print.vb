@@ -35,8 +35,9 @@ Namespace FarPoint.Win.Spread
                             If hw > 0 Then DrawHeader(g, "", New Rectangle(0, 0, hw, hh), Font)
                             Dim nLast = -1
                             For Each c In cols
-                                Dim w = CInt(sheet.mCols(c).mWidth), a = Enumerable.Range(0, c + 1).First(Function(i) i + sheet.ColumnHeader.Info(0, i, False).ColumnSpan > c)
-                                If a <> nLast Then DrawHeader(g, sheet.ColumnHeader.Cells(0, a).Text, New Rectangle(x, 0, cols.Where(Function(i) i >= a AndAlso i < a + sheet.ColumnHeader.Info(0, a, False).ColumnSpan).Sum(Function(i) CInt(sheet.mCols(i).mWidth)), hh), Font)
+                                Dim w = CInt(sheet.mCols(c).mWidth), nSpan As Integer
+                                Dim a = sheet.HeadCellAt(c, False, nSpan)
+                                If a <> nLast Then DrawHeader(g, sheet.ColumnHeader.Cells(0, a).Text, New Rectangle(x, 0, cols.Where(Function(i) i >= a AndAlso i < a + nSpan).Sum(Function(i) CInt(sheet.mCols(i).mWidth)), hh), Font)
                                 nLast = a : x += w
                             Next
                             y = hh

@@ -466,6 +466,14 @@ Namespace FarPoint.Win.Spread
         Public Sub Reset()
         End Sub
 
+        ' The header cell drawn over column n (bRow False) or row n: the first from 0 whose span reaches n; nSpan = its span.
+        Friend Function HeadCellAt(n As Integer, bRow As Boolean, ByRef nSpan As Integer) As Integer
+            Dim oSpan As Func(Of Integer, Integer) = Function(i) If(bRow, mRows(i).mHead.RowSpan, mCols(i).mHead.ColumnSpan)
+            Dim a = Enumerable.Range(0, n + 1).First(Function(i) i + oSpan(i) > n)
+            nSpan = oSpan(a)
+            Return a
+        End Function
+
         Friend Sub Repaint()
             If mOwner IsNot Nothing AndAlso mOwner.ActiveSheetOrNothing Is Me Then mOwner.Invalidate()
         End Sub
