@@ -126,7 +126,7 @@ Partial Module AppHelpers
         Try
 
             ' Passing a file path opens it in the viewer associated with .png.
-            MessageBoxHelper.aUrl_Opn(qRet.Replace("\"c, IO.Path.DirectorySeparatorChar))
+            MessageBoxHelper.aUrl_Opn(qRet)
 
         Catch ex As Exception
 

@@ -197,7 +197,7 @@ Public Class PdfForm
                 '
                 Try
                     ' This opens the PDF in the viewer associated with it in the shell.
-                    MessageBoxHelper.aUrl_Opn(q0Fil.Replace("\"c, IO.Path.DirectorySeparatorChar))
+                    MessageBoxHelper.aUrl_Opn(q0Fil)
                     '
                 Catch ex As Exception
                     q0Msg = "PDF表示エラーです。" & vbNewLine & vbNewLine _
