@@ -215,6 +215,7 @@ Partial Module AppHelpers
                             ' GetValue takes zero-based indexes, hence nRow - 1 there. aXss_SelFoc
                             ' is given nInpStt + 1 and the one-based nRow.
                             aXss_SelFoc(.ResultSpread, nInpStt + 1, nRow)
+                            aZzc_NavDsp()
                         End With
                         ' 検索見つかった論理をTrue"見つかった"とし | 処理を終える
                         bFnd = True

@@ -588,6 +588,7 @@ ExitSub:
 				If AppState.n_Instr(qRef, qVal, bChkIpf, 1) > 0 Then
 					Dim oFrmAas1 As ItemSearchForm = DialogRouter.CachedAas1Dialog
 					GridUtilities.aXss_SelFoc(oFrmAas1.ResultSpread, nValCol + 1, nRow)
+					aZzc_NavDsp()
 					bRetResl = bRESL_TOP
 					' Only the first match after the active row is selected.
 					Exit Do

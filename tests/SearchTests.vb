@@ -171,6 +171,7 @@ Public Class SearchTests
         a.QuickSearchTextBox.Text = "Ichiro"
         a.QuickSearchButton.PerformClick()
         Assert.Equal("Sato Ichiro", Active())
+        Assert.Equal(List().ActiveRowIndex + 1 & "/5", DialogRouter.CachedAaa1Dialog.LblNav1.Text)   ' the counter names it
         a.QuickSearchTextBox.Text = "Ken"
         Raise(DialogRouter.CachedAaa1Dialog, "OnKeyUp", New KeyEventArgs(Keys.F4))
         Assert.Equal("Ito Ken", Active())
@@ -186,6 +187,7 @@ Public Class SearchTests
         a.BarcodeTextBox.Text = "03-5555-6666"                  ' 12 characters: matched as typed
         Assert.Equal("Takahashi Jiro", Active())
         Assert.Equal(12, List().ActiveColumnIndex)
+        Assert.Equal(List().ActiveRowIndex + 1 & "/5", DialogRouter.CachedAaa1Dialog.LblNav1.Text)
         Answer("BtnEnt1")                                       ' 「合致するバーコードが見つかりません。」
         a.BarcodeTextBox.Text = "03-1111"
         a.BarcodeCheckButton.PerformClick()
