@@ -21,12 +21,14 @@ PASS=0; FAIL=0; LOG=$(mktemp); N=200
 for C in $(grep -ho "^Public Class [A-Za-z]*Tests" tests/*.vb | awk '{print $3}'); do
   for TRY in 1 2; do
     N=$((N+1)); Xvfb :$N -screen 0 1280x1024x24 -nolisten tcp > /dev/null 2>&1 & XPID=$!
-    for i in $(seq 1 50); do xdpyinfo -display :$N > /dev/null 2>&1 && break; sleep 0.2; done
-    DISPLAY=:$N timeout -k 10 300 mono "$RUNNER" tests/bin/Debug/AppSettings.Tests.dll \
-      -noshadow -parallel none -class "AppSettings.Tests.$C" > "$LOG" 2>&1
-    RC=$?; kill $XPID; wait $XPID 2> /dev/null
-    # No summary: the display could not be opened, or the runner hung on exit (Mono's AppDomain unload): once more.
-    grep -q "Total:" "$LOG" && break
+    UP=; for i in $(seq 1 150); do xdpyinfo -display :$N > /dev/null 2>&1 && UP=1 && break; sleep 0.2; done
+    RC=1; echo "$C: display :$N did not open" > "$LOG"
+    [ -n "$UP" ] && { DISPLAY=:$N timeout -k 10 300 mono "$RUNNER" tests/bin/Debug/AppSettings.Tests.dll \
+      -noshadow -parallel none -class "AppSettings.Tests.$C" > "$LOG" 2>&1; RC=$?; }
+    kill $XPID; wait $XPID 2> /dev/null
+    # The display did not open (before or in the runner), or no summary (the runner hung on exit in Mono's
+    # AppDomain unload): once more.
+    grep -q "Total:" "$LOG" && ! grep -q "Could not open display" "$LOG" && break
   done
   grep -v "^\s*\(Discover\|Start\|Finish\)" "$LOG"
   T=$(grep -o "Total: [0-9]*" "$LOG" | grep -o "[0-9]*"); F=$(grep -o "Failed: [0-9]*" "$LOG" | grep -o "[0-9]*")
