@@ -673,6 +673,8 @@ Partial Public Class MainForm
                 ' The unsaved-changes flag is cleared only when the save succeeds, so a failed
                 ' save keeps it set.
                 IsChanged = False
+                ' The saved dates are the new baseline of the 履歴入力 date check (SpreadsheetForm LostFocus).
+                ClipAahDateChanged = qXss_GetClp(DialogRouter.CachedAah1Dialog.MainSpread, 2, 1, 2, o1Max.nAahRowS, False)
             End If
         End If
         Call aZzc_Msg(False, "　しばらくお待ちください・・・")

@@ -70,6 +70,20 @@ Public Class RecordTests
         Done()
     End Sub
 
+    ' A date typed in 履歴入力 and saved is not asked about on the way back to the list (the date check on the form's
+    ' LostFocus compares with the saved dates).
+    <Fact>
+    Public Sub SavedHistoryDateIsNotAskedAboutAgain()
+        Dim f = Open(False)
+        f.AahButton.PerformClick()              ' 履歴入力
+        DialogRouter.CachedAah1Dialog.MainSpread.ActiveSheet.Cells(0, 1).Text = "2026/12/01"
+        f.SaveButton2.PerformClick()            ' 保存
+        Answer("BtnEsc1")                       ' 取消, were 「保存しますか？」 asked
+        f.SaveAsButton.PerformClick()           ' 一覧選択
+        Assert.Equal("aas", AaaKind)
+        Done()
+    End Sub
+
     <Fact>
     Public Sub NavigatorMovesBetweenRecordsAndAsksToSaveAChange()
         Dim f = Open(False)

@@ -87,6 +87,31 @@ Public Class StandInTests
         EndMain()
     End Sub
 
+    ' Text left in a 基本入力 cell editor (no Return) counts for the ribbon's commands, which take no focus: 保存 saves it;
+    ' typed into the first record, 後のデータ asks to save it there and shows the second record without the editor.
+    <Fact>
+    Public Sub TextLeftInTheCellEditorCountsForTheRibbonsCommands()
+        Dim oFrm = StartMain()
+        Dim oCol = Function(q As String) "" & QueryValue(DataFile("kob8x001.mdb"), "SELECT group_concat(" & q & ", ',') FROM (SELECT " & q & " FROM TblAax ORDER BY qIdz)")
+        oFrm.NewButton.PerformClick()
+        oFrm.MoveButton1.PerformClick()         ' 最初のデータ
+        oFrm.OpenButton.PerformClick()
+        Pump()
+        Dim oXss = DialogRouter.CachedAab1Dialog.MainSpread
+        oXss.Focus()
+        oXss.ActiveSheet.ActiveRowIndex = 7 : oXss.ActiveSheet.ActiveColumnIndex = 1       ' 名前1
+        Xdo("type --delay 20 ""Alpha""")
+        oFrm.SaveButton2.PerformClick()
+        Assert.Equal("Alpha,", oCol("qStr08"))
+        Xdo("key Return") : Xdo("type --delay 20 ""Bravo""")                                ' 名前2
+        Answer("BtnYes1")                       ' 「保存しますか？」
+        oFrm.MoveButton4.PerformClick()         ' 後のデータ
+        Assert.Equal("Bravo,", oCol("qStr09"))
+        Assert.Null(oXss.EditingControl)
+        Assert.Equal("", oXss.ActiveSheet.Cells(8, 1).Text)
+        EndMain()
+    End Sub
+
     ' A table built from given rows on each of two pages is exported as a two-page PDF, with a password when asked.
     <Fact>
     Public Sub TableRowsExportAsPdfPages()

@@ -180,9 +180,10 @@ Namespace C1.Win.C1Ribbon
             End Set
         End Property
 
-        ' Raises Click as a click on the button does; like a disabled button, a disabled command does nothing.
+        ' Raises Click as a click on the button does (a grid's open cell edit counts as ended for it, FpSpread.RunCommand);
+        ' like a disabled button, a disabled command does nothing.
         Public Sub PerformClick()
-            If Enabled Then RaiseEvent Click(Me, EventArgs.Empty)
+            If Enabled Then FarPoint.Win.Spread.FpSpread.RunCommand(Sub() RaiseEvent Click(Me, EventArgs.Empty))
         End Sub
 
         Friend Overrides Function oNewVw() As Control

@@ -47,6 +47,7 @@ Namespace FarPoint.Win.Spread
         Private mActive As SheetView
         Private mTop As Integer, mLeft As Integer
         Private mEditor As Control, mEditR As Integer, mEditC As Integer, mEndingEdit As Boolean
+        Private Shared sEdit As FpSpread
         Private mSizeCol As Integer = -1, mSizeX As Integer
         Private mPressR As Integer = -1, mPressC As Integer = -1
         Private mBorder As BorderStyle = BorderStyle.Fixed3D
@@ -316,9 +317,13 @@ Namespace FarPoint.Win.Spread
         Friend Shared Sub DrawHeader(g As Graphics, q As String, rc As Rectangle, oFnt As Font)
             g.FillRectangle(SystemBrushes.Control, rc)
             g.DrawRectangle(SystemPens.ControlDark, rc.X, rc.Y, rc.Width - 1, rc.Height - 1)
+            ' Mono draws a centred text past its rectangle: the cell's clip keeps it inside.
+            Dim oClip = g.Clip
+            g.IntersectClip(rc)
             Using f As New StringFormat() With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center, .Trimming = StringTrimming.EllipsisCharacter, .FormatFlags = StringFormatFlags.NoWrap}
                 g.DrawString(q, oFnt, SystemBrushes.ControlText, rc, f)
             End Using
+            g.Clip = oClip
         End Sub
 
         ''' <summary>Draws one cell's background and content (used on screen and when printing).</summary>
@@ -588,7 +593,7 @@ Namespace FarPoint.Win.Spread
                 tb.Text = If(qFirst, s.TextAt(r, c))
                 mEditor = tb
             End If
-            mEditR = r : mEditC = c
+            mEditR = r : mEditC = c : sEdit = Me
             mEditor.Bounds = New Rectangle(rc.X + 1, rc.Y + (rc.Height - mEditor.Height) \ 2, rc.Width - 2, Math.Min(rc.Height - 2, mEditor.Height))
             If TypeOf mEditor Is TextBox AndAlso DirectCast(mEditor, TextBox).Multiline Then mEditor.Bounds = Rectangle.Inflate(rc, -1, -1)
             AddHandler mEditor.Leave, Sub() If Not mEndingEdit Then EndEdit(True)
@@ -605,14 +610,10 @@ Namespace FarPoint.Win.Spread
 
         Private Sub EndEdit(bCommit As Boolean)
             If mEditor Is Nothing OrElse mEndingEdit Then Return
-            Dim s = ActiveSheetOrNothing, r = mEditR, c = mEditC, bChg = False
+            Dim bChg = False
             mEndingEdit = True
             Try
-                If bCommit AndAlso s IsNot Nothing AndAlso r < s.RowCount AndAlso c < s.ColumnCount Then
-                    Dim q = mEditor.Text
-                    If TypeOf mEditor Is ComboBox AndAlso DirectCast(mEditor, ComboBox).SelectedIndex < 0 Then q = s.TextAt(r, c)
-                    If q <> s.TextAt(r, c) Then s.SetText(r, c, q) : bChg = True
-                End If
+                bChg = bCommit AndAlso CommitEdit()
                 Dim bFocus = mEditor.ContainsFocus
                 RaiseEvent EditModeOff(Me, EventArgs.Empty)
                 Dim o = mEditor
@@ -623,7 +624,30 @@ Namespace FarPoint.Win.Spread
                 mEndingEdit = False
             End Try
             Invalidate()
-            If bChg Then RaiseEvent Change(Me, New ChangeEventArgs(r, c))
+            If bChg Then RaiseChange()
+        End Sub
+
+        Private Sub RaiseChange()
+            RaiseEvent Change(Me, New ChangeEventArgs(mEditR, mEditC))
+        End Sub
+
+        ' Puts the editor's text into its cell; True when that changed the cell.
+        Private Function CommitEdit() As Boolean
+            Dim s = ActiveSheetOrNothing, r = mEditR, c = mEditC
+            If s Is Nothing OrElse r >= s.RowCount OrElse c >= s.ColumnCount Then Return False
+            Dim q = mEditor.Text
+            If TypeOf mEditor Is ComboBox AndAlso DirectCast(mEditor, ComboBox).SelectedIndex < 0 Then q = s.TextAt(r, c)
+            If q = s.TextAt(r, c) Then Return False
+            s.SetText(r, c, q) : Return True
+        End Function
+
+        ' A ribbon command, which takes no focus: the open cell edit's text goes into its cell first, as a focus change
+        ' would put it; the editor stays open (the command may work on it) unless the command gave its cell other text.
+        Friend Shared Sub RunCommand(oCmd As Action)
+            Dim x = If(sEdit?.mEditor Is Nothing, Nothing, sEdit)
+            If x IsNot Nothing AndAlso x.CommitEdit() Then x.RaiseChange()
+            oCmd()
+            If x?.mEditor IsNot Nothing AndAlso x.mEditor.Text <> x.ActiveSheet.TextAt(x.mEditR, x.mEditC) Then x.EndEdit(False)
         End Sub
 
         ' Keys the editor did not handle itself: leave edit mode and move, as in the grid.
