@@ -28,7 +28,7 @@ Namespace FarPoint.Win.Spread
                         Dim mb = e.MarginBounds, g = e.Graphics
                         Dim k = If(nW > mb.Width, mb.Width / CSng(nW), 1.0!)
                         ' Mono's printer Graphics (one for all pages) places text in points whatever its PageUnit: draw in points, scaled to 1/100 inch.
-                        If Not pi.Preview Then g.ResetTransform() : g.PageUnit = GraphicsUnit.Point : g.ScaleTransform(0.72!, 0.72!)
+                        If Not doc.PrintController.IsPreview Then g.ResetTransform() : g.PageUnit = GraphicsUnit.Point : g.ScaleTransform(0.72!, 0.72!)
                         g.TranslateTransform(mb.Left, mb.Top) : g.ScaleTransform(k, k)
                         Dim y = 0, x = hw
                         If hh > 0 Then
@@ -59,6 +59,10 @@ Namespace FarPoint.Win.Spread
                 If pi.Preview Then
                     Using dlg As New PrintPreviewDialog()
                         dlg.Document = doc
+                        ' Mono's print button only writes "do print here": print to the printer (the preview left its own controller on doc).
+                        For Each tb In dlg.Controls.OfType(Of ToolBar)()
+                            AddHandler tb.ButtonClick, Sub(o, e) If e.Button Is tb.Buttons(0) Then doc.PrintController = New StandardPrintController() : doc.Print()
+                        Next
                         RaiseEvent PrintPreviewShowing(Me, New PrintPreviewShowingEventArgs(dlg))
                         dlg.ShowDialog(FindForm())
                     End Using
