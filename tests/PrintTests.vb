@@ -20,6 +20,26 @@ Public Class PrintTests
         Close()
     End Sub
 
+    ' 印刷 → ＜一覧＞プレビュー: the preview's print button prints the sheet on the default printer, its texts at their size.
+    <Fact>
+    Public Sub PrintsTheListFromItsPreview()
+        Dim oFrm = StartWithTwoRecords()
+        Dim qOld = Directory.GetFiles(PdfFolder())
+        OnForm(Of PrintPreviewForm)(Sub(f) f.BtnAasI.PerformClick())
+        OnForm(Of PrintPreviewDialog)(Sub(d)
+                                          Pump(1000)
+                                          Dim tb = d.Controls.OfType(Of ToolBar)().First()      ' Mono's toolbar; its first button prints
+                                          tb.GetType().GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tb, {New ToolBarButtonClickEventArgs(tb.Buttons(0))})
+                                          d.Close()
+                                      End Sub)
+        oFrm.PrintButton.PerformClick()
+        Dim qNew = WaitForFile(Function() Directory.GetFiles(PdfFolder()).Except(qOld).FirstOrDefault())
+        Assert.Equal(1, PageCount(qNew))
+        Dim oPrc = Process.Start(New ProcessStartInfo("pdftotext", """" & qNew & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Assert.Contains("Suzuki", oPrc.StandardOutput.ReadToEnd())             ' in its cell: 1.4 times too large and far, it is lost
+        Close()
+    End Sub
+
     <Fact>
     Public Sub PreviewsThePagesAndWritesThemToAPdfFile()
         Dim oFrm = StartWithTwoRecords()
