@@ -19,6 +19,16 @@ Public Class StandInTests
         Pump()
     End Sub
 
+    ' 画面→基本入力, its grid focused on the cell (0-based) the keys typed next go to.
+    Private Shared Function EntryGridAt(oFrm As MainForm, nRow As Integer, nCol As Integer) As FarPoint.Win.Spread.FpSpread
+        oFrm.OpenButton.PerformClick()
+        Pump()
+        Dim oXss = DialogRouter.CachedAab1Dialog.MainSpread
+        oXss.Focus()
+        oXss.ActiveSheet.ActiveRowIndex = nRow : oXss.ActiveSheet.ActiveColumnIndex = nCol
+        Return oXss
+    End Function
+
     Private Shared Sub EndMain()
         If IsChanged Then Answer("BtnNo1")     ' 「保存しますか？」
         CloseMainWindow()
@@ -30,12 +40,8 @@ Public Class StandInTests
     <Fact>
     Public Sub TypedCellAndButtonCellReachTheEntryFormsHandlers()
         Dim oFrm = StartMain()
-        oFrm.OpenButton.PerformClick()
-        Pump()
-        Dim oXss = DialogRouter.CachedAab1Dialog.MainSpread
+        Dim oXss = EntryGridAt(oFrm, 7, 1)
         IsChanged = False
-        oXss.Focus()
-        oXss.ActiveSheet.ActiveRowIndex = 7 : oXss.ActiveSheet.ActiveColumnIndex = 1
         Xdo("type --delay 20 ""Yamada Taro""") : Xdo("key Return")
         Assert.Equal("Yamada Taro", oXss.ActiveSheet.Cells(7, 1).Text)
         Assert.True(IsChanged)
@@ -70,11 +76,7 @@ Public Class StandInTests
     <Fact>
     Public Sub RibbonClicksLeaveTheCellEditorToTheMasterRegistration()
         Dim oFrm = StartMain()
-        oFrm.OpenButton.PerformClick()
-        Pump()
-        Dim oXss = DialogRouter.CachedAab1Dialog.MainSpread
-        oXss.Focus()
-        oXss.ActiveSheet.ActiveRowIndex = 2 : oXss.ActiveSheet.ActiveColumnIndex = 1
+        Dim oXss = EntryGridAt(oFrm, 2, 1)
         Xdo("key F2") : Xdo("type --delay 20 ""Bravo""")
         Dim oTbc = oFrm.MainRibbon.Controls.OfType(Of TabControl)().First()
         Dim rc = oTbc.GetTabRect(oTbc.TabPages.Cast(Of TabPage)().ToList().FindIndex(Function(o) o.Text = "管理"))
@@ -95,11 +97,7 @@ Public Class StandInTests
         Dim oCol = Function(q As String) "" & QueryValue(DataFile("kob8x001.mdb"), "SELECT group_concat(" & q & ", ',') FROM (SELECT " & q & " FROM TblAax ORDER BY qIdz)")
         oFrm.NewButton.PerformClick()
         oFrm.MoveButton1.PerformClick()         ' 最初のデータ
-        oFrm.OpenButton.PerformClick()
-        Pump()
-        Dim oXss = DialogRouter.CachedAab1Dialog.MainSpread
-        oXss.Focus()
-        oXss.ActiveSheet.ActiveRowIndex = 7 : oXss.ActiveSheet.ActiveColumnIndex = 1       ' 名前1
+        Dim oXss = EntryGridAt(oFrm, 7, 1)      ' 名前1
         Xdo("type --delay 20 ""Alpha""")
         oFrm.SaveButton2.PerformClick()
         Assert.Equal("Alpha,", oCol("qStr08"))
