@@ -110,6 +110,30 @@ Public Class StandInTests
         EndMain()
     End Sub
 
+    ' A 履歴入力 date left in its cell editor goes into its own row once for the ribbon's row commands: 行挿入 moves it
+    ' down with its row, 行削除 deletes it with its row.
+    <Fact>
+    Public Sub TextLeftInTheCellEditorStaysInItsRowForTheRowCommands()
+        Dim oFrm = StartMain()
+        oFrm.NewButton.PerformClick()
+        oFrm.AahButton.PerformClick()           ' 履歴入力
+        Pump()
+        Dim oXss = DialogRouter.CachedAah1Dialog.MainSpread, s = oXss.ActiveSheet
+        Dim oDates = Function() String.Join(",", Enumerable.Range(0, 4).Select(Function(n) s.Cells(n, 1).Text))
+        s.Cells(0, 1).Text = "2026/10/01"
+        oXss.Focus()
+        s.ActiveRowIndex = 1 : s.ActiveColumnIndex = 1
+        Xdo("type --delay 20 ""2026/10/02""")
+        oFrm.InsertButton.PerformClick()        ' 行挿入
+        Assert.Equal("2026/10/01,,2026/10/02,", oDates())
+        s.ActiveRowIndex = 2 : s.ActiveColumnIndex = 1
+        Xdo("type --delay 20 ""2026/10/03""")
+        Answer("BtnYes1")                       ' 「行削除を実行してよろしいですか？」
+        oFrm.DeleteButton.PerformClick()        ' 行削除
+        Assert.Equal("2026/10/01,,,", oDates())
+        EndMain()
+    End Sub
+
     ' A table built from given rows on each of two pages is exported as a two-page PDF, with a password when asked.
     <Fact>
     Public Sub TableRowsExportAsPdfPages()

@@ -48,6 +48,7 @@ Namespace FarPoint.Win.Spread
         Private mTop As Integer, mLeft As Integer
         Private mEditor As Control, mEditR As Integer, mEditC As Integer, mEndingEdit As Boolean
         Private Shared sEdit As FpSpread
+        Private Shared sDone As Control     ' the editor whose text the running ribbon command has put into its cell
         Private mSizeCol As Integer = -1, mSizeX As Integer
         Private mPressR As Integer = -1, mPressC As Integer = -1
         Private mBorder As BorderStyle = BorderStyle.Fixed3D
@@ -613,7 +614,7 @@ Namespace FarPoint.Win.Spread
             Dim bChg = False
             mEndingEdit = True
             Try
-                bChg = bCommit AndAlso CommitEdit()
+                bChg = bCommit AndAlso mEditor IsNot sDone AndAlso CommitEdit()
                 Dim bFocus = mEditor.ContainsFocus
                 RaiseEvent EditModeOff(Me, EventArgs.Empty)
                 Dim o = mEditor
@@ -642,11 +643,17 @@ Namespace FarPoint.Win.Spread
         End Function
 
         ' A ribbon command, which takes no focus: the open cell edit's text goes into its cell first, as a focus change
-        ' would put it; the editor stays open (the command may work on it) unless the command gave its cell other text.
+        ' would put it, and only then (an edit the command ends, moving rows or focus, writes nothing again); the editor
+        ' stays open (the command may work on it) unless the command gave its cell other text.
         Friend Shared Sub RunCommand(oCmd As Action)
-            Dim x = If(sEdit?.mEditor Is Nothing, Nothing, sEdit)
+            Dim x = If(sEdit?.mEditor Is Nothing, Nothing, sEdit), oDone = sDone
             If x IsNot Nothing AndAlso x.CommitEdit() Then x.RaiseChange()
-            oCmd()
+            sDone = x?.mEditor
+            Try
+                oCmd()
+            Finally
+                sDone = oDone
+            End Try
             If x?.mEditor IsNot Nothing AndAlso x.mEditor.Text <> x.ActiveSheet.TextAt(x.mEditR, x.mEditC) Then x.EndEdit(False)
         End Sub
 
