@@ -600,16 +600,21 @@ ExitProc:
         '       コピーしたことを伝えるメッセージを表示する―
         If SqlRowBuilder.RunFileOperation("cpy", o0App.nGrpNow, nSvrNbr, 1, qFilKeys, qFilVals) = True Then
             ' After a successful copy into another group, its changed file is uploaded back when
-            ' nKndPrd is 2. A failed upload skips the list redraw and the completion notice.
+            ' nKndPrd is 2. A failed upload that the user does not retry skips the list redraw and the
+            ' completion notice.
             If nSvrNbr <> o0App.nGrpNow Then
                 ' ローカル保存対象の場合）
                 If o0App.nKndPrd = 2 Then
                     ' ローカル保存対象） 
                     '   更新日付を取得しサーバー更新日付に登録；
                     qFtpDat = RemoteMessageClient.o0SksA(o0App.nSvrNbr).qFtpSkyDat & o0App.qNbx & "/"
-                    If RemoteMessageClient.bSky_UplFilEch(o0App.nSvrNbr, qFtpDat, GetDataFolder(), GetFileName("bas", nSvrNbr), nRetHit, qRetMsg) = False Then
-                        GoTo ExitProc
-                    End If
+                    Do
+                        If RemoteMessageClient.bSky_UplFilEch(o0App.nSvrNbr, qFtpDat, GetDataFolder(), GetFileName("bas", nSvrNbr), nRetHit, qRetMsg) = False Then
+                            If MessageBoxHelper.b_ErrRetry(nRetHit, "ファイルエラー", qRetMsg) = False Then GoTo ExitProc
+                        Else
+                            Exit Do
+                        End If
+                    Loop
                 End If
             End If
             aZzc_NavDsp()
@@ -817,10 +822,14 @@ ExitProc:
                     ' ローカル保存対象） 
                     '   更新日付を取得しサーバー更新日付に登録；
                     qFtpDat = RemoteMessageClient.o0SksA(o0App.nSvrNbr).qFtpSkyDat & o0App.qNbx & "/"
-                    ' As with copying, a failed upload skips the redraw and the completion notice.
-                    If RemoteMessageClient.bSky_UplFilEch(o0App.nSvrNbr, qFtpDat, GetDataFolder(), GetFileName("bas", nSvrNbr), nRetHit, qRetMsg) = False Then
-                        GoTo ExitProc
-                    End If
+                    ' As with copying, a failed upload that is not retried skips the redraw and the notice.
+                    Do
+                        If RemoteMessageClient.bSky_UplFilEch(o0App.nSvrNbr, qFtpDat, GetDataFolder(), GetFileName("bas", nSvrNbr), nRetHit, qRetMsg) = False Then
+                            If MessageBoxHelper.b_ErrRetry(nRetHit, "ファイルエラー", qRetMsg) = False Then GoTo ExitProc
+                        Else
+                            Exit Do
+                        End If
+                    Loop
                 End If
             End If
             '   一覧選択画面データをクリアし読み込む

@@ -117,9 +117,16 @@ Partial Module AppHelpers
                                 Case 2
                                     qFolSky = o0SksA(o0App.nSvrNbr).qFtpSkyDat & o0App.qNbx & "/"
                                     ' The upload happens only after the local copy succeeded. If
-                                    ' it fails, the copy remains local, and the navigation refresh
-                                    ' and completion message are skipped.
-                                    If Not bSky_UplFilEch(o0App.nSvrNbr, qFolSky, GetDataFolder(), GetFileName("bas", nGrpNew), nKey, qMsg) Then GoTo L_EXT
+                                    ' it fails and the user declines a retry, the copy remains
+                                    ' local, and the navigation refresh and completion message are
+                                    ' skipped.
+                                    Do
+                                        If Not bSky_UplFilEch(o0App.nSvrNbr, qFolSky, GetDataFolder(), GetFileName("bas", nGrpNew), nKey, qMsg) Then
+                                            If Not MessageBoxHelper.b_ErrRetry(nKey, "ファイルエラー", qMsg) Then GoTo L_EXT
+                                        Else
+                                            Exit Do
+                                        End If
+                                    Loop
                             End Select
                         End If
 
@@ -275,7 +282,13 @@ L_EXT:
                             Select Case o0App.nKndPrd
                                 Case 2
                                     qFolSky = o0SksA(o0App.nSvrNbr).qFtpSkyDat & o0App.qNbx & "/"
-                                    If Not bSky_UplFilEch(o0App.nSvrNbr, qFolSky, GetDataFolder(), GetFileName("bas", nGrpNew), nKey, qMsg) Then GoTo L_EXT
+                                    Do
+                                        If Not bSky_UplFilEch(o0App.nSvrNbr, qFolSky, GetDataFolder(), GetFileName("bas", nGrpNew), nKey, qMsg) Then
+                                            If Not MessageBoxHelper.b_ErrRetry(nKey, "ファイルエラー", qMsg) Then GoTo L_EXT
+                                        Else
+                                            Exit Do
+                                        End If
+                                    Loop
                             End Select
                         End If
 
