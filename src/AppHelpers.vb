@@ -430,7 +430,7 @@ Partial Module AppHelpers
             .MainSpread.ActiveSheet.RowCount -= 1
 
             '数値フォーマット設定
-            aXss_FmtNum(.MainSpread, 8, o1Max.nAahRowS,
+            aXss_FmtNum(.MainSpread, 8, nActRow,
                               SqlRowBuilder.CurrentHeader.CommaAahTotal, True, True, True,
                               SqlRowBuilder.CurrentHeader.KetaAahTotal, False, 0, 0, True)
 
