@@ -376,11 +376,18 @@ Public Class ConditionSearchForm
         Dim m2Str As Decimal = 0            '数値変換２
         Dim q1Str As String = ""            '開始文字列
         Dim q2Str As String = ""            '終了文字列
+        Dim bFix As Boolean = False         '格納確定
+        Dim bOldEnt = SearchState.bTmpEnt       '元の処理決定
+        Dim qOldCon1 = SearchState.qTmpCon1     '元の検索条件１
+        Dim qOldCon2 = SearchState.qTmpCon2     '元の検索条件２
+        Dim nOldNbr = SearchState.nTmpNbr       '元の処理区分
+        Dim qOldDsp = SearchState.qTmpConDsp    '元の処理表示
 
         '入力された文字列を条件検索構造体に格納し、処理区分を確定する
         With SearchState
+            Try
             ' These resets run before any check. When a branch below exits on missing input,
-            ' SearchState is already cleared with bTmpEnt True, while the form stays open.
+            ' the values saved above are put back, while the form stays open.
             .bTmpEnt = True     '処理決定
             .qTmpCon1 = ""      '検索条件１
             .qTmpCon2 = ""      '検索条件２
@@ -622,6 +629,16 @@ Public Class ConditionSearchForm
                     End Select
 
             End Select
+            bFix = True
+            Finally
+                If Not bFix Then
+                    .bTmpEnt = bOldEnt
+                    .qTmpCon1 = qOldCon1
+                    .qTmpCon2 = qOldCon2
+                    .nTmpNbr = nOldNbr
+                    .qTmpConDsp = qOldDsp
+                End If
+            End Try
         End With
         '████████████████████████████████████████
         'フォーム処理
