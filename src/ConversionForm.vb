@@ -276,7 +276,7 @@ RTY_LST:
                     End Select                                              'ver2.0.0
 
                 Case 2      '最新方式                                         'ver2.0.0
-                    If ww_M2 = -2 Then                                      'ver2.0.0
+                    If ww_M2 = -1 Then                                      'ver2.0.0
                         '前のバージョン                                        'ver2.0.0
                         ww_M2 = -1                                          'ver2.0.0
                         ww_Fil = "kob7xtpl"                                 'ver2.0.0
