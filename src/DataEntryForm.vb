@@ -51,7 +51,12 @@ Public Class DataEntryForm
         If My.Forms.MessageBoxHelper.n_MsgBox(2, q0Msg, q0Ttl, 30, True) = 1 Then
             ' The +10000 raises the year of an eight-digit yyyymmdd number by one, e.g. 20230415
             ' becomes 20240415; the last argument also asks for the era name in the result.
-            qTmp = q_Dte(n_Dte(qTmp) + 10000, False, 11) '年号も
+            ' A 29 February moves to 28 February when the next year is not a leap year.
+            If n_Dte(qTmp) Mod 10000 = 229 AndAlso Not Date.IsLeapYear(CInt(n_Dte(qTmp) \ 10000) + 1) Then
+                qTmp = q_Dte(n_Dte(qTmp) + 9999, False, 11) '年号も
+            Else
+                qTmp = q_Dte(n_Dte(qTmp) + 10000, False, 11) '年号も
+            End If
             aXss_SetTxt(MainSpread, 10, 12, qTmp) '日付12
         End If
     End Sub
