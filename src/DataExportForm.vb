@@ -165,10 +165,10 @@ Public Class DataExportForm
             Case 2 'ファイル名
                 qDiaFol = qXss_GetTxt(ExportGrid, 1, 1) 'フォルダー
                 qDiaFil = qXss_GetTxt(ExportGrid, 1, 2) 'ファイル名
-                ' Only the file-name cell is written back from the split path. The folder cell is
-                ' not changed by this button.
+                ' Both the folder cell and the file-name cell are written back from the split path.
                 If b_DiaFilOpn(11, qDiaFol, qDiaFil, qFileFullPath, False, "") = True Then
                     b0Dmy = b_FilDiv(qFileFullPath, qDiaFol, qDiaFil, "", "", 0, "")
+                    aXss_SetTxt(ExportGrid, 1, 1, q_AddYen(qDiaFol))
                     aXss_SetTxt(ExportGrid, 1, nRow, qDiaFil)
                 End If
         End Select
