@@ -708,6 +708,8 @@ Err_Prc:
             & "エラー内容を確認して、ご対応ください。"
             q0Ttl = "■ 電子帳簿保存管理 ■"
             n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(4, q0Msg, q0Ttl, 30, True)
+            'シートクリア
+            FileSpread.ActiveSheet.RowCount = 0                     '行数
         ElseIf n_FilCnt = 0 Then
             q0Msg = "検索で 該当データが見つかりませんでした。"
             q0Ttl = "■ 電子帳簿保存管理 ■"
@@ -1018,7 +1020,7 @@ Err_Prc:
         Next
 
         '削除タイムスタンプより削除日付数値（YYYYMMDD）取得
-        n_DteDel = CInt(q_StrMid(qDtxDel, 4, 8, 0))
+        n_DteDel = n_Cchg(q_StrMid(qDtxDel, 4, 8, 0))
 
         If bEle_FltDteDel(n_DteDel, nFltDte1, nFltDte2) = False Then Exit Function
         If bEle_FltNme(n_Cnt, q_AyaDiv, qFltNme) = False Then Exit Function
