@@ -556,9 +556,16 @@ Public Class MailForm
                     ' and 6 are filled, they become q2Arr(1) and q2Arr(2) with n2Cnt = 2, and
                     ' indices 0, 3 and 4 stay empty.
                     q2Arr(n2Cnt) = q2Add
-                    With New System.IO.FileInfo(q2Add)
-                        l2Len += .Length
-                    End With
+                    Try
+                        With New System.IO.FileInfo(q2Add)
+                            l2Len += .Length
+                        End With
+                    Catch ex As Exception
+                        AppState.q0Msg = "添付ファイルを読み込めません。" & vbCrLf & vbCrLf & q2Add
+                        AppState.q0Ttl = "■ 独自メーラー ■"
+                        AppState.n0Dmy = My.Forms.MessageBoxHelper.n_MsgBox(3, AppState.q0Msg, AppState.q0Ttl, 10, True)
+                        GoTo Jump1
+                    End Try
                 End If
             Next n2i
 
