@@ -294,9 +294,16 @@ Public Class ImageForm
   End Sub
 
   Private Sub aImg_SetDat()
+    Dim nErr As Integer = 0
+    Dim qMsg2 As String = ""
     ' This must cover the same range that aImg_SetCon loads (row 2, columns 1 to nImgS), or
     ' captions shift or are lost between sessions.
-    b0Dmy = b_FilDioO(qImg_FilNmeTsv(), qXss_GetClp(XssImg1, 1, 2, o1Max.nImgS, 2, False), 0, "")
+    If Not b_FilDioO(qImg_FilNmeTsv(), qXss_GetClp(XssImg1, 1, 2, o1Max.nImgS, 2, False), nErr, qMsg2) Then
+      q0Msg = "ファイルエラーです。" & vbCrLf & vbCrLf & "　＜ご不便をおかけして申し訳ございません＞" _
+            & vbCrLf & vbCrLf & "エラー内容(" & nErr.ToString & ")： " & qMsg2
+      q0Ttl = "■ ファイルエラー ■"
+      n0Dmy = MessageBoxHelper.n_MsgBox(4, q0Msg, q0Ttl, 30, True)
+    End If
   End Sub
 
   Private Function qImg_FilNmeImg(ByVal nCol As Integer) As String

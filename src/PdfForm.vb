@@ -333,8 +333,15 @@ Public Class PdfForm
         ' This reads the same range that aPdf_SetCon loads (description column 2, rows 1 to
         ' nPdfS), so descriptions line up row by row on the next load.
         q0Dat = qXss_GetClp(Me.PdfSpread, 2, 1, 2, o1Max.nPdfS, False)
-        ' The form goes on closing whatever b_FilDioO returns.
+        ' The form goes on closing whatever b_FilDioO returns; a failure is told first.
         b0Dmy = b_FilDioO(q0Fil, q0Dat, n0Dmy, q0Dmy)
+        If Not b0Dmy Then
+            q0Msg = "ファイルエラーです。" & vbNewLine & vbNewLine _
+                & "　＜ご不便をおかけして申し訳ございません＞" & vbNewLine & vbNewLine _
+                & "エラー内容(" & n0Dmy.ToString & ")： " & q0Dmy
+            q0Ttl = "■ ファイルエラー ■"
+            AppState.n0Dmy = MessageBoxHelper.n_MsgBox(4, q0Msg, q0Ttl, 30, True)
+        End If
     End Sub
     '
     '   [PDF] 名前取得
