@@ -115,8 +115,13 @@ Module PrintDocumentHelpers
                     Case "B4横"
                         .Landscape = True
                         .PaperKind = System.Drawing.Printing.PaperKind.B4
-                    ' This list has no postcard cases, so 葉書縦 and 葉書横 fall through to A4 portrait
-                    ' here, unlike InitializeDocument.
+                    ' Postcard keys match InitializeDocument.
+                    Case "葉書縦"
+                        .Landscape = False
+                        .PaperKind = System.Drawing.Printing.PaperKind.JapanesePostcard
+                    Case "葉書横"
+                        .Landscape = True
+                        .PaperKind = System.Drawing.Printing.PaperKind.JapanesePostcard
                     Case Else
                         .Landscape = False
                         .PaperKind = System.Drawing.Printing.PaperKind.A4
@@ -132,6 +137,7 @@ Module PrintDocumentHelpers
     Public Sub aXpv_Margin(ByRef oXpv As C1.Win.C1Preview.C1PrintPreviewControl, ByRef sRetMarL As Single, ByRef sRetMarT As Single, ByRef sRetMarR As Single _
                             , ByRef sRetMarB As Single, ByRef sRetWid As Single, ByRef sRetHei As Single)
         Dim oRectF As New System.Drawing.RectangleF
+        Dim oRectB As System.Drawing.Rectangle
 
         With oXpv
             ' This replaces the preview pane's printer settings with a new default instance, so
@@ -139,14 +145,15 @@ Module PrintDocumentHelpers
             ' afterwards.
             .PreviewPane.PrinterSettings = New System.Drawing.Printing.PrinterSettings()
             oRectF = .PreviewPane.PrinterSettings.DefaultPageSettings.PrintableArea
+            oRectB = .PreviewPane.PrinterSettings.DefaultPageSettings.Bounds
         End With
         ' PrintableArea is in hundredths of an inch, so dividing by 100 gives inches before the
         ' millimetre conversion. For example, Left = 25 gives 0.25 inch, which is 6.35 mm at 25.4
         ' mm per inch.
         sRetMarL = s_FromInchToMm(oRectF.Left / 100)
         sRetMarT = s_FromInchToMm(oRectF.Top / 100)
-        sRetMarR = s_FromInchToMm((oRectF.Right - oRectF.Width) / 100)
-        sRetMarB = s_FromInchToMm((oRectF.Bottom - oRectF.Height) / 100)
+        sRetMarR = s_FromInchToMm((oRectB.Width - oRectF.Right) / 100)
+        sRetMarB = s_FromInchToMm((oRectB.Height - oRectF.Bottom) / 100)
         sRetWid = s_FromInchToMm(oRectF.Width / 100)
         sRetHei = s_FromInchToMm(oRectF.Height / 100)
 
