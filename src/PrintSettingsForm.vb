@@ -539,6 +539,7 @@ Public Class PrintSettingsForm
             oDia = Nothing
             b2Chg = True
         End If
+        fnt.Dispose()
 
     End Sub
     '--------------------------------------------------------------------- 
