@@ -516,6 +516,8 @@ Public Class SearchForm
 
                                     qSql(nCnt) = q0Hed & "<>0"
 
+                                Case 0
+
                                 Case Else
 
                                     ' This covers the remaining date codes. For code 213, i0Temp1
