@@ -413,7 +413,7 @@ Public Class SettingsForm
 
         Next
 
-        For i = 34 To 45
+        For i = 34 To 35
             aXss_FmtChk(XssStd1, 1, i, True)
         Next
 
