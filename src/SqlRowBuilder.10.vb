@@ -32,8 +32,8 @@ Partial Module SqlRowBuilder
         qMdbPath = AppHelpers.GetDataFolder() & AppHelpers.GetFileName("bas" _
                                             , AppState.o0App.nGrpNow)
         Dim oTrn As System.Data.OleDb.OleDbTransaction = Nothing
+        Dim oCon As New System.Data.OleDb.OleDbConnection
         Try
-            Dim oCon As New System.Data.OleDb.OleDbConnection
             Dim oCmd As New System.Data.OleDb.OleDbCommand
             If AccessDbUtil.bMdb_Open(oCon, qMdbPath, "YOUR_DB_PASSWORD", nRetErr, qRetErr) = False Then GoTo ExitTry
             With oCmd
@@ -337,6 +337,7 @@ ExitTry:
             End With
         Catch ex As Exception
         End Try
+        oCon.Dispose()
         bZzf_NewTpl2 = bAct
         '
     End Function
@@ -438,8 +439,8 @@ ExitTry:
         qMdbPath = AppHelpers.GetDataFolder() & AppHelpers.GetFileName("bas" _
                                           , AppState.o0App.nGrpNow)
         Dim oTrn As System.Data.OleDb.OleDbTransaction = Nothing
+        Dim oCon As New System.Data.OleDb.OleDbConnection
         Try
-            Dim oCon As New System.Data.OleDb.OleDbConnection
             Dim oCmd As New System.Data.OleDb.OleDbCommand
             If AccessDbUtil.bMdb_Open(oCon, qMdbPath, "YOUR_DB_PASSWORD" _
                        , nRetErr, qRetErr) = False Then GoTo ExitTry
@@ -478,6 +479,7 @@ ExitTry:
             End With
         Catch ex As Exception
         End Try
+        oCon.Dispose()
         UpdateAaxRecord = bAct
         '
 
@@ -508,8 +510,8 @@ ExitTry:
         qMdbPath = AppHelpers.GetDataFolder() & AppHelpers.GetFileName("bas" _
                                              , AppState.o0App.nGrpNow)
         Dim oTrn As System.Data.OleDb.OleDbTransaction = Nothing
+        Dim oCon As New System.Data.OleDb.OleDbConnection
         Try
-            Dim oCon As New System.Data.OleDb.OleDbConnection
             Dim oCmd As New System.Data.OleDb.OleDbCommand
             If AccessDbUtil.bMdb_Open(oCon, qMdbPath, "YOUR_DB_PASSWORD" _
                        , nRetErr, qRetErr) = False Then GoTo ExitTry
@@ -555,6 +557,7 @@ ExitTry:
             End With
         Catch ex As Exception
         End Try
+        oCon.Dispose()
     End Function
 
     '
@@ -567,15 +570,17 @@ ExitTry:
         SaveHeaderFile = False
         '
         Dim qTxtPath As String = AppHelpers.GetDataFolder() & AppHelpers.GetFileName("bas", -11)
+        Dim oWrt As System.IO.StreamWriter = Nothing
         Try
             ' False opens the file for overwrite, so an existing file is truncated rather than
             ' appended to.
-            Dim oWrt As New System.IO.StreamWriter(qTxtPath, False, System.Text.Encoding.GetEncoding("shift_jis"))
+            oWrt = New System.IO.StreamWriter(qTxtPath, False, System.Text.Encoding.GetEncoding("shift_jis"))
             oWrt.WriteLine(o1Add.HeaderElement1)
             oWrt.WriteLine(o1Add.HeaderElement2)
             oWrt.Close()
             oWrt.Dispose()
         Catch ex As Exception
+            If oWrt IsNot Nothing Then oWrt.Dispose()
             With Err()
                 nRetErr = .Number : qRetErr = .Description
             End With
@@ -639,8 +644,8 @@ ExitTry:
         qMdbPath = AppHelpers.GetDataFolder() _
                  & AppHelpers.GetFileName("bas", 0)
         Dim oTrn As System.Data.OleDb.OleDbTransaction = Nothing
+        Dim oCon As New System.Data.OleDb.OleDbConnection
         Try
-            Dim oCon As New System.Data.OleDb.OleDbConnection
             Dim oCmd As New System.Data.OleDb.OleDbCommand
             If AccessDbUtil.bMdb_Open(oCon, qMdbPath, "YOUR_DB_PASSWORD" _
                             , nRetErr, qRetErr) = False Then GoTo ExitTry
@@ -685,6 +690,7 @@ ExitTry:
             End With
         Catch ex As Exception
         End Try
+        oCon.Dispose()
         '
     End Function
 
