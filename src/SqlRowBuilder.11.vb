@@ -99,8 +99,8 @@ Partial Module SqlRowBuilder
 
             '* データーベースに反映 *
             Dim o1SavTrn As OleDb.OleDbTransaction = Nothing                                    ''トランザクション（一括処理用）
+            Dim o1SavCnc As New OleDb.OleDbConnection       ''コネクション
             Try
-                Dim o1SavCnc As New OleDb.OleDbConnection       ''コネクション
                 Dim o1SavCmd As New OleDb.OleDbCommand          ''コマンド
 
                 '* データベース接続 *
@@ -162,6 +162,12 @@ Exit_Function:
             Catch ex As Exception
 
             End Try
+            Try
+                '* コネクションのクローズ *
+                o1SavCnc.Close()
+            Catch ex As Exception
+
+            End Try
 
         End Function
 
@@ -179,8 +185,8 @@ Exit_Function:
 
             '* データーベースに反映 *
             Dim o1SavTrn As OleDb.OleDbTransaction = Nothing                                    ''トランザクション
+            Dim o1SavCnc As New OleDb.OleDbConnection       ''コネクション
             Try
-                Dim o1SavCnc As New OleDb.OleDbConnection       ''コネクション
                 Dim o1SavCmd As New OleDb.OleDbCommand          ''コマンド
 
                 '* データベース接続 *
@@ -235,6 +241,12 @@ Exit_Function:
             Catch ex As Exception
 
             End Try
+            Try
+                '* コネクションのクローズ *
+                o1SavCnc.Close()
+            Catch ex As Exception
+
+            End Try
 
         End Function
 
@@ -252,8 +264,8 @@ Exit_Function:
 
             '* データーベースに反映 *
             Dim o1SavTrn As OleDb.OleDbTransaction = Nothing                    ''トランザクション
+            Dim o1SavCnc As New OleDb.OleDbConnection   ''コネクション
             Try
-                Dim o1SavCnc As New OleDb.OleDbConnection   ''コネクション
                 Dim o1SavCmd As New OleDb.OleDbCommand      ''コマンド
 
                 '* データベース接続 *
@@ -266,6 +278,8 @@ Exit_Function:
                     '******************************
                     '* ディクショナリー メインのSaveコマンドを作成 *
                     .Connection = o1SavCnc                                      'コネクション
+                    o1SavTrn = o1SavCnc.BeginTransaction                        'トランザクション
+                    .Transaction = o1SavTrn
 
                     '* レコード削除 *
                     '* モデルテンプレートは事前に取得済みのため存在する *
@@ -288,8 +302,6 @@ Exit_Function:
                     '******************************
                     .CommandType = CommandType.Text                             'コマンドの種類
 
-                    o1SavTrn = o1SavCnc.BeginTransaction                        'トランザクション
-                    .Transaction = o1SavTrn
                     .ExecuteNonQuery()
 
                     '******************************
@@ -317,6 +329,12 @@ Exit_Function:
                     If SaveTemplate = False Then .Rollback()         'エラー
                     .Dispose() : o1SavTrn = Nothing
                 End With
+            Catch ex As Exception
+
+            End Try
+            Try
+                '* コネクションのクローズ *
+                o1SavCnc.Close()
             Catch ex As Exception
 
             End Try
