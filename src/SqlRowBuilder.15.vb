@@ -202,18 +202,18 @@ Partial Module SqlRowBuilder
         n &= ",[qDte12]" : v &= ",'" & q_RplApoDQ(s.DateText12) & "'"
         n &= ",[qClpDte]" : v &= ",'" & s.ClipboardDate & "'"
         n &= ",[qDteX]" : v &= ",'" & s.DateSpare & "'"
-        n &= ",[dNum01]" : v &= "," & s.dNum01.ToString
-        n &= ",[dNum02]" : v &= "," & s.dNum02.ToString
-        n &= ",[dNum03]" : v &= "," & s.dNum03.ToString
-        n &= ",[dNum04]" : v &= "," & s.dNum04.ToString
-        n &= ",[dNum05]" : v &= "," & s.dNum05.ToString
-        n &= ",[dNum06]" : v &= "," & s.dNum06.ToString
-        n &= ",[dNum07]" : v &= "," & s.dNum07.ToString
-        n &= ",[dNum08]" : v &= "," & s.dNum08.ToString
-        n &= ",[dNum09]" : v &= "," & s.dNum09.ToString
-        n &= ",[dNum10]" : v &= "," & s.dNum10.ToString
-        n &= ",[dNum11]" : v &= "," & s.dNum11.ToString
-        n &= ",[dNum12]" : v &= "," & s.dNum12.ToString
+        n &= ",[dNum01]" : v &= "," & s.dNum01.ToString(System.Globalization.CultureInfo.InvariantCulture)
+        n &= ",[dNum02]" : v &= "," & s.dNum02.ToString(System.Globalization.CultureInfo.InvariantCulture)
+        n &= ",[dNum03]" : v &= "," & s.dNum03.ToString(System.Globalization.CultureInfo.InvariantCulture)
+        n &= ",[dNum04]" : v &= "," & s.dNum04.ToString(System.Globalization.CultureInfo.InvariantCulture)
+        n &= ",[dNum05]" : v &= "," & s.dNum05.ToString(System.Globalization.CultureInfo.InvariantCulture)
+        n &= ",[dNum06]" : v &= "," & s.dNum06.ToString(System.Globalization.CultureInfo.InvariantCulture)
+        n &= ",[dNum07]" : v &= "," & s.dNum07.ToString(System.Globalization.CultureInfo.InvariantCulture)
+        n &= ",[dNum08]" : v &= "," & s.dNum08.ToString(System.Globalization.CultureInfo.InvariantCulture)
+        n &= ",[dNum09]" : v &= "," & s.dNum09.ToString(System.Globalization.CultureInfo.InvariantCulture)
+        n &= ",[dNum10]" : v &= "," & s.dNum10.ToString(System.Globalization.CultureInfo.InvariantCulture)
+        n &= ",[dNum11]" : v &= "," & s.dNum11.ToString(System.Globalization.CultureInfo.InvariantCulture)
+        n &= ",[dNum12]" : v &= "," & s.dNum12.ToString(System.Globalization.CultureInfo.InvariantCulture)
         n &= ",[qClpNum]" : v &= ",'" & s.ClipboardAmount & "'"
         n &= ",[qNumX]" : v &= ",'" & s.AmountSpare & "'"
         n &= ",[bChk01]" : v &= "," & s.CheckFlag01.ToString
