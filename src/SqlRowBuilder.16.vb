@@ -467,7 +467,7 @@ Partial Module SqlRowBuilder
             If .SortField1 = cFldNone And .SortField2 = cFldNone And .SortField3 = cFldNone Then
                 ' The square brackets close the column name, so the direction keyword can follow
                 ' with no space, as in every entry the loop builds.
-                qStr01 = "[qIdz]ASC"
+                qStr01 = " ORDER BY [qIdz]ASC"
 
             Else
                 ' Slots are read in the fixed order 1, 2, 3, so their order in the clause is the
