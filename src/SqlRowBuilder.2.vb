@@ -284,13 +284,13 @@ Partial Module SqlRowBuilder
         ' o0App.qFolTmp.
         qPthFil = qFolDat & GetFileName("bas", nGrp)
         '
+        Dim oCnn As New OleDb.OleDbConnection
         Try
             ' COUNT([qIdz]) counts only rows whose qIdz is not null.
             qSql = "SELECT COUNT([qIdz]) FROM TblAax"
             '
             '   ＤＢ接続
             '
-            Dim oCnn As New OleDb.OleDbConnection
             Dim oCmd As New OleDb.OleDbCommand
             ' On an open failure, nRetErr and qRetErr are filled by bMdb_Open and the function
             ' returns False with nRetRowS unchanged.
@@ -308,6 +308,7 @@ Partial Module SqlRowBuilder
         Catch ex As Exception
             'エラー時の処理
             nRetErr = Err.Number : qRetErr = Err.Description
+            oCnn.Close()
             GoTo Bye
         End Try
         ' True is reached only after both the count and the close have succeeded.
@@ -357,6 +358,7 @@ Bye:
                         End If
                     Catch ex As Exception
                         '   エラーは無視
+                        oCnn.Close()
                     End Try
                 End If
             End If
@@ -450,14 +452,14 @@ Bye:
                                     ByRef qRetErr As String) As Boolean
         '------------------------------------------------------------------------------
         Dim bRet As Boolean = False
+        Dim oCnn As New OleDb.OleDbConnection
+        Dim oAdr As OleDb.OleDbDataReader = Nothing
         '
         Try
             '
             '   ＤＢ接続
             '
-            Dim oCnn As New OleDb.OleDbConnection
             Dim oCmd As New OleDb.OleDbCommand
-            Dim oAdr As OleDb.OleDbDataReader = Nothing
             ' On an open failure, nRetErr and qRetErr come from bMdb_Open and no keys are read.
             If Not bMdb_Open(oCnn, qPthFil, "YOUR_DB_PASSWORD", nRetErr, qRetErr) Then GoTo Bye
             '
@@ -474,7 +476,7 @@ Bye:
                     nRetIdzS += 1
                     ' Reading stops once o1Max.nAasRowS keys have been stored, so qRetIdzA never
                     ' gets an index past that bound. Any further rows in the file are not read.
-                    If nRetIdzS > o1Max.nAasRowS Then Exit While
+                    If nRetIdzS > o1Max.nAasRowS Then nRetIdzS -= 1 : Exit While
                     ' CStr throws on a null qIdz. The Catch then turns that into a False return
                     ' with the error details filled in.
                     qRetIdzA(nRetIdzS) = CStr(oAdr("qIdz")).TrimEnd()
@@ -487,6 +489,8 @@ Bye:
         Catch ex As Exception
             'エラー時の処理
             nRetErr = Err.Number : qRetErr = Err.Description
+            If oAdr IsNot Nothing Then oAdr.Close()
+            oCnn.Close()
             GoTo Bye
         End Try
         ' True means the file opened, all keys up to the bound were read, and the connection
