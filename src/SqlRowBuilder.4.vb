@@ -116,11 +116,13 @@ Partial Friend Module SqlRowBuilder
                         ' The reader must be closed before ExecuteNonQuery, since the connection
                         ' allows only one open reader.
                         rdDb.Close()
-                        qExeStr = "UPDATE TblAax SET " + qExeStr + " WHERE [qIdz]=?;"
-                        ' Added last because the WHERE ? is the last marker in the statement.
-                        .Parameters.AddWithValue("@qIdz", If(qIdzA(nIdz), ""))
-                        .CommandText = qExeStr
-                        .ExecuteNonQuery()
+                        If qExeStr <> "" Then
+                            qExeStr = "UPDATE TblAax SET " + qExeStr + " WHERE [qIdz]=?;"
+                            ' Added last because the WHERE ? is the last marker in the statement.
+                            .Parameters.AddWithValue("@qIdz", If(qIdzA(nIdz), ""))
+                            .CommandText = qExeStr
+                            .ExecuteNonQuery()
+                        End If
                     Else
 
                         ' An error on this close is ignored, and the loop goes on with the next
@@ -197,10 +199,18 @@ ExitProc:
         ' into the empty Catch. If the close fails after Commit, the result is False but the
         ' changes stay committed. The Rollback then throws and is absorbed the same way.
         Try
+            If rdDb IsNot Nothing Then rdDb.Close()
+        Catch ex As Exception
+        End Try
+        Try
             With trDb
                 If ApplyRowUpdates = False Then .Rollback()
                 .Dispose()
             End With
+        Catch ex As Exception
+        End Try
+        Try
+            cnDb.Close()
         Catch ex As Exception
         End Try
 
