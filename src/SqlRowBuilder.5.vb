@@ -125,6 +125,8 @@ Partial Module SqlRowBuilder
         Dim nKnd(37) As Integer
         Dim qClp(37) As String
         Dim oTrn As System.Data.OleDb.OleDbTransaction = Nothing
+        Dim jCn As New System.Data.OleDb.OleDbConnection
+        Dim jDrMas As System.Data.OleDb.OleDbDataReader = Nothing
 
         ' mvj works on the copy under the temp folder and mvm on the data folder. Any other kind
         ' returns False before a database is opened.
@@ -138,9 +140,7 @@ Partial Module SqlRowBuilder
         End Select
 
         Try
-            Dim jCn As New System.Data.OleDb.OleDbConnection
             Dim jCm As New System.Data.OleDb.OleDbCommand
-            Dim jDrMas As System.Data.OleDb.OleDbDataReader = Nothing
 
             If AccessDbUtil.bMdb_Open(jCn, qMdbFil, "YOUR_DB_PASSWORD", nRetErr, qRetErr) = False Then
                 GoTo SubRtn                                 'データベースをオープン
@@ -208,6 +208,7 @@ Partial Module SqlRowBuilder
         End Try
         bRet = True
 SubRtn:
+        If jDrMas IsNot Nothing AndAlso Not jDrMas.IsClosed Then jDrMas.Close()
         ' oTrn is Nothing when the failure came before BeginTransaction, and the empty Catch
         ' absorbs the exception that follows.
         Try
@@ -220,6 +221,7 @@ SubRtn:
         Catch ex As Exception
 
         End Try
+        If jCn IsNot Nothing Then jCn.Close()
         Return bRet
     End Function
 
@@ -361,6 +363,7 @@ SubRtn:
         Catch ex As Exception
 
         End Try
+        If jCn IsNot Nothing Then jCn.Close()
         Return bRet
     End Function
 
@@ -478,11 +481,11 @@ SubRtn:
         Dim oTrn As System.Data.OleDb.OleDbTransaction = Nothing
         Dim qFldsIsrt As String
         Dim qValsIsrt As String
+        Dim jCn As New System.Data.OleDb.OleDbConnection
 
         bRet = False
         qFilTrn = AppHelpers.GetDataFolder() & AppHelpers.GetFileName("bas", nGrpNow)
         Try
-            Dim jCn As New System.Data.OleDb.OleDbConnection
             Dim jCm As New System.Data.OleDb.OleDbCommand
             Dim jDr As System.Data.OleDb.OleDbDataReader = Nothing
 
@@ -572,6 +575,7 @@ SubRtn:
         Catch ex As Exception
 
         End Try
+        If jCn IsNot Nothing Then jCn.Close()
         Return bRet
 
     End Function
@@ -591,6 +595,9 @@ SubRtn:
         Dim qFldsIsrt As String
         Dim qValsIsrt As String
         Dim qIdzStr As String
+        Dim jCnNow As New System.Data.OleDb.OleDbConnection                  '移動元の登録情報接続
+        Dim jCnPrc As New System.Data.OleDb.OleDbConnection                  '移動先の登録情報接続
+        Dim oTrnNow As System.Data.OleDb.OleDbTransaction = Nothing
 
         bRet = False
         jIdzBas = 0
@@ -601,8 +608,6 @@ SubRtn:
         qFilTrnPrc = AppHelpers.GetDataFolder() & AppHelpers.GetFileName("bas", nGrpPrc)
         'ファイルの末尾のＩＤ最大値を取得.
         Try
-            Dim jCnNow As New System.Data.OleDb.OleDbConnection                  '移動元の登録情報接続
-            Dim jCnPrc As New System.Data.OleDb.OleDbConnection                  '移動先の登録情報接続
 
             Dim jCmNow As New System.Data.OleDb.OleDbCommand
             Dim jCmPrc As New System.Data.OleDb.OleDbCommand
@@ -629,6 +634,8 @@ SubRtn:
             ' トランザクション オブジェクトを生成
             oTrn = jCnPrc.BeginTransaction()               ' トランザクション オブジェクトを生成
             jCmPrc.Transaction = oTrn
+            oTrnNow = jCnNow.BeginTransaction()
+            jCmNow.Transaction = oTrnNow
 
             For nRow = 1 To nIdzS                           'データ行追加した分をＩＤ位置からループでセット処理
                 qIdzNew = (jIdzBas + nRow).ToString
@@ -668,6 +675,7 @@ SubRtn:
 
             '正常終了
             oTrn.Commit()
+            oTrnNow.Commit()
             jCmPrc.Dispose()
             jCmNow.Dispose()
 
@@ -709,6 +717,18 @@ SubRtn:
         Catch ex As Exception
 
         End Try
+        Try
+            With oTrnNow
+                If bRet = False Then
+                    .Rollback()
+                End If
+                .Dispose()
+            End With
+        Catch ex As Exception
+
+        End Try
+        If jCnPrc IsNot Nothing Then jCnPrc.Close()
+        If jCnNow IsNot Nothing Then jCnNow.Close()
         Return bRet
 
     End Function

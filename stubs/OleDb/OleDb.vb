@@ -220,6 +220,12 @@ Namespace Global.System.Data.OleDb
             End Get
         End Property
 
+        Public ReadOnly Property IsClosed As Boolean
+            Get
+                Return oRdr Is Nothing
+            End Get
+        End Property
+
         Friend ReadOnly Property oInner As SqliteDataReader
             Get
                 Return oRdr
