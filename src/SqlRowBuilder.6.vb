@@ -24,8 +24,8 @@ Partial Module SqlRowBuilder
 
         Dim o1Ttn As OleDb.OleDbTransaction = Nothing   '「OleDb」は、FileSystemObjectと名前空間かぶる。
 
+        Dim o1Mdb As New OleDb.OleDbConnection, o1Cmd As New OleDb.OleDbCommand
         Try
-            Dim o1Mdb As New OleDb.OleDbConnection, o1Cmd As New OleDb.OleDbCommand
             If Not bMdb_Open(o1Mdb, qBasNme, "DB_PASSWORD", nRetErr, qRetErr) Then GoTo Ex1
             With o1Cmd
                 .Connection = o1Mdb
@@ -80,6 +80,7 @@ Ex1:
             End With
         Catch ex As Exception
         End Try
+        o1Mdb.Dispose()
 
         Return bRet
 
@@ -103,8 +104,9 @@ Ex1:
 
         'doset-設定情報ファイル-
 
+        Dim o1Sr As IO.StreamReader = Nothing
         Try
-            Dim o1Sr As New IO.StreamReader(qFilNme, System.Text.Encoding.GetEncoding("shift_jis"))
+            o1Sr = New IO.StreamReader(qFilNme, System.Text.Encoding.GetEncoding("shift_jis"))
 
             ' If the file ends early, ReadLine returns Nothing and CInt turns it into 0. So a
             ' one-line file sets HeaderElement2 to 0 without raising an error.
@@ -134,7 +136,8 @@ Ex1:
 
             End If
 
-
+        Finally
+            If o1Sr IsNot Nothing Then o1Sr.Dispose()
         End Try
 
 
@@ -233,8 +236,8 @@ Ex1:
 
         qBasNme = GetDataFolder() & GetFileName("bas", nGrpNow)
 
+        Dim o1Mdb As New OleDb.OleDbConnection
         Try
-            Dim o1Mdb As New OleDb.OleDbConnection
             If Not bMdb_Open(o1Mdb, qBasNme, "DB_PASSWORD", nRetErr, qRetErr) Then GoTo Ex1
 
             If Not GenerateUniqueId(o1Mdb, "TblAax", "[qIdz]", qRetIdz, nRetErr, qRetErr) Then GoTo Ex1
@@ -250,6 +253,7 @@ Ex1:
         bRet = True
 
 Ex1:
+        o1Mdb.Dispose()
         Return bRet
 
     End Function
@@ -457,10 +461,10 @@ Ex1:
         '
         qSql = "SELECT * FROM TblAax WHERE [qIdz]=?;"
 
+        Dim o1Mdb As New OleDb.OleDbConnection
+        Dim o1Dtr As OleDb.OleDbDataReader = Nothing
         Try
-            Dim o1Mdb As New OleDb.OleDbConnection
             Dim o1Cmd As New OleDb.OleDbCommand
-            Dim o1Dtr As OleDb.OleDbDataReader = Nothing
 
             If Not bMdb_Open(o1Mdb, qBasNme, "DB_PASSWORD", nRetErr, qRetErr) Then GoTo Ex1
             With o1Cmd
@@ -606,6 +610,8 @@ Ex1:
         bRet = True
 
 Ex1:
+        If o1Dtr IsNot Nothing Then o1Dtr.Close()
+        o1Mdb.Dispose()
         Return bRet
 
     End Function
