@@ -20,16 +20,16 @@ Partial Module SqlRowBuilder
 
         qFilSrc = GetDataFolder() & GetFileName("bas", 0) 'ソース
 
+        Dim oSrcCnn = New OleDbConnection
+        Dim oSrcCmd = New OleDbCommand
+        Dim oSrcRdr As OleDbDataReader = Nothing
+
         Try
 
             ' Only the one row with this fixed key is read. If no such row exists, CurrentHeader
             ' keeps its previous values and the function still returns True.
             qSqlSel = "SELECT * FROM TblHed" &
                         " WHERE [qIdz]='1000000000000000';"
-
-            Dim oSrcCnn = New OleDbConnection
-            Dim oSrcCmd = New OleDbCommand
-            Dim oSrcRdr As OleDbDataReader = Nothing
 
             If bMdb_Open(oSrcCnn, qFilSrc, "<mdb-password>", nRetErr, qRetErr) = False Then
                 'エラーはボブに叩かせる
@@ -155,6 +155,9 @@ Partial Module SqlRowBuilder
             ' the caller.
             nRetErr = Err.Number
             qRetErr = Err.Description
+            If oSrcRdr IsNot Nothing AndAlso Not oSrcRdr.IsClosed Then oSrcRdr.Close()
+            oSrcCmd.Dispose()
+            oSrcCnn.Close()
             Exit Function
         End Try
 
@@ -175,16 +178,16 @@ Partial Module SqlRowBuilder
 
         qFilSrc = GetDataFolder() & GetFileName("bas", 0) 'ソース
 
+        Dim oSrcCnn = New OleDbConnection
+        Dim oSrcCmd = New OleDbCommand
+        Dim oSrcRdr As OleDbDataReader = Nothing
+
         Try
 
             ' Same fixed-key single row as the header. With no row, IniData is left as it was and
             ' True is returned.
             qSqlSel = "SELECT * FROM TblIni" &
                         " WHERE [qIdz]='1000000000000000';"
-
-            Dim oSrcCnn = New OleDbConnection
-            Dim oSrcCmd = New OleDbCommand
-            Dim oSrcRdr As OleDbDataReader = Nothing
 
             If bMdb_Open(oSrcCnn, qFilSrc, "<mdb-password>", nRetErr, qRetErr) = False Then
                 'エラーはボブに叩かせる
@@ -269,6 +272,9 @@ Partial Module SqlRowBuilder
         Catch ex As Exception
             nRetErr = Err.Number
             qRetErr = Err.Description
+            If oSrcRdr IsNot Nothing AndAlso Not oSrcRdr.IsClosed Then oSrcRdr.Close()
+            oSrcCmd.Dispose()
+            oSrcCnn.Close()
             Exit Function
         End Try
 
@@ -308,12 +314,14 @@ Partial Module SqlRowBuilder
 
         Else
 
+            Dim fileReader As System.IO.StreamReader = Nothing
+
             Try
 
                 ' The file is read as Shift_JIS, one value per line, in a fixed order. Adding,
                 ' removing or reordering lines must match whatever writes this file, or values
                 ' shift into the wrong fields.
-                Dim fileReader As New System.IO.StreamReader(qFilPth, System.Text.Encoding.GetEncoding("shift_jis"))
+                fileReader = New System.IO.StreamReader(qFilPth, System.Text.Encoding.GetEncoding("shift_jis"))
                 ' ReadLine returns Nothing past the end of a shorter file. A field that cannot
                 ' take that value raises a type mismatch, which is handled below.
                 LocalSettings.DialogFinished = fileReader.ReadLine
@@ -363,6 +371,7 @@ Partial Module SqlRowBuilder
 
             Catch ex As Exception
 
+                If fileReader IsNot Nothing Then fileReader.Dispose()
                 ' Error 13 is a type mismatch, for example a missing or non-convertible line.
                 ' Fields read so far keep their new values, the rest keep their old ones,
                 ' b0Passive is not updated, and the result is still success.
@@ -413,16 +422,16 @@ Partial Module SqlRowBuilder
 
         qFilSrc = GetDataFolder() & GetFileName("bas", 0) 'ソース
 
+        Dim oSrcCnn = New OleDbConnection
+        Dim oSrcCmd = New OleDbCommand
+        Dim oSrcRdr As OleDbDataReader = Nothing
+
         Try
 
             ' MasterBuffer.Kind must be set before this call, since it selects which master rows
             ' are read. Its number is placed directly into the SQL text.
             qSqlSel = "SELECT * FROM TblMas" &
                         " WHERE [nKnd]=" & MasterBuffer.Kind.ToString & ";"
-
-            Dim oSrcCnn = New OleDbConnection
-            Dim oSrcCmd = New OleDbCommand
-            Dim oSrcRdr As OleDbDataReader = Nothing
 
             If bMdb_Open(oSrcCnn, qFilSrc, "<mdb-password>", nRetErr, qRetErr) = False Then
                 'エラーはボブに叩かせる
@@ -460,6 +469,9 @@ Partial Module SqlRowBuilder
         Catch ex As Exception
             nRetErr = Err.Number
             qRetErr = Err.Description
+            If oSrcRdr IsNot Nothing AndAlso Not oSrcRdr.IsClosed Then oSrcRdr.Close()
+            oSrcCmd.Dispose()
+            oSrcCnn.Close()
             Exit Function
         End Try
 
