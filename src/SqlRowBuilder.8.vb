@@ -23,13 +23,12 @@ Partial Module SqlRowBuilder
 
         ' Settings always come from file index 0, not from the current group's file.
         qMdb = GetDataFolder() & GetFileName("bas", 0)
+        Dim oMdbCon As New OleDbConnection
+        Dim oMdbCmd As New OleDbCommand
+        Dim oMdbRdr As OleDbDataReader = Nothing
         Try
             qSql = "SELECT * FROM TblPrs" &
             " WHERE [qIdz]='" & "1000000000000000" & "';"
-
-            Dim oMdbCon As New OleDbConnection
-            Dim oMdbCmd As New OleDbCommand
-            Dim oMdbRdr As OleDbDataReader = Nothing
 
             If bMdb_Open(oMdbCon, qMdb, "YOUR_DB_PASSWORD",
             nRetErr, qRetErr) = False Then GoTo e_xit
@@ -78,6 +77,9 @@ Partial Module SqlRowBuilder
                 nRetErr = .Number
                 qRetErr = .Description
             End With
+            If oMdbRdr IsNot Nothing Then oMdbRdr.Close()
+            oMdbCmd.Dispose()
+            oMdbCon.Close()
             GoTo e_xit
         End Try
         '-----
@@ -99,6 +101,8 @@ e_xit:
         Dim qVal As String = ""
         Dim qFld As String = ""
         Dim oTrans As OleDbTransaction = Nothing
+        Dim oMdbCon As New OleDbConnection
+        Dim oMdbCmd As New OleDbCommand
 
         qMdb = GetDataFolder() & GetFileName("bas", o0App.nGrpNow)
         Try
@@ -240,8 +244,6 @@ e_xit:
             qFld &= ",[nUpdTme]" : qVal &= "," & n_Tme("now").ToString
             qFld &= ",[qUpdDte]" : qVal &= ",'" & q_Dte(-1, False, 11) & "'"
 
-            Dim oMdbCon As New OleDbConnection
-            Dim oMdbCmd As New OleDbCommand
             Dim qVal1 As String = ""
 
             If bMdb_Open(oMdbCon, qMdb, "YOUR_DB_PASSWORD",
@@ -288,6 +290,8 @@ e_xit:
             End With
         Catch ex As Exception
         End Try
+        oMdbCmd.Dispose()
+        oMdbCon.Close()
         Return bRes
     End Function
 
