@@ -22,10 +22,11 @@ Partial Module SqlRowBuilder
         ' is not matched against the SQL. Parameters must be added in placeholder order.
         qCmd = "SELECT * FROM TblAax WHERE [qIdz]=?;"
 
+        Dim oCnn As New OleDbConnection
+        Dim oCmd As New OleDbCommand
+        Dim oRd As OleDbDataReader = Nothing
+
         Try
-            Dim oCnn As New OleDbConnection
-            Dim oCmd As New OleDbCommand
-            Dim oRd As OleDbDataReader = Nothing
 
             ' On failure, bMdb_Open has already filled nRetErr and qRetErr, and the function
             ' returns False.
@@ -175,7 +176,11 @@ Partial Module SqlRowBuilder
             ' A close failure returns False even though oRetAax already holds the row's values.
             If Not AccessDbUtil.bMdb_Close(oCnn, nRetErr, qRetErr) Then Exit Function
 
-        Catch ex As Exception : nRetErr = Err.Number : qRetErr = Err.Description : Exit Function : End Try
+        Catch ex As Exception : nRetErr = Err.Number : qRetErr = Err.Description
+            If oRd IsNot Nothing Then oRd.Close()
+            oCmd.Dispose() : oCnn.Dispose()
+            Exit Function
+        End Try
 
         ' This line is reached only after the open, the query and the close have all succeeded.
         bZzf_NewTpl1 = True
