@@ -330,7 +330,7 @@ Partial Module SqlRowBuilder
             ' in qDat.
             If bZzf_NotChk(CurrentHeader.nHedNot, bRet, qItm, qDat, nErr, qErr) = True Then Exit Do
             If MessageBoxHelper.b_ErrRetry(nErr, "ファイルエラー", qErr) = False Then
-                Exit Do
+                Exit Function
             End If
         Loop
 
