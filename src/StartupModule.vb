@@ -1942,7 +1942,7 @@ Tag_Use_:
                     With o0App
                         For nN = 1 To nCntMdb Step 1
 Tag_TxH_4:
-                            If bSky_UseUpl(qFilXbxA(nN), 0, "") Then
+                            If bSky_UseUpl(qFilXbxA(nN), n, q) Then
                             Else
                                 If MessageBoxHelper.b_ErrRetry(n, "ファイルエラー", q) Then
                                     GoTo Tag_TxH_4
