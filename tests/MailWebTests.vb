@@ -90,6 +90,11 @@ Public Class MailWebTests
                                      bSrv = f.ServiceSendButton.Enabled
                                      GridUtilities.aXss_SetTxt(f.MailSpread, 1, 4, qAtt)   '添付ファイル（参照で選んだもの）
                                      PressCell(f.MailSpread, 3, 4)                         '表示
+                                     GridUtilities.aXss_SetTxt(f.MailSpread, 1, 5, qAtt & ".none")   'a typed path to no file
+                                     Answer("BtnYes1")
+                                     Answer("BtnEnt1")                                    '「添付ファイルを読み込めません。」
+                                     f.BtnSnd1.PerformClick()
+                                     GridUtilities.aXss_SetTxt(f.MailSpread, 1, 5, "")
                                      Answer("BtnYes1")                                    '「現在の内容で、メール送信しますか？」
                                      Answer("BtnEnt1")                                    '「メール送信しました。」
                                      f.BtnSnd1.PerformClick()

@@ -295,6 +295,9 @@ Public Class RecordDetailTests
         Assert.Equal("", d.TxtZ011.Text & d.TxtZ012.Text)
         f.SaveButton2.PerformClick()
         Assert.Equal(20240415L, Rec("nDte12"))
+        Type(Aab(), 10, 12, "2024/02/29")
+        Answer("BtnYes1") : d.DatePlusYearButton.PerformClick()
+        Assert.Equal("2025/02/28", GridUtilities.qXss_GetTxt(Aab(), 10, 12))     ' no 29 February in 2025
         o0App.qCst = ""
     End Sub
 

@@ -213,6 +213,14 @@ Public Class SearchTests
                                               End Sub)
                 Press(g, 5, 1)                                  ' 指定
                 qA.Add(g.ActiveSheet.Cells(0, 3).Text)
+                Later(Of ConditionSearchForm)(Sub(c)
+                                                  GridUtilities.aXss_SetTxt(c.XssStr1, 1, 1, "")
+                                                  Answer("BtnEnt1")     '「条件検索文字を入力してください。」
+                                                  c.BtnEnt1.PerformClick()
+                                                  c.BtnEsc1.PerformClick()
+                                              End Sub)
+                Press(g, 5, 1)                                  ' 指定, 決定 refused, then 取消: the condition stays
+                qA.Add(g.ActiveSheet.Cells(0, 3).Text)
                 OnForm(Of Form)(Sub(i)
                                     i.Controls("TxtInp1").Text = "TA names"
                                     DirectCast(i.AcceptButton, Button).PerformClick()
@@ -224,7 +232,7 @@ Public Class SearchTests
             End Sub)
         f.SearchButton.PerformClick()
         Pump()
-        Assert.Equal({"「ta」を含む文字"}, qA)
+        Assert.Equal({"「ta」を含む文字", "「ta」を含む文字"}, qA)
         Assert.Equal(Sorted("Tanaka Taro", "Takahashi Jiro"), ShownSet())
         Assert.Equal("条件検索実行中", DialogRouter.CachedAas1Dialog.FilterStatusLabel.Text)
         Assert.True(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("software\kob8\sch").GetValue("p01") IsNot Nothing)
@@ -242,7 +250,7 @@ Public Class SearchTests
             End Sub)
         f.SearchButton.PerformClick()
         Pump()
-        Assert.Equal({"「ta」を含む文字", "TA names", "", "名前1"}, qA)
+        Assert.Equal({"「ta」を含む文字", "「ta」を含む文字", "TA names", "", "名前1"}, qA)
         Assert.Equal(Sorted("Tanaka Taro", "Takahashi Jiro"), ShownSet())
         Finish()
     End Sub
@@ -279,6 +287,7 @@ Public Class SearchTests
         Assert.Equal(Sorted("Tanaka Taro", "Takahashi Jiro", "Sato Ichiro"), Search(False, oTa, oChk))
         Assert.Equal(Sorted(qNmeA), Search(False, oBir, Cnd(37, 202, "1979/01/01", "1995/12/31")))
         Assert.Equal(Sorted(qNmeA), Search(True, Cnd(8, 0)))                                              ' item without condition
+        Assert.Equal(Sorted("Tanaka Taro", "Sato Ichiro"), Search(True, Cnd(37, 0), Cnd(61, 401)))       ' date item without condition
         Finish()
     End Sub
 
@@ -326,6 +335,15 @@ Public Class SearchTests
         Assert.True(SqlRowBuilder.RunLoadOperation("lcl"))
         Assert.Equal(62, SqlRowBuilder.LocalSettings.SortField1)
         Assert.Equal(9, SqlRowBuilder.LocalSettings.SortField2)
+        OnForm(Of SortForm)(Sub(s)
+                                For nRow = 1 To 3
+                                    GridUtilities.aXss_SetCboIdx(s.SortSpread, 1, nRow, 79)   ' ＜なし＞ in every slot
+                                Next
+                                s.BtnEnt1.PerformClick()
+                            End Sub)
+        f.SortButton.PerformClick()
+        Pump()
+        Assert.Equal(String.Join(",", qNmeA), Shown())                             ' by number, the order they were made in
         Finish()
     End Sub
 End Class

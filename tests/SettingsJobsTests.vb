@@ -10,17 +10,19 @@ Public Class SettingsJobsTests
     Public Sub J70_SettingsAreSavedToTblIniAndTheLocalFileAndReadBack()
         Dim qLcl = IO.Path.Combine(AppState.q_AppPth(False), "kob8x.lcl"), qOld = If(IO.File.Exists(qLcl), IO.File.ReadAllBytes(qLcl), Nothing)
         Try
-            Dim oMain = OpenMain()
+            Dim oMain = OpenMain(), oTyp As Object = Nothing
             OnFormLater(Of SettingsForm)(Sub(f)
                                         Pump()
                                         GridUtilities.aXss_SetTxt(f.XssStd1, 1, 2, "3")          '一覧選択ジャンプ移動量
                                         GridUtilities.aXss_SetTxt(f.XssStd1, 1, 25, "殿")        '個人用名前1
                                         GridUtilities.aXss_SetChk(f.XssStd1, 1, 39, True)        '敬称付加
+                                        oTyp = f.XssStd1.ActiveSheet.Cells(35, 0).CellType      '入出力処理フォルダーの参照
                                         Answer("BtnEnt1")                                       '「保存しました。」
                                         f.BtnSve1.PerformClick()
                                         f.BtnClo1.PerformClick()
                                     End Sub)
             oMain.InitializeButton.PerformClick()
+            Assert.IsType(Of FarPoint.Win.Spread.CellType.ButtonCellType)(oTyp)
             Assert.Equal(3L, QueryValue(DataFile("kob8x000.mdb"), "SELECT nJumpAas FROM TblIni"))
             SqlRowBuilder.IniData.nJumpAas = 0 : SqlRowBuilder.LocalSettings.ReportCopy = False
             RunLoadOperation("ini") : RunLoadOperation("lcl")
