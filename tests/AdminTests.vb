@@ -1,7 +1,7 @@
 Imports System.Reflection
 Imports System.Text
 
-' Jobs behind the licence (issue 24): the initial connection fst1, the initial menu fst2 and its data administration, groups,
+' Jobs behind the licence: the initial connection fst1, the initial menu fst2 and its data administration, groups,
 ' and the Sky product's sync. The test's own call sets the paid state; the screens open through DialogRouter as Sub Main does.
 Public Class AdminTests
     Implements IDisposable

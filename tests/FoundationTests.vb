@@ -10,7 +10,7 @@ Public Class FoundationTests
         IO.Directory.CreateDirectory(qTmp)
     End Sub
 
-    '--- issue 3: AppState rules -------------------------------------------------------------------------------------
+    '--- AppState rules ----------------------------------------------------------------------------------------------
     <Fact>
     Public Sub DateCodesGoBothWays()
         Assert.Equal(20240229, n_Dte("2024/02/29"))
@@ -126,7 +126,7 @@ Public Class FoundationTests
         Assert.False(bExi)
     End Sub
 
-    '--- issue 4: the codes of an address ----------------------------------------------------------------------------
+    '--- the codes of an address -------------------------------------------------------------------------------------
     <Fact>
     Public Sub FindsTheCodesOfAnAddress()
         Dim nS As Integer, qA() As String = Nothing
@@ -138,7 +138,7 @@ Public Class FoundationTests
         Assert.Equal("６００－８２１６", qA(1))
     End Sub
 
-    '--- issue 9: GridUtilities on the program's own grids ---------------------------------------------------------
+    '--- GridUtilities on the program's own grids ------------------------------------------------------------------
     ' The list grid: a range with empty cells and an empty last row comes back the same; bClr False keeps the rest.
     <Fact>
     Public Sub ClipTextRoundTripsThroughTheListGrid()
@@ -206,7 +206,7 @@ Public Class FoundationTests
         End Using
     End Sub
 
-    '--- issue 10: dialogs and zip -----------------------------------------------------------------------------------
+    '--- dialogs and zip ---------------------------------------------------------------------------------------------
     <Fact>
     Public Sub UnloadConfirmAnswersSaveDiscardAndCancel()
         Dim oMsg As New MessageBoxHelper     ' the program uses its default instance (My.Forms)
@@ -248,7 +248,7 @@ Public Class FoundationTests
         Assert.Equal(IO.File.ReadAllBytes(qSrc), IO.File.ReadAllBytes(qTmp & "out/kob8x001.mdb"))
     End Sub
 
-    '--- issue 13: SelectionForm and ItemSettingsForm from their callers ---------------------------------------------
+    '--- SelectionForm and ItemSettingsForm from their callers -------------------------------------------------------
     Private Function StartAndShow() As MainForm
         StartFreeEdition()
         Answer("BtnEnt1")                       ' 「データファイルを一つ新規作成します。」
@@ -327,7 +327,7 @@ Public Class FoundationTests
         CloseAll()
     End Sub
 
-    '--- issue 14: every form of the program opens --------------------------------------------------------------------
+    '--- every form of the program opens ------------------------------------------------------------------------------
     Private WithEvents oTmr As Timer
     Private oFrmNow As Form
     Private ReadOnly qSeen As New List(Of String)

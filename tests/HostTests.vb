@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-' Issues 11 and 23: the host layer (AppState.2, RemoteMessageClient) and the network jobs of fre1, start-up and exit,
+' The host layer (AppState.2, RemoteMessageClient) and the network jobs of fre1, start-up and exit,
 ' against the shared stand-in servers or, where a test must serve other files, a second server of its own (Serve).
 Public Class HostTests
     Private Shared ReadOnly qStandin As String = If(Environment.GetEnvironmentVariable("STANDIN_DIR"), "/tmp/standin")
@@ -66,7 +66,7 @@ Public Class HostTests
         ClearAnswers()
     End Sub
 
-    '--- issue 11 ------------------------------------------------------------------------------------------------------
+    '--- the cloud folder, exclusive use and mail ----------------------------------------------------------------------
     <Fact>
     Public Sub UploadThenDownloadRoundTripsThroughTheCloudFolder()
         StartFreeEdition()
@@ -121,7 +121,7 @@ Public Class HostTests
         IO.Directory.Delete(IO.Path.GetDirectoryName(qAtt), True)
     End Sub
 
-    '--- issue 23 ------------------------------------------------------------------------------------------------------
+    '--- the network jobs of fre1, start-up and exit -------------------------------------------------------------------
     ' J03: the account server refuses every lookup; fre1 says so and the install stays a trial.
     <Fact>
     Public Sub PaidSwitchLookupIsRefusedAndTheInstallStaysTrial()

@@ -129,7 +129,7 @@ Public Class RecordDetailTests
         Return False
     End Function
 
-    '--- issue 18 ---------------------------------------------------------------------------------------------------
+    '--- links, conversions, masters, memo, extended input and history rows -----------------------------------------
     <Fact>
     Public Sub J46_LinkButtonsSetRolesInTblHedAndTheDt1FileAndUnlinkClearsThem()
         Open()
@@ -301,7 +301,7 @@ Public Class RecordDetailTests
         o0App.qCst = ""
     End Sub
 
-    '--- issue 19 ---------------------------------------------------------------------------------------------------
+    '--- photo, images, PDFs, map and barcodes ----------------------------------------------------------------------
     <Fact>
     Public Sub J53_RecordPhotoIsResizedStoredShownAndCleared()
         Dim f = Open()
