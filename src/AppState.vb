@@ -2,7 +2,7 @@ Imports System.Globalization
 Imports System.IO
 Imports System.Text
 
-' Globals and general helpers shared by every form and module (host-facing members: AppState.2.vb).
+' Globals and general helpers shared by every form and module (host-facing members: AppState.NetworkServices.vb).
 Partial Module AppState
 
 #Region "globals"

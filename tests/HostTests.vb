@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-' The host layer (AppState.2, RemoteMessageClient) and the network jobs of fre1, start-up and exit,
+' The host layer (AppState.NetworkServices, RemoteMessageClient) and the network jobs of fre1, start-up and exit,
 ' against the shared stand-in servers or, where a test must serve other files, a second server of its own (Serve).
 Public Class HostTests
     Private Shared ReadOnly qStandin As String = If(Environment.GetEnvironmentVariable("STANDIN_DIR"), "/tmp/standin")
