@@ -174,4 +174,7 @@ Partial Class MainForm
     Friend WithEvents LicenseButton As C1.Win.C1Ribbon.RibbonButton
     Friend WithEvents ElementGroup As C1.Win.C1Ribbon.RibbonGroup
     Friend WithEvents ElementButton As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents RecordTab As C1.Win.C1Ribbon.RibbonTab
+    Friend WithEvents MapButton As C1.Win.C1Ribbon.RibbonButton
+    Friend WithEvents Spreadsheet_Sheet1 As FarPoint.Win.Spread.SheetView
 End Class
