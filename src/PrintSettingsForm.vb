@@ -513,18 +513,18 @@ Public Class PrintSettingsForm
         Select Case nCol
             Case 1
                 ' Column 1 has no size cell, so the dialog opens at size 10.
-                nSiz = AppState.n_Cchg((10.0!).ToString)
+                nSiz = 10
             Case Else
                 nSiz = GridUtilities.nXss_GetNum(Me.FormatSpread, nCol + 1, nRow)
                 Select Case nSiz
                     ' A size outside 8 to 72, including an empty cell read as 0, opens the dialog
                     ' at size 10.
                     Case Is < 8, Is > 72
-                        nSiz = AppState.n_Cchg((10.0!).ToString)
+                        nSiz = 10
                 End Select
         End Select
 
-        fnt = New Font(qFnt, CType(nSiz, Single))
+        fnt = New Font(qFnt, nSiz)
         oDia.Font = fnt
         If oDia.ShowDialog() = DialogResult.OK Then
             Select Case nCol
