@@ -145,12 +145,11 @@ Public Class FreeEditionForm
     '    bFst : 初回取得   True:初回取得  False:複数回取得
     Private Sub aFre_Inf(bFst As Boolean)
 
-        Dim bRet As Boolean = True
         Dim qInf As String = ""
         Dim qNew As String = ""
 
         With Me.TxtInf1
-            If AppHelpers.bZzc_GetInf(qInf) = bRet Then      ' 取得
+            If AppHelpers.bZzc_GetInf(qInf) Then      ' 取得
                 .ForeColor = Color.Black
                 .Text = qInf
             ElseIf bFst = True Then ' 失敗

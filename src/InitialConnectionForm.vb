@@ -171,13 +171,12 @@ Public Class InitialConnectionForm
     '***************************************************************************************************************
     Private Sub aFst_Inf(bFst As Boolean)
 
-        Dim b1OK As Boolean = True
         Dim z1Inf As String = ""
         Dim z101wrk As String = ""
 
         With TxtInf1
             Select Case bZzc_GetInf(z1Inf)
-                Case b1OK
+                Case True
                     .ForeColor = Color.Black
                     .Text = z1Inf
                 Case Else
