@@ -377,11 +377,7 @@ Public Class ConditionSearchForm
         Dim q1Str As String = ""            '開始文字列
         Dim q2Str As String = ""            '終了文字列
         Dim bFix As Boolean = False         '格納確定
-        Dim bOldEnt = SearchState.bTmpEnt       '元の処理決定
-        Dim qOldCon1 = SearchState.qTmpCon1     '元の検索条件１
-        Dim qOldCon2 = SearchState.qTmpCon2     '元の検索条件２
-        Dim nOldNbr = SearchState.nTmpNbr       '元の処理区分
-        Dim qOldDsp = SearchState.qTmpConDsp    '元の処理表示
+        Dim oOld As SchStr = SearchState    '元の条件検索構造体
 
         '入力された文字列を条件検索構造体に格納し、処理区分を確定する
         With SearchState
@@ -631,13 +627,7 @@ Public Class ConditionSearchForm
             End Select
             bFix = True
             Finally
-                If Not bFix Then
-                    .bTmpEnt = bOldEnt
-                    .qTmpCon1 = qOldCon1
-                    .qTmpCon2 = qOldCon2
-                    .nTmpNbr = nOldNbr
-                    .qTmpConDsp = qOldDsp
-                End If
+                If Not bFix Then SearchState = oOld
             End Try
         End With
         '████████████████████████████████████████
