@@ -208,7 +208,7 @@ Partial Module SqlRowBuilder
         End Try
         bRet = True
 SubRtn:
-        If jDrMas IsNot Nothing AndAlso Not jDrMas.IsClosed Then jDrMas.Close()
+        If jDrMas IsNot Nothing Then jDrMas.Close()
         ' oTrn is Nothing when the failure came before BeginTransaction, and the empty Catch
         ' absorbs the exception that follows.
         Try

@@ -155,7 +155,7 @@ Partial Module SqlRowBuilder
             ' the caller.
             nRetErr = Err.Number
             qRetErr = Err.Description
-            If oSrcRdr IsNot Nothing AndAlso Not oSrcRdr.IsClosed Then oSrcRdr.Close()
+            If oSrcRdr IsNot Nothing Then oSrcRdr.Close()
             oSrcCmd.Dispose()
             oSrcCnn.Close()
             Exit Function
@@ -272,7 +272,7 @@ Partial Module SqlRowBuilder
         Catch ex As Exception
             nRetErr = Err.Number
             qRetErr = Err.Description
-            If oSrcRdr IsNot Nothing AndAlso Not oSrcRdr.IsClosed Then oSrcRdr.Close()
+            If oSrcRdr IsNot Nothing Then oSrcRdr.Close()
             oSrcCmd.Dispose()
             oSrcCnn.Close()
             Exit Function
@@ -469,7 +469,7 @@ Partial Module SqlRowBuilder
         Catch ex As Exception
             nRetErr = Err.Number
             qRetErr = Err.Description
-            If oSrcRdr IsNot Nothing AndAlso Not oSrcRdr.IsClosed Then oSrcRdr.Close()
+            If oSrcRdr IsNot Nothing Then oSrcRdr.Close()
             oSrcCmd.Dispose()
             oSrcCnn.Close()
             Exit Function

@@ -220,12 +220,6 @@ Namespace Global.System.Data.OleDb
             End Get
         End Property
 
-        Public ReadOnly Property IsClosed As Boolean
-            Get
-                Return oRdr Is Nothing
-            End Get
-        End Property
-
         Friend ReadOnly Property oInner As SqliteDataReader
             Get
                 Return oRdr
