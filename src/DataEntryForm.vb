@@ -52,11 +52,9 @@ Public Class DataEntryForm
             ' The +10000 raises the year of an eight-digit yyyymmdd number by one, e.g. 20230415
             ' becomes 20240415; the last argument also asks for the era name in the result.
             ' A 29 February moves to 28 February when the next year is not a leap year.
-            If n_Dte(qTmp) Mod 10000 = 229 AndAlso Not Date.IsLeapYear(CInt(n_Dte(qTmp) \ 10000) + 1) Then
-                qTmp = q_Dte(n_Dte(qTmp) + 9999, False, 11) '年号も
-            Else
-                qTmp = q_Dte(n_Dte(qTmp) + 10000, False, 11) '年号も
-            End If
+            Dim nDte As Integer = n_Dte(qTmp)
+            If nDte Mod 10000 = 229 AndAlso Not Date.IsLeapYear(nDte \ 10000 + 1) Then nDte -= 1
+            qTmp = q_Dte(nDte + 10000, False, 11) '年号も
             aXss_SetTxt(MainSpread, 10, 12, qTmp) '日付12
         End If
     End Sub
