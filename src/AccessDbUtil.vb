@@ -363,7 +363,7 @@ Module AccessDbUtil
                 If nCnt = 0 Then
                     .CommandText = "INSERT INTO " & qTbl & " " & qSveIns & ";"
                 Else
-                    .CommandText = "UPDATE " & qTbl & " SET " & qSveUpd & ";"
+                    .CommandText = "UPDATE " & qTbl & " SET " & qSveUpd & " WHERE " & qSch & ";"
                 End If
                 oTrn = oCon.BeginTransaction()
                 .Transaction = oTrn

@@ -179,6 +179,14 @@ EndSub:
         Dim ww_Nbx As String = Me.EverCustomerNoText.Text
         Dim ww_Pwd As String = Me.TxtPwdE.Text
 
+        '顧客番号確認（バックアップフォルダー内の１つの名前）
+        If ww_Nbx Like "*[/\]*" OrElse ww_Nbx.Trim("."c) = "" Then
+            AppState.q0Msg = "『顧客番７』の顧客番号が正しくありません。" & vbNewLine & vbNewLine & "入力内容を確認し、再度実行してください。"
+            AppState.q0Ttl = "■ 顧客番号相違 ■"
+            AppState.n0Dmy = MessageBoxHelper.n_MsgBox(4, AppState.q0Msg, AppState.q0Ttl, 30, True)
+            Exit Function                                                   '戻り値=False
+        End If
+
         'クラウド接続
         If RemoteMessageClient.bSky_GetXus3Cnv("https://www.vendor.example/kob7/evr/aco/" & ww_Nbx & ".sku", ww_RegSty, ww_RegMal, ww_Eno1, ww_Msg1) = False Then
             AppState.q0Msg = "クラウド接続で、エラー（" & ww_Eno1.ToString & "）がありました" & vbNewLine & vbNewLine & "入力内容を確認し、再度実行してください。"

@@ -230,10 +230,14 @@ Public Class ConversionTests
         StartPaid()
         Seen.Clear()
         RunConversion(Sub(f)
-                          f.EverCustomerNoText.Text = "7012345" : f.TxtPwdE.Text = "pw" : f.TxtMalE.Text = "a@example.com"
+                          f.EverCustomerNoText.Text = "7012/345" : f.TxtPwdE.Text = "pw" : f.TxtMalE.Text = "a@example.com"
+                          f.BtnBak1.PerformClick()                        ' a number that is no single backup folder name
+                          f.EverCustomerNoText.Text = "7012345"
                           f.BtnBak1.PerformClick()
                           f.BtnClo1.PerformClick()
-                      End Sub, "BtnYes1", "BtnEnt1")
+                      End Sub, "BtnYes1", "BtnEnt1", "BtnYes1", "BtnEnt1")
+        Assert.Equal(1, Seen.Where(Function(q) q.EndsWith("■ 顧客番号相違 ■")).Count)
+        Assert.Equal(1, Seen.Where(Function(q) q.EndsWith("■ クラウドエラー ■")).Count)
         Assert.Contains(Seen, Function(q) q.EndsWith("■ クラウドエラー ■"))
         Assert.NotEqual("end", FlowState)
         Assert.Empty(IO.Directory.GetFiles(o0App.qFolTmp.Replace("\", "/")))

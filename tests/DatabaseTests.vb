@@ -22,6 +22,21 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub SaveAutoInsertsANewRowAndUpdatesOnlyTheMatchedOne()
+        Dim qMdb = IO.Path.Combine(IO.Path.GetTempPath(), "saveauto.mdb")
+        IO.File.Copy(ProgramFolder().Replace("\", "/") & "tpl/kob8xtpl.mdb", qMdb, True)
+        Dim oCon = NewConnection()
+        Assert.True(AccessDbUtil.bMdb_Open(oCon, qMdb, "pwd"))
+        For Each q In {"a", "b"}
+            Assert.True(AccessDbUtil.bMdb_SveAuto(oCon, "TblAax", "[qIdz]='" & q & "'", "([qIdz],[qStr01]) VALUES ('" & q & "','old')", "[qStr01]='new'"))
+        Next
+        Assert.True(AccessDbUtil.bMdb_SveAuto(oCon, "TblAax", "[qIdz]='a'", "", "[qStr01]='new'"))
+        oCon.Close()
+        Assert.Equal("new", QueryValue(qMdb, "SELECT qStr01 FROM TblAax WHERE qIdz='a'"))
+        Assert.Equal(1L, QueryValue(qMdb, "SELECT COUNT(*) FROM TblAax WHERE qStr01='new'"))
+    End Sub
+
+    <Fact>
     Public Sub FindsTheAddressesOfAPostalCode()
         Dim nS As Integer, qA() As String = Nothing
         Assert.True(AccessDbUtil.bMdb_ZipAdr(1, True, False, ProgramFolder() & "zip39.mde", "100-0014", "", nS, qA))
